@@ -1,0 +1,57 @@
+Partial Class CtlMonitor
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents CmsMonitor As System.Windows.Forms.ContextMenuStrip
+    Private WithEvents TsmiPicture As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents TsmiSound As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents TsmiTalk As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents TsmiClose As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TsmiCurrentIndex As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TsmiRecord As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TsmiOSDInfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TmrMonitor As System.Windows.Forms.Timer
+    Friend WithEvents PicRecFlag As System.Windows.Forms.PictureBox
+    Friend WithEvents TsmiFullScreen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TmrRecord As System.Windows.Forms.Timer
+    Friend WithEvents PlRecFlag As System.Windows.Forms.Panel
+    Friend WithEvents LblRecText As System.Windows.Forms.Label
+    Friend WithEvents PlButton As System.Windows.Forms.Panel
+    Friend WithEvents LblRecord As System.Windows.Forms.Label
+    Friend WithEvents ILstMonitor As System.Windows.Forms.ImageList
+    Friend WithEvents LblPicture As System.Windows.Forms.Label
+    Friend WithEvents TtMonitor As System.Windows.Forms.ToolTip
+    Friend WithEvents PicMonitor As MireRen.CtlPictureBox
+    Friend WithEvents TmrIsShowButton As System.Windows.Forms.Timer
+    Friend WithEvents LblLeft As System.Windows.Forms.Label
+    Friend WithEvents LblRight As System.Windows.Forms.Label
+    Friend WithEvents LblTop As System.Windows.Forms.Label
+    Friend WithEvents LblBottom As System.Windows.Forms.Label
+    Friend WithEvents TsmiRotate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TmrDelayPreview As System.Windows.Forms.Timer
+    Friend WithEvents LblDelayText As System.Windows.Forms.Label
+    Friend WithEvents LblOSDInfo As System.Windows.Forms.Label
+    Friend WithEvents PlOSDInfoButton As System.Windows.Forms.Panel
+    Friend WithEvents BtnOSDInfoOK As System.Windows.Forms.Button
+    Friend WithEvents BtnOSDInfoCancel As System.Windows.Forms.Button
+    Friend WithEvents TsmiRecordSaveAs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LblRecordSaveAs As System.Windows.Forms.Label
+    Friend WithEvents PlPicture As System.Windows.Forms.Panel
+    Friend WithEvents PlRecord As System.Windows.Forms.Panel
+    Friend WithEvents PlRecordSaveAs As System.Windows.Forms.Panel
+    Friend WithEvents PlOSDInfo As System.Windows.Forms.Panel
+    Friend WithEvents PlRecSaveAsUI As System.Windows.Forms.Panel
+    Friend WithEvents CTxtRecSaveAs As MireRen.CtlTextBox
+    Friend WithEvents BtnRecSaveAsOK As System.Windows.Forms.Button
+    Friend WithEvents BtnRecSaveAsCancel As System.Windows.Forms.Button
+    Friend WithEvents TsmiAllMonitors As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TsmiCloseAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TsmiRecordAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TsmiStopRecordAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TsmiRecordSaveAsAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TsmiPictureAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ChkMonitor As System.Windows.Forms.CheckBox
+    Friend WithEvents TsmiSelectedMonitors As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,65 @@
+using GSLicense;
+using System;
+using System.Collections.Generic;
+using System.Xml;
+
+namespace GSXml
+{
+
+    /// <summary>
+    /// Wraps an XmlDocument and snapshots its top-level nodes and attributes when constructed;
+    /// later edits to the document are not reflected in ChildNodes or Attributes.
+    /// </summary>
+    public class ClsXmlElement
+    {
+        private XmlDocument m_Doc;
+        private ClsXmlNodeList m_ChildNodes;
+        private Dictionary<string, string> m_Attributes;
+
+        public ClsXmlNodeList ChildNodes
+        {
+            get { return m_ChildNodes; }
+        }
+
+        public Dictionary<string, string> Attributes
+        {
+            get { return m_Attributes; }
+        }
+
+        public ClsXmlElement(XmlDocument xmlDoc)
+        {
+            if (ModXml.G_License is null) ModXml.G_License = new ClsLicense("");
+            if (!ModXml.G_License.get_IsAuthorization("nvK8+q/aYKB003NuygSAEg==")) throw new Exception("Unauthorized!");
+            m_Doc = xmlDoc;
+            // Copies every node of the document into ClsXmlNode wrappers, which in turn wrap their
+            // own children, so the whole tree is built here.
+            m_ChildNodes = new ClsXmlNodeList(m_Doc.ChildNodes);
+            m_Attributes = new Dictionary<string, string>();
+            // XmlDocument.Attributes is null for a document node, so this dictionary normally
+            // stays empty.
+            if (m_Doc.Attributes != null)
+            {
+                foreach (XmlAttribute att in m_Doc.Attributes)
+                    m_Attributes.Add(att.Name, att.Value);
+            }
+        }       
+
+        public ClsXmlNodeList SelectNodes(string nodeName)
+        {
+            // Builds a fresh wrapper tree on each call rather than using m_ChildNodes, so results
+            // reflect the document's current state.
+            return ModXml.SelectNodes(new ClsXmlNodeList(m_Doc.ChildNodes), nodeName);
+        }
+
+        public ClsXmlNode SelectSingleNode(string nodeName)
+        {
+            return ModXml.SelectSingleNode(new ClsXmlNodeList(m_Doc.ChildNodes), nodeName);
+        }
+
+        public string GetAttribute(string name)
+        {
+            return ModXml.GetAttribute(m_Attributes, name);
+        }              
+
+    }
+}
