@@ -7,7 +7,7 @@ namespace GSXml
     /// Shared helpers and the process-wide licence object used by every wrapper's constructor.
     /// </summary>
     [StandardModule]
-    sealed class ModXml
+    public sealed class ModXml
     {
         /// <summary>
         /// Created lazily by the first wrapper constructed; the null check and assignment are not
