@@ -164,7 +164,7 @@ Public Class ClsSocket
 
     Private Sub SocketClient_ReceivedEvent(ByRef socket As ClsSocketClient, ByRef buffer As Byte())
         Dim str As String = BytesToString(buffer)
-        If str.StartsWith(vbNullChar) Then
+        If str.StartsWith(vbNullChar, StringComparison.Ordinal) Then
             Exit Sub
         End If
         Dim remoteEndPoint As EndPoint = socket.RemoteEndPoint

@@ -1,0 +1,113 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports NorsaLia
+Imports Xunit
+
+''' <summary>A licence that grants every key: for these tests only.</summary>
+Friend Class GrantingLicense
+    Inherits GSLicense.ClsLicense
+    Public Sub New()
+        MyBase.New("")
+    End Sub
+    Public Overrides ReadOnly Property IsAuthorization(key As String) As Boolean
+        Get
+            Return True
+        End Get
+    End Property
+End Class
+
+' One class: the tests share NorsaLia's licence holder, so they must not run side by side.
+Public Class NorsaLiaJobTests
+
+    <Fact>
+    Public Sub ClsGPS_ParsesNmeaPiecesIntoPositions()
+        Dim gps As New ClsGPS
+        ' GGA gives altitude and satellites, RMC the date; the GGA sentence arrives in two pieces.
+        gps.ParseGPSInfo("$GPGGA,064036.289,4836.5375,N,00740.9373,E,1,04,3.2,200.2,M,,,,0000*0E" & vbCrLf & "$GPRMC,0640")
+        Assert.Equal(4, gps.GPSInfo.SatsUsed)
+        Assert.Equal(200.2D, gps.GPSInfo.Altitude)
+        Assert.Equal("48°36'32.2500""N", gps.GPSInfo.LatitudeWGS84)
+        Assert.Equal("7°40'56.2380""E", gps.GPSInfo.LongitudeWGS84)
+        ' Outside China GCJ-02 and WGS-84 are the same; BD-09 is always offset.
+        Assert.Equal(gps.GPSInfo.LatitudeWGS84, gps.GPSInfo.LatitudeGCJ02)
+        Assert.NotEqual(gps.GPSInfo.LatitudeGCJ02, gps.GPSInfo.LatitudeBD09)
+        gps.ParseGPSInfo("36.289,A,4836.5375,N,00740.9373,E,0.00,0.00,251226,,,A*" & Checksum("GPRMC,064036.289,A,4836.5375,N,00740.9373,E,0.00,0.00,251226,,,A") & vbCrLf)
+        Assert.Equal("20261225064036", gps.GPSInfo.DT.yyyyMMddHHmmss)
+    End Sub
+
+    <Fact>
+    Public Sub ClsGPS_AppliesTheChinaOffsetAndDropsBadSentences()
+        Dim gps As New ClsGPS
+        ' A wrong checksum, a void RMC and a GGA without a fix change nothing.
+        gps.ParseGPSInfo("$GPGGA,064036.289,3954.0000,N,11623.0000,E,1,04,3.2,50.0,M,,,,0000*00" & vbCrLf)
+        gps.ParseGPSInfo("$GNRMC,064036.289,V,3954.0000,N,11623.0000,E,0.00,0.00,251226,,,N*" & Checksum("GNRMC,064036.289,V,3954.0000,N,11623.0000,E,0.00,0.00,251226,,,N") & vbCrLf)
+        gps.ParseGPSInfo("$BDGGA,064036.289,3954.0000,N,11623.0000,E,0,04,3.2,50.0,M,,,,0000*" & Checksum("BDGGA,064036.289,3954.0000,N,11623.0000,E,0,04,3.2,50.0,M,,,,0000") & vbCrLf)
+        Assert.Null(gps.GPSInfo.LatitudeGCJ02)
+        Dim body As String = "GNGGA,064036.289,3954.0000,S,11623.0000,W,1,07,3.2,50.0,M,,,,0000"
+        gps.ParseGPSInfo("$" & body & "*" & Checksum(body) & vbLf)
+        Assert.Equal(7, gps.GPSInfo.SatsUsed)
+        Assert.EndsWith("S", gps.GPSInfo.LatitudeWGS84)
+        Assert.EndsWith("W", gps.GPSInfo.LongitudeWGS84)
+        body = "GNGGA,064036.289,3954.0000,N,11623.0000,E,1,07,3.2,50.0,M,,,,0000"
+        gps.ParseGPSInfo("$" & body & "*" & Checksum(body) & vbLf)
+        ' Beijing: GCJ-02 is shifted from WGS-84 by some hundreds of metres.
+        Assert.Equal("39°54'0.0000""N", gps.GPSInfo.LatitudeWGS84)
+        Assert.NotEqual(gps.GPSInfo.LatitudeWGS84, gps.GPSInfo.LatitudeGCJ02)
+        Assert.StartsWith("39°54'", gps.GPSInfo.LatitudeGCJ02)
+    End Sub
+
+    <Fact>
+    Public Sub ClsSocket_ReceivesMessagesAndFilesFromAClient_AndTheLicenceRefusesOtherwise()
+        G_License = New GSLicense.ClsLicense("")
+        Assert.Equal("Unauthorized!", Assert.Throws(Of Exception)(Function() New ClsUdp()).Message)
+        Assert.Equal("Unauthorized!", Assert.Throws(Of Exception)(Function() New ClsSocket()).Message)
+
+        G_License = New GrantingLicense
+        Dim port As Integer = FreePort()
+        Dim server As New ClsSocket("127.0.0.1", port)
+        Dim messages As New Concurrent.ConcurrentQueue(Of String)
+        Dim files As New Concurrent.ConcurrentQueue(Of String)
+        AddHandler server.ReceivedMsgEvent, Sub(ByRef s As ClsSocketClient, ip As String, p As Integer, msg As String) messages.Enqueue(ip & "|" & msg)
+        AddHandler server.ReceivedFileEvent, Sub(ByRef s As ClsSocketClient, ip As String, p As Integer, buffer As Byte(), name As String) files.Enqueue(name & "|" & Text.Encoding.UTF8.GetString(buffer))
+        server.Start()
+        Try
+            Dim client As New ClsSocketClient
+            client.MyBaseSocket.Connect(New IPEndPoint(IPAddress.Loopback, port))
+            Assert.True(client.Send(StringToBytes("hello" & vbCrLf & "world")))
+            Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".txt")
+            IO.File.WriteAllText(file, New String("x"c, 20000))
+            Assert.True(client.SendFile(file))
+            WaitFor(Function() messages.Count > 0 AndAlso files.Count > 0)
+            Assert.Equal("127.0.0.1|hello" & vbCrLf & "world", messages.First())
+            Assert.Equal(IO.Path.GetFileName(file) & "|" & New String("x"c, 20000), files.First())
+            client.Close()
+        Finally
+            server.Abort()
+        End Try
+    End Sub
+
+    Private Shared Function Checksum(body As String) As String
+        Dim sum As Integer = 0
+        For Each c As Char In body
+            sum = sum Xor AscW(c)
+        Next
+        Return sum.ToString("X2")
+    End Function
+
+    Private Shared Function FreePort() As Integer
+        Dim l As New TcpListener(IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
+        l.Stop()
+        Return port
+    End Function
+
+    Private Shared Sub WaitFor(condition As Func(Of Boolean))
+        Dim until As Date = Now.AddSeconds(10)
+        While Not condition() AndAlso Now < until
+            Threading.Thread.Sleep(50)
+        End While
+    End Sub
+
+End Class
