@@ -19,6 +19,14 @@ Public Class DataGridViewColumnEx
         DateTimeBox
         CheckBox
         DataGridViewEx
+        ' The names the forms use for the same editors.
+        Text = TextBox
+        TextInput = TextBox
+        InputText = TextBox
+        [Integer] = TextBox
+        AllType = TextBox
+        InputCombo = ComboBox
+        InputDatePicker = DateBox
     End Enum
     Public Property AllowDisplayInput As Boolean
     Public Property AllowEdit As Boolean
