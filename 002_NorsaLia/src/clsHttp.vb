@@ -129,6 +129,7 @@ Public Class ClsHttp
 
         Dim strSource As String = ""
         strSource = reader.ReadToEnd()
+        reader.Close()
 
         Return strSource
     End Function
@@ -165,6 +166,7 @@ Public Class ClsHttp
 
         Dim strSource As String = ""
         strSource = reader.ReadToEnd()
+        reader.Close()
 
         Return strSource
     End Function

@@ -102,7 +102,7 @@ Namespace DeviceManagement
             ' Connect and Write are outside the Try, so their exceptions reach the caller. Only
             ' failures from Read onward are caught.
             m_Http.Connect(m_SeriveAddress)
-            m_Http.SetONVIFHeader("""http://www.onvif.org/ver10/device/wsdl/GetDeviceInformationResponse""")
+            m_Http.SetONVIFHeader("""http://www.onvif.org/ver10/device/wsdl/GetDNS""")
             m_Http.Write(data)
             ' Any exception while reading or parsing ends the walk where it happened. Fields
             ' assigned before that point keep their new values, later ones keep their old values,
@@ -182,7 +182,7 @@ Namespace DeviceManagement
             Dim xmlSoapRes As XmlDocument
             Dim data As Byte() = ClsUtility.StrToBase64Bytes(strSoap)
             m_Http.Connect(m_SeriveAddress)
-            m_Http.SetONVIFHeader("""http://www.onvif.org/ver10/device/wsdl/GetDeviceInformationResponse""")
+            m_Http.SetONVIFHeader("""http://www.onvif.org/ver10/device/wsdl/GetHostname""")
             m_Http.Write(data)
             Try
                 strRecv = m_Http.Read()
@@ -242,7 +242,7 @@ Namespace DeviceManagement
             Dim xmlSoapRes As XmlDocument
             Dim data As Byte() = ClsUtility.StrToBase64Bytes(strSoap)
             m_Http.Connect(m_SeriveAddress)
-            m_Http.SetONVIFHeader("""http://www.onvif.org/ver10/device/wsdl/GetDeviceInformationResponse""")
+            m_Http.SetONVIFHeader("""http://www.onvif.org/ver10/device/wsdl/GetNetworkDefaultGateway""")
             m_Http.Write(data)
             Try
                 strRecv = m_Http.Read()
@@ -298,7 +298,7 @@ Namespace DeviceManagement
             Dim xmlSoapRes As XmlDocument
             Dim data As Byte() = ClsUtility.StrToBase64Bytes(strSoap)
             m_Http.Connect(m_SeriveAddress)
-            m_Http.SetONVIFHeader("""http://www.onvif.org/ver10/device/wsdl/GetDeviceInformationResponse""")
+            m_Http.SetONVIFHeader("""http://www.onvif.org/ver10/device/wsdl/GetNetworkInterfaces""")
             m_Http.Write(data)
             Try
                 strRecv = m_Http.Read()
@@ -507,7 +507,7 @@ Namespace DeviceManagement
             Dim xmlSoapRes As XmlDocument
             Dim data As Byte() = ClsUtility.StrToBase64Bytes(strSoap)
             m_Http.Connect(m_SeriveAddress)
-            m_Http.SetONVIFHeader("""http://www.onvif.org/ver10/device/wsdl/GetDeviceInformationResponse""")
+            m_Http.SetONVIFHeader("""http://www.onvif.org/ver10/device/wsdl/GetNetworkProtocols""")
             m_Http.Write(data)
             Try
                 strRecv = m_Http.Read()

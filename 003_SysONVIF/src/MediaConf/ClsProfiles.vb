@@ -82,7 +82,7 @@ Public Class ClsProfiles
     soapMsg += "<s:Envelope xmlns:s=""http://www.w3.org/2003/05/soap-envelope"" xmlns:tds=""http://www.onvif.org/ver10/device/wsdl"" xmlns:tt=""http://www.onvif.org/ver10/schema"">"
     soapMsg += GetSecurityHeader(m_LoginID)
     soapMsg += "<s:Body>"
-    soapMsg += "<GetProfiles/>"
+    soapMsg += "<trt:GetProfiles xmlns:trt=""http://www.onvif.org/ver10/media/wsdl""/>"
     soapMsg += "</s:Body>"
     soapMsg += "</s:Envelope>"
 
@@ -90,7 +90,7 @@ Public Class ClsProfiles
 
     ' Connect and Write sit outside the Try below, so their exceptions propagate.
     m_Http.Connect(m_SeriveAddress)
-    m_Http.SetONVIFHeader("""http://www.onvif.org/ver10/device/wsdl/GetProfiles""")
+    m_Http.SetONVIFHeader("""http://www.onvif.org/ver10/media/wsdl/GetProfiles""")
     m_Http.Write(bytesToSend)
 
     Try
