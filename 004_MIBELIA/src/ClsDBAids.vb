@@ -114,6 +114,16 @@ Public Class ClsDBAids
         End Set
     End Property
 
+    ''' <summary>Default indexer: Aids(aidid).</summary>
+    Default Public Property Item(aidid As Integer) As DBAidInfo
+        Get
+            Return Aids(aidid)
+        End Get
+        Set(ByVal value As DBAidInfo)
+            Aids(aidid) = value
+        End Set
+    End Property
+
     Public ReadOnly Property AidName(aidid As Integer) As String
         Get
             Dim foundDrs() As DataRow = m_AidsDT.Select("aid_id=" & aidid)

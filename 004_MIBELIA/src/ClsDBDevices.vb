@@ -223,6 +223,16 @@ Public Class ClsDBDevices
         End Set
     End Property
 
+    ''' <summary>Default indexer: Devices(deviceid).</summary>
+    Default Public Property Item(deviceid As Integer) As DBDeviceInfo
+        Get
+            Return Devices(deviceid)
+        End Get
+        Set(ByVal value As DBDeviceInfo)
+            Devices(deviceid) = value
+        End Set
+    End Property
+
     ''' <summary>
     ''' Read from the DataTable, not the dictionary, so a name changed in memory shows only after
     ''' SaveDevices. Returns an empty string when no row matches.

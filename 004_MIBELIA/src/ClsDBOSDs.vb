@@ -169,6 +169,13 @@ Public Class ClsDBOSDs
         End Get
     End Property
 
+    ''' <summary>Default indexer: OSDs(deviceid).</summary>
+    Default Public ReadOnly Property Item(deviceid As Integer) As Collection(Of ClsOSD.OSDStructure)
+        Get
+            Return OSDs(deviceid)
+        End Get
+    End Property
+
     Public ReadOnly Property OSDs(ByVal deviceid As Integer, ByVal osdToken As String) As ClsOSD.OSDStructure
         Get
             ' Doubling single quotes keeps the token inside the filter literal. For example, a'b

@@ -85,6 +85,16 @@ Public Class ClsDBPoints
             End If
         End Set
     End Property
+
+    ''' <summary>Default indexer: Points(pointname).</summary>
+    Default Public Property Item(pointname As String) As DBPointInfo
+        Get
+            Return Points(pointname)
+        End Get
+        Set(ByVal value As DBPointInfo)
+            Points(pointname) = value
+        End Set
+    End Property
     Public ReadOnly Property PointName(ByVal pointid As Integer) As String
         Get
             Dim rows() As DataRow = m_PointsDT.Select("point_id=" & pointid)

@@ -105,6 +105,16 @@ Public Class ClsDBPresets
         End Set
     End Property
 
+    ''' <summary>Default indexer: Presets(presetname).</summary>
+    Default Public Property Item(presetname As String) As DBPresetInfo
+        Get
+            Return Presets(presetname)
+        End Get
+        Set(ByVal value As DBPresetInfo)
+            Presets(presetname) = value
+        End Set
+    End Property
+
     ''' <summary>
     ''' Get Preset name by ID
     ''' </summary>

@@ -983,6 +983,15 @@ Partial Public Class ClsICamCtrl
 #Region "Saving Settings"
 
     ''' <summary>
+    ''' CNICAM 参数组数 (A - D)
+    ''' </summary>
+    Public ReadOnly Property SetupParameterCount() As Integer
+        Get
+            Return ClsChinaVision.PARAMETER_TEAM_D - ClsChinaVision.PARAMETER_TEAM_A + 1
+        End Get
+    End Property
+
+    ''' <summary>
     ''' CNICAM 获取 
     ''' 当前参数组
     ''' </summary>
@@ -1319,7 +1328,7 @@ Partial Public Class ClsICamCtrl
             Return False
         End If
     End Function
-    Public Function CloseICam(ByRef errorMsg As String) As Boolean
+    Public Function CloseICam(Optional ByRef errorMsg As String = "") As Boolean
         ' With no device info, or a device type that is neither ICAM nor CNICAM, there is nothing
         ' to close and True is returned.
         If m_DeviceInfo IsNot Nothing Then

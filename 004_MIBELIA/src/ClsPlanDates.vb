@@ -20,11 +20,11 @@ Public Class ClsPlanDates
         Public PlanDateStatus As Integer
         Public Function PlanActions() As Collection(Of ClsPlanActions.PlanActionInfo)
 
-            Return m_PlanActions.PlanDateActions(Me.PlanDateID)
+            Return m_PlanActions.PlanActions(Me.PlanDateID)
         End Function
         Public Function PlanActions(acttype As Integer) As Collection(Of ClsPlanActions.PlanActionInfo)
 
-            Return m_PlanActions.PlanDateActions(Me.PlanDateID, acttype)
+            Return m_PlanActions.PlanActions(Me.PlanDateID, acttype)
         End Function
         Public Function ContainsPlanAction(act_type As Integer, act_start_time As String, new_act_start_time As String, new_act_end_time As String) As Boolean
 
@@ -125,6 +125,13 @@ Public Class ClsPlanDates
             Return pdl
         End Get
     End Property
+
+    ''' <summary>Default indexer: PlanDates(planid).</summary>
+    Default Public ReadOnly Property Item(planid As Integer) As Collection(Of PlanDateInfo)
+        Get
+            Return PlanDates(planid)
+        End Get
+    End Property
     Public ReadOnly Property Actions() As ClsPlanActions
         Get
             Return m_PlanActions
@@ -132,12 +139,12 @@ Public Class ClsPlanDates
     End Property
     Public ReadOnly Property PlanActions(plan_date_id As Integer) As Collection(Of ClsPlanActions.PlanActionInfo)
         Get
-            Return Actions.PlanDateActions(plan_date_id)
+            Return Actions.PlanActions(plan_date_id)
         End Get
     End Property
     Public ReadOnly Property PlanActions(plan_date_id As Integer, action_type As Integer) As Collection(Of ClsPlanActions.PlanActionInfo)
         Get
-            Return Actions.PlanDateActions(plan_date_id, action_type)
+            Return Actions.PlanActions(plan_date_id, action_type)
         End Get
     End Property
     Public Function GetPlanDateInfo(plandateid As Integer) As PlanDateInfo
@@ -264,7 +271,7 @@ Public Class ClsPlanDates
 
             ' A date's actions are removed along with it, so no action is left pointing at a
             ' deleted date.
-            For Each action As ClsPlanActions.PlanActionInfo In m_PlanActions.PlanDateActions(plandateid)
+            For Each action As ClsPlanActions.PlanActionInfo In m_PlanActions.PlanActions(plandateid)
                 m_PlanActions.RemoveAction(plandateid, action.ActionType, action.ActionStartTime)
             Next
 

@@ -88,6 +88,13 @@ Public Class ClsPlans
             Return items
         End Get
     End Property
+
+    ''' <summary>Default indexer: Plans(deviceid).</summary>
+    Default Public ReadOnly Property Item(deviceid As Integer) As Collection(Of PlanInfo)
+        Get
+            Return Plans(deviceid)
+        End Get
+    End Property
     Public ReadOnly Property PlanDates As ClsPlanDates
         Get
             Return m_PlanDates
@@ -277,6 +284,13 @@ Public Class ClsPlans
                     End Select
                 Next
                 Return result
+            End Get
+        End Property
+
+        ''' <summary>Default indexer: PlanDates(plantype).</summary>
+        Default Public ReadOnly Property Item(plantype As ClsPlans.PlanTypeEnum) As Collection(Of ClsPlanDates.PlanDateInfo)
+            Get
+                Return PlanDates(plantype)
             End Get
         End Property
         Public Function GetPlanDateInfo(ByVal plandateid As Integer) As ClsPlanDates.PlanDateInfo

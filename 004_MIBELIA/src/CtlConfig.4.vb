@@ -270,7 +270,7 @@ Partial Public Class CtlConfig
 		SetGPSStarted()
 
 		' The port is saved before GPSStartEvent is raised, so handlers see it already stored.
-		SetConfigValue("PortName", CCboGPSPorts.SelectedValue)
+		G_Config.GPSPort = CCboGPSPorts.SelectedValue
 		RaiseEvent GPSStartEvent(CCboGPSPorts.SelectedValue)
 	End Sub
 

@@ -217,7 +217,7 @@ Partial Public Class CtlICamFeatures
                 If Me.TabCamFeatures.Controls.Contains(Me.TpAid) = False Then
                     Me.TabCamFeatures.TabPages.Add(Me.TpAid)
                 End If
-                For Each aid As ClsDBAids.DBAidInfo In Me.m_DeviceInfo.Aids.Values
+                For Each aid As ClsDBAids.DBAidInfo In Me.m_DeviceInfo.Aids
                     If Me.TabAids.TabPages.ContainsKey("Tp" & aid.AidMAC) = False Then
                         Dim ctlAid As New SysAid.CtlAid
                         ctlAid.Dock = DockStyle.Fill

@@ -1,7 +1,7 @@
 Option Compare Text
 
 Imports MIBELIA.ClsICamCtrl
-Imports SysAid.ClsMvCamCtrl
+Imports MIBELIA.ClsMvCamCtrl
 Imports MireRen.CtlIP
 
 Partial Public Class CtlICamFeatures

@@ -334,6 +334,14 @@ Partial Public Class CtlICamFeatures
     Public Event AidSetUpEvent As AidSetUpEventEventHandler
     Public Event TestEvent As TestEventEventHandler
 
+    Public Delegate Sub TitleDoubleClickEventHandler(sender As Object, location As Point)
+    Public Delegate Sub TitleMouseDownEventHandler(sender As Object, e As MouseEventArgs)
+    Public Delegate Sub TitleMouseMoveEventHandler(sender As Object, e As MouseEventArgs)
+    Public Delegate Sub TitleMouseUpEventHandler(sender As Object, e As MouseEventArgs)
+    Public Delegate Sub AutoHideEventEventHandler(hidden As Boolean)
+    Public Delegate Sub AidSetUpEventEventHandler(mac As String, ip As String, cmd As Byte, data As Byte())
+    Public Delegate Sub TestEventEventHandler(deviceInfo As ClsDBDevices.DBDeviceInfo)
+
     Private m_FeatureValues As Dictionary(Of String, Object)
     Private m_FeatureAccessMode As Dictionary(Of String, ClsICamCtrl.FeatureAccessModeEnum)
     Private m_InitializationCompleted As Boolean

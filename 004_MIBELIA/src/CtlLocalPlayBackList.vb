@@ -52,10 +52,10 @@ Public Class CtlLocalPlayBackList
             Dim datePath As String = m_VideoPath & "\" & strVideoDate
             If ExistsDirectory(datePath) Then
                 For Each dir As String In System.IO.Directory.GetDirectories(datePath)
-                    ' DB devices own folders ending in "IP_Port_1", and ICAM/CNICAM devices own
+                    ' IPC devices own folders ending in "IP_Port_1", and ICAM/CNICAM devices own
                     ' folders ending in their serial number. Folders of any other device type are
                     ' never listed.
-                    If m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.DB Then
+                    If m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.IPC Then
                         If Not dir.EndsWith(String.Format("{0}_{1}_{2}", m_DevInfo.DeviceIP, m_DevInfo.DevicePort, 1)) Then
                             Continue For
                         End If
@@ -118,7 +118,7 @@ Public Class CtlLocalPlayBackList
             Dim datePath As String = m_PicturePath & "\" & strPictureDate
             If ExistsDirectory(datePath) Then
                 For Each dir As String In System.IO.Directory.GetDirectories(datePath)
-                    If m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.DB Then
+                    If m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.IPC Then
                         If Not dir.EndsWith(String.Format("{0}_{1}_{2}", m_DevInfo.DeviceIP, m_DevInfo.DevicePort, 1)) Then
                             Continue For
                         End If

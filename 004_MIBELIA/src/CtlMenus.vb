@@ -156,7 +156,7 @@ Public Class CtlMenus
             CtlMonitorPoints1.SelectedMonitorDevice = value
             ' Only an IP camera with a LoginID of 0 or more gets PTZ control. Every other case
             ' sets -1. LoginID is set before Init in both branches, so Init reads the new login.
-            If value IsNot Nothing AndAlso value.DeviceType = ClsDBDevices.DBDeviceType.IPCamera AndAlso value.LoginID >= 0 Then
+            If value IsNot Nothing AndAlso value.DeviceType = ClsDBDevices.DeviceTypeEnum.IPC AndAlso value.LoginID >= 0 Then
                 CtlPTZ1.LoginID = value.LoginID
                 CtlPTZ1.Init()
             Else
@@ -258,6 +258,7 @@ Public Class CtlMenus
         About                                   '帮助
         SignOut                                 '退出
         StoragePlan
+        MonitorPointsConfig = MonitorPoints     '主预览中选中设备的配置
     End Enum
 
     Dim m_SelectedMenu As ButtonClickEnum

@@ -81,6 +81,7 @@ Partial Public Class CtlMonitor
         End Set
     End Property
 
+    Private _CPUBusy As Boolean
     Public Property CPUBusy() As Boolean
         Get
             Return _CPUBusy
@@ -258,7 +259,7 @@ Partial Public Class CtlMonitor
     ''' </summary>
     Public Sub SetIsMain(ByVal isMain As Boolean)
         If Not m_DevInfo Is Nothing Then
-            If m_DevInfo.DeviceType = CB2BDevices.SocketServer.RemCamDeviceType.Camera Then
+            If m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.IPC Then
                 If Not m_IsMain = isMain Then
                     m_IsMain = isMain
                     If Not m_PlayHandle < 0 Then

@@ -599,11 +599,11 @@ Partial Public Class CtlMonitor
             For Each fDate In (From d In folders Order By d)
                 If Directory.GetDirectories(fDate).Count > 0 Then
                     For Each fDevice In Directory.GetDirectories(fDate)
-                        ' AndAlso binds tighter than OrElse, so this matches either a CAM folder
+                        ' AndAlso binds tighter than OrElse, so this matches either an IPC folder
                         ' ending in "<DeviceIP>_<DevicePort>_1" or an ICAM/CNICAM folder ending in
-                        ' the DeviceSN. For CAM devices, only channel 1 folders are ever cleaned
+                        ' the DeviceSN. For IPC devices, only channel 1 folders are ever cleaned
                         ' here.
-                        If m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.CAM AndAlso _
+                        If m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.IPC AndAlso _
                         fDevice.EndsWith(String.Format("{0}_{1}_{2}", m_DevInfo.DeviceIP, m_DevInfo.DevicePort, 1)) OrElse _
                         (m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.ICAM OrElse m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.CNICAM) AndAlso fDevice.EndsWith(String.Format("{0}", m_DevInfo.DeviceSN)) Then
                             ' The catalogue sits inside the device folder and is named after it,

@@ -105,6 +105,10 @@ Public Class FrmICamFeatures
         CtlICamFeatures1.TriggerSoftware()
     End Sub
 
+    Public Sub SetVisibleTrue()
+        Visible = True
+    End Sub
+
     Private Sub CtlICamFeatures1_TestEvent(deviceInfo As ClsDBDevices.DBDeviceInfo) Handles CtlICamFeatures1.TestEvent
         RaiseEvent TestEvent(deviceInfo)
     End Sub

@@ -29,7 +29,7 @@ Partial Public Class FrmMain
         m_ShowMsgTimes = 0
         m_LogTimeInterval = 0
         m_CPUBusyThreshold = 0.6
-        SetPromptMsg()
+        SetPromptMsg(String.Empty, Nothing)
         SetTitle()
 
         G_ConnectingDevices = New Dictionary(Of Integer, Integer)
@@ -612,7 +612,7 @@ Partial Public Class FrmMain
                 If CtlUsers1.CurrentSelectedUserID < 0 Then
                     CtlUserInfo1.UserInfoDisplayMode = CtlUserInfo.UserInfoDisplayModeEnum.Normal
                 Else
-                    Dim dbUserInfo As GSDBLib.ClsDBUsers.DBUserInfo
+                    Dim dbUserInfo As ClsDBUsers.DBUserInfo
                     dbUserInfo = CtlUsers1.CurrentSelectedUserInfo
                     CtlUserInfo1.UserInfoDisplayMode = CtlUserInfo.UserInfoDisplayModeEnum.Update
                     CtlUserInfo1.UserInfo = dbUserInfo
@@ -623,7 +623,7 @@ Partial Public Class FrmMain
                 If CtlUsers1.CurrentSelectedUserID < 0 Then
                     CtlUserInfo1.UserInfoDisplayMode = CtlUserInfo.UserInfoDisplayModeEnum.Normal
                 Else
-                    Dim userInfo As GSDBLib.ClsDBUsers.DBUserInfo
+                    Dim userInfo As ClsDBUsers.DBUserInfo
                     userInfo = CtlUsers1.CurrentSelectedUserInfo
                     CtlUserInfo1.UserInfoDisplayMode = CtlUserInfo.UserInfoDisplayModeEnum.Delete
                     CtlUserInfo1.UserInfo = userInfo

@@ -227,7 +227,7 @@ Partial Public Class FrmMain
         ' cannot change it during the loop.
         SyncLock G_Devices
             For i As Integer = 0 To G_Devices.Devices.Count - 1
-                Dim devInfo As ClsDBDevices.DBDeviceInfo = G_Devices.Devices(i)
+                Dim devInfo As ClsDBDevices.DBDeviceInfo = G_Devices.Devices.ElementAt(i)
                 If Not devInfo.ICAMFeatureForm Is Nothing Then
                     devInfo.ICAMFeatureForm.SetLang()
                 End If

@@ -464,7 +464,6 @@ Partial Public Class FrmMain
 #End Region
 
 #Region "InsertRespMsg"
-    Private Delegate Sub InsertRespMsgTextDelegate(typeStr As String, devName As String, channel As String, userName As String, msg As String)
     Private Sub InsertRespMsg(typeStr As String, devName As String, channel As String, userName As String, msg As String)
         ' Invoke blocks the calling thread until the row has been added on the UI thread.
         If Me.InvokeRequired Then

@@ -15,4 +15,6 @@ Partial Public Class FrmMain
 
     Private Delegate Sub SetTsslblMsgTextDelegate(ByVal text As String, ByVal tag As Object)
 
+    Private Delegate Sub DlgSetVisibleTrue()
+
 End Class

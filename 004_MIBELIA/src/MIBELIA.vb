@@ -256,8 +256,6 @@ Public Class DEVICE_INFO
     <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=8)>
     Public Password As String '密码
     Public TotalChannel As Integer  '总通道数
-    Public NetComm As SDK_CONFIG_NET_COMMON_V2
-    Public NetDeviceInfo As H264_DVR_DEVICEINFO
     Public SerialID As Byte
     <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=64)>
     Public ServerIP As String

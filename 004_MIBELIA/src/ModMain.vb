@@ -78,6 +78,8 @@ Public Module ModMain
 	Public G_SysInfo As NorneTia.ClsComputer.ClsSystemInfo
 	Public G_IPCNetworkInitialized As Boolean
 
+	Public G_DataDirPath As String = Application.StartupPath & "\Data"
+
 #Region "Win32"
 	<DllImport("user32.dll", EntryPoint:="SendMessage")>
 	Private Function SendMessage(ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
