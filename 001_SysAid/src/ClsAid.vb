@@ -195,6 +195,42 @@ Public Class ClsAid
 
     Public Const COLOUR_MODEL_RGB2 As Byte = &HE1
 
+    ''' <summary>
+    ''' The colour panel's item values and command bytes. Its item values are decimal text: the
+    ''' colour radios' tags and the RGB effects are the COLOUR_MODEL_* mode bytes, the colour mode
+    ''' items 0-3 (all closed, single colour, RGB effect, custom) and the control ways 0-3 (manual
+    ''' open, manual close, light sensor, time) are sent or shown as they stand.
+    ''' </summary>
+    Public Shared ReadOnly g_CmdSelect_Red As String = CStr(COLOUR_MODEL_RED)
+    Public Shared ReadOnly g_CmdSelect_Orange As String = CStr(COLOUR_MODEL_ORANGE)
+    Public Shared ReadOnly g_CmdSelect_Yellow As String = CStr(COLOUR_MODEL_YELLOW)
+    Public Shared ReadOnly g_CmdSelect_Green As String = CStr(COLOUR_MODEL_GREEN)
+    Public Shared ReadOnly g_CmdSelect_Blue As String = CStr(COLOUR_MODEL_BLUE)
+    Public Shared ReadOnly g_CmdSelect_Indigo As String = CStr(COLOUR_MODEL_INDIGO)
+    Public Shared ReadOnly g_CmdSelect_Purple As String = CStr(COLOUR_MODEL_PURPLE)
+
+    Public Shared ReadOnly g_CmdSelect_RGBEect_Breathing_Lamp As String = CStr(COLOUR_MODEL_BREATHLAMP)
+    Public Shared ReadOnly g_CmdSelect_RGBEect_Left_Running_Water_Light As String = CStr(COLOUR_MODEL_HORSERACE1)
+    Public Shared ReadOnly g_CmdSelect_RGBEect_Right_Running_Water_Light As String = CStr(COLOUR_MODEL_HORSERACE2)
+    Public Shared ReadOnly g_CmdSelect_RGBEect_FullColorScroll As String = CStr(COLOUR_MODEL_ALLROLL)
+    Public Shared ReadOnly g_CmdSelect_RGBEect_Left_Full_Color_Scroll As String = CStr(COLOUR_MODEL_LEFTROLL)
+    Public Shared ReadOnly g_CmdSelect_RGBEect_Right_Full_Color_Scroll As String = CStr(COLOUR_MODEL_RIGHTROLL)
+
+    Public Shared ReadOnly g_ColorMode_AllClosed As String = CStr(COLOUR_MODEL_ALLCLOSE)
+    Public Const g_ColorMode_AloneColor As String = "1"
+    Public Const g_ColorMode_RGBEffect As String = "2"
+    Public Const g_ColorMode_Custom As String = "3"
+
+    Public Const g_ColorControl_ManualOpen As String = "0"
+    Public Const g_ColorControl_ManualClose As String = "1"
+    Public Const g_ColorControl_LuminosityAuto As String = "2"
+    Public Const g_ColorControl_TimeControl As String = "3"
+
+    Public Const g_cmdColorMode As Byte = NET_CMD_COLOUR_MODEL
+    Public Const g_cmdColorControl As Byte = NET_CMD_COLOUR_WAY
+    Public Const g_cmdColorInfo As Byte = NET_CMD_COLOUR_TIME
+    Public Const g_cmdBrightness As Byte = NET_CMD_COLOUR_RGB
+
 #End Region
 
 #Region "设备命令"
@@ -503,6 +539,13 @@ Public Class ClsAid
             Return m_Aids
         End Get
     End Property
+
+    ''' <summary>
+    ''' The address every frame is sent to on UDP_TARGET_PORT. The broadcast address reaches every
+    ''' box on the local networks; a single address (127.0.0.1 for a box stand-in on this
+    ''' machine) is sent to directly.
+    ''' </summary>
+    Public Property TargetAddress As String = "255.255.255.255"
 
     ''' <summary>
     ''' 辅助设备信息解析完成事件
@@ -874,8 +917,10 @@ Public Class ClsAid
     End Sub
 
     ''' <summary>
-    ''' Every frame goes out through every registered ClsUdp to UDP_TARGET_PORT, so the device is
-    ''' picked by the MAC and IP inside the frame. AddUdpIP must have run first: with no sockets,
+    ''' Every frame goes out through every registered ClsUdp to TargetAddress on UDP_TARGET_PORT,
+    ''' so the device is picked by the MAC and IP inside the frame. Sent to a single address, the
+    ''' frame leaves from a passing socket on the same local address, and the box answers to
+    ''' UDP_LISTEN_PORT there. AddUdpIP must have run first: with no sockets,
     ''' the loop throws inside the Try and only AidExceptionEvent code 9 reports it. Init must have
     ''' run too, since m_Aids is used outside the Try.
     ''' </summary>
@@ -930,7 +975,13 @@ Public Class ClsAid
         Try
 
             For Each item As ClsUdp In m_Udps
-                item.BroadcastSend(UDP_TARGET_PORT, datasend)
+                If Me.TargetAddress = Net.IPAddress.Broadcast.ToString Then
+                    item.BroadcastSend(UDP_TARGET_PORT, datasend)
+                Else
+                    Using sender As New Net.Sockets.UdpClient(New Net.IPEndPoint(Net.IPAddress.Parse(item.IP), 0))
+                        sender.Send(datasend, datasend.Length, Me.TargetAddress, UDP_TARGET_PORT)
+                    End Using
+                End If
 
                 System.Threading.Thread.Sleep(1)
             Next
@@ -1141,7 +1192,7 @@ Public Class ClsAid
 
                 determine.ColorMode = receivedBytes(startIndex + 2)
                 determine.ColorSpeed = receivedBytes(startIndex + 3)
-                determine.ColorType = receivedBytes(startIndex + 4)
+                determine.ColorControl = receivedBytes(startIndex + 4)
                 determine.ColorR = receivedBytes(startIndex + 5)
                 determine.ColorG = receivedBytes(startIndex + 6)
                 determine.ColorB = receivedBytes(startIndex + 7)
@@ -2544,7 +2595,7 @@ Public Class ClsAid
     ''' <summary>
     ''' An acknowledgement of the package last sent (package equals UploadedPackage) sends the next
     ''' one. An older number rewinds to that package and sends it again. A higher number is ignored.
-    ''' Nothing is sent once UploadedPackage has reached UpgradeFilePackage.
+    ''' Nothing is sent once the last package (UpgradeFilePackage - 1) is acknowledged.
     ''' </summary>
     Private Sub UpgradeDataResposed(ByVal mac As String, ByVal ip As String, ByVal package As Integer)
 
@@ -2558,7 +2609,7 @@ Public Class ClsAid
                 If package = aid.UploadedPackage Then
 
                     '将文件的内容每128字节截取上传
-                    If aid.UploadedPackage < aid.UpgradeFilePackage Then
+                    If aid.UploadedPackage + 1 < aid.UpgradeFilePackage Then
 
                         aid.UploadedPackage += 1
                         UpgardeData(aid)

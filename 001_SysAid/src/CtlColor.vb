@@ -162,10 +162,10 @@ Public Class CtlColor
                 CSTxtEnableTimeM.Value = colorInfo.EnableTimeM
             End If
             If Not CSTxtDisableTimeH.Focused Then
-                CSTxtDisableTimeH.Value = colorInfo.EnableTimeM
+                CSTxtDisableTimeH.Value = colorInfo.DisableTimeH
             End If
             If Not CSTxtDisableTimeM.Focused Then
-                CSTxtDisableTimeM.Value = colorInfo.EnableTimeM
+                CSTxtDisableTimeM.Value = colorInfo.DisableTimeM
             End If
 
             ' Color.FromArgb throws ArgumentException if any component lies outside 0 to 255.

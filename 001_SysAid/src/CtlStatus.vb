@@ -88,9 +88,8 @@ Public Class CtlStatus
             Me.CTxtPitchAngle.Text = aidInfo.LightInfo.PitchAngle
         End If
 
-        ' HeadingAngle must be integer text here, since BigInteger.Parse throws on anything else;
-        ' it is checked against the same 536870900 marker as the other angles.
-        If BigInteger.Parse(aidInfo.LightInfo.HeadingAngle) = 536870900L Then
+        ' HeadingAngle is checked against the same 536870900 marker as the other angles.
+        If Convert.ToInt32(aidInfo.LightInfo.HeadingAngle) = 536870900 Then
             Me.CTxtHeadingAngle.Text = "N/A"
         Else
             Me.CTxtHeadingAngle.Text = aidInfo.LightInfo.HeadingAngle

@@ -87,7 +87,7 @@ Public Class CtlWiper
 
             ' Hours go high byte first, then low byte; for example, 2 hours gives 0x00, 0x02.
             paras(0) = CSTxtWiperTimeH.Value >> 8
-            paras(1) = CSTxtWiperTimeH.Value
+            paras(1) = CSTxtWiperTimeH.Value And &HFF
             paras(2) = CSTxtWiperTimeM.Value >> 8
             paras(3) = CSTxtWiperTimeM.Value
             ' Holds the repeat count, taken from the item values "1" to "5".

@@ -167,10 +167,17 @@ Partial Public Class FrmMain
             m_AidInfos = New Dictionary(Of String, SysAid.ClsAid.ClsAidInfo)
             m_Aid = New SysAid.ClsAid
             m_Aid.Init(G_LangWK)
-            ' Every host in G_Host becomes a UDP broadcast target for the search.
-            For Each ip As String In G_Host '添加udp广播地址
-                m_Aid.AddUdpIP(ip)
-            Next
+            If G_Config.AidIP <> "" Then
+                ' The address chosen in Config is the only one bound. On a loopback address the
+                ' frames go straight to that address, since a broadcast does not leave it.
+                If Net.IPAddress.IsLoopback(Net.IPAddress.Parse(G_Config.AidIP)) Then m_Aid.TargetAddress = G_Config.AidIP
+                m_Aid.AddUdpIP(G_Config.AidIP)
+            Else
+                ' Every host in G_Host becomes a UDP broadcast target for the search.
+                For Each ip As String In G_Host '添加udp广播地址
+                    m_Aid.AddUdpIP(ip)
+                Next
+            End If
             ' Removing before adding keeps a single subscription if InitAid runs again. The
             ' handler is attached only after the search has been started.
             RemoveHandler m_Aid.AidSoughtEvent, AddressOf m_Aid_AidSoughtEvent
