@@ -1029,7 +1029,7 @@ Public Class CtlSADPList
         Dim fwApp As NetFwTypeLib.INetFwAuthorizedApplication
         ' This is the late-bound Windows Firewall manager, and only the current profile is read
         ' and changed.
-        fwMgr = Activator.CreateInstance(Type.GetTypeFromProgID("HNetCfg.FwMgr"))
+        fwMgr = CreateObject("HNetCfg.FwMgr")
 
         For Each fwApp In fwMgr.LocalPolicy.CurrentProfile.AuthorizedApplications
             ' Paths are compared case-insensitively, so an entry for the same executable is not
@@ -1039,7 +1039,7 @@ Public Class CtlSADPList
             End If
         Next
 
-        fwApp = Activator.CreateInstance(Type.GetTypeFromProgID("HNetCfg.FwAuthorizedApplication"))
+        fwApp = CreateObject("HNetCfg.FwAuthorizedApplication")
         ' The name shown in the firewall's list of allowed programs.
         fwApp.Name = "ELSARIA VMS"      '自定义
         fwApp.ProcessImageFileName = Application.ExecutablePath        '程序路径
