@@ -272,15 +272,15 @@ Public Class ClsPlans
         Public ReadOnly Property PlanDates(plantype As ClsPlans.PlanTypeEnum) As Collection(Of ClsPlanDates.PlanDateInfo)
             Get
                 Dim result As New Collection(Of ClsPlanDates.PlanDateInfo)()
-                ' Day matches PlanDate 0, Week matches 1 to 6, Other matches values above 7.
-                For Each pd As ClsPlanDates.PlanDateInfo In PlanDates
+                ' Day matches PlanDate 0, Week matches 1 to 7 (Monday to Sunday), Other matches values above 7.
+                For Each pd As ClsPlanDates.PlanDateInfo In Me.PlanDates
                     Select Case plantype
                         Case ClsPlans.PlanTypeEnum.Other
                             If CLng(pd.PlanDate) > 7 Then result.Add(pd)
                         Case ClsPlans.PlanTypeEnum.Day
                             If CLng(pd.PlanDate) = 0 Then result.Add(pd)
                         Case ClsPlans.PlanTypeEnum.Week
-                            If CLng(pd.PlanDate) > 0 AndAlso CLng(pd.PlanDate) < 7 Then result.Add(pd)
+                            If CLng(pd.PlanDate) > 0 AndAlso CLng(pd.PlanDate) <= 7 Then result.Add(pd)
                     End Select
                 Next
                 Return result
