@@ -101,9 +101,9 @@ Public Class MireRenTests
 
         cbo.RemoveItem("9")
         Assert.Equal(1, cbo.SelectedIndex)
+        ' A value no item has leaves the list's selection.
         cbo.SelectedValue = "7"
-        Assert.Equal(-1, cbo.SelectedIndex)
-        Assert.Equal("", cbo.SelectedValue)
+        Assert.Equal("1", cbo.SelectedValue)
     End Sub
 
     <Fact>

@@ -60,8 +60,9 @@ Public Class CtlComboBox
     End Sub
 
     ''' <summary>
-    ''' The selected item's value ("" with none). Setting selects the item with that value, or
-    ''' nothing when no item has it (an editable box then shows the value as its text).
+    ''' The selected item's value ("" with none). Setting selects the item with that value; a value
+    ''' no item has leaves a drop-down list as it is (the forms' designer code sets such values on
+    ''' filled lists), and an editable box shows it as its text with no item selected.
     ''' </summary>
     Public Property SelectedValue As String
         Get
@@ -70,6 +71,7 @@ Public Class CtlComboBox
         End Get
         Set(value As String)
             Dim i As Integer = IndexOfValue(value)
+            If i < 0 AndAlso m_Cbo.DropDownStyle = ComboBoxStyle.DropDownList Then Return
             m_Cbo.SelectedIndex = i
             If i < 0 AndAlso m_Cbo.DropDownStyle <> ComboBoxStyle.DropDownList Then m_Cbo.Text = value
         End Set
