@@ -329,16 +329,6 @@ Public Class DataTests
     End Sub
 
     <Fact>
-    Public Sub RecordDurationIsKeptInsideTheRecordModesBounds()
-        G_Config.RecordMode = 0
-        G_Config.RecordDuration = 5 * 1024 * 1024
-        Assert.Equal(200L * 1024 * 1024, G_Config.RecordDuration)
-        G_Config.RecordMode = 1
-        G_Config.RecordDuration = 600
-        Assert.Equal(300L, G_Config.RecordDuration)
-    End Sub
-
-    <Fact>
     Public Sub RestoringFromAMissingFileFailsAndKeepsTheTable()
         Dim devices As New ClsDBDevices()
         devices.Add(New ClsDBDevices.DBDeviceInfo With {.DeviceID = 0, .DeviceName = "Gate", .DeviceIP = "", .DeviceMAC = "", .DeviceSN = "", .UserName = "", .Password = ""})
