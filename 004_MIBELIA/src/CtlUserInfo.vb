@@ -234,7 +234,7 @@ Public Class CtlUserInfo
                 OrElse UserInfoDisplayMode = UserInfoDisplayModeEnum.Forgot Then
 
                 Dim userinfo As ClsDBUsers.DBUserInfo
-                userinfo = UserInfo
+                userinfo = Me.UserInfo
                 userinfo.Username = Username
                 userinfo.Password = Password
                 userinfo.Question = Question
@@ -278,7 +278,7 @@ Public Class CtlUserInfo
                             RaiseEvent UserPwdNotMatchEvent(Username)
                             Exit Sub
                         Else
-                            UserInfo = userinfo
+                            Me.UserInfo = userinfo
                         End If
                     Else
                         Dim notfoundmsg As String = G_LangWK.GetUnit("msgs").GetUnit("00008").GetText()

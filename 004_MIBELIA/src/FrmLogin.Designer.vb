@@ -92,7 +92,6 @@ Partial Class FrmLogin
         Me.LnkRegister.TabIndex = 2
         Me.LnkRegister.TabStop = True
         Me.LnkRegister.Text = "注册"
-        Me.LnkRegister.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'LnkForgot
         '
@@ -103,7 +102,6 @@ Partial Class FrmLogin
         Me.LnkForgot.TabIndex = 3
         Me.LnkForgot.TabStop = True
         Me.LnkForgot.Text = "忘记密码"
-        Me.LnkForgot.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'PlButton
         '

@@ -348,6 +348,10 @@ Public Module ModMain
 				Application.Run(G_FormMain)
 			Catch ex As Exception
 				G_Log.WriteLog(ex.Message)
+				' Main returns next: let the log's worker write this line first (its completion needs this thread's messages).
+				Do While G_Log.IsBusy
+					Application.DoEvents()
+				Loop
 			End Try
 		Else
 			UninstallNPF()
