@@ -203,7 +203,7 @@ Partial Public Class FrmMain
         If Not TabMain.TabPages.Contains(tp) Then
             TabMain.TabPages.Insert(0, tp)
         End If
-        For Each tmp As TabPage In TabMain.TabPages
+        For Each tmp As TabPage In TabMain.TabPages.Cast(Of TabPage)().ToList() ' a copy: under Mono the collection enumerates live, and each removal skipped the next page
             If tmp IsNot tp Then
                 If (TabMain.TabPages.Contains(tmp)) Then
                     TabMain.TabPages.Remove(tmp)
@@ -219,7 +219,7 @@ Partial Public Class FrmMain
         If Not TabUserManager.TabPages.Contains(tp) Then
             TabUserManager.TabPages.Insert(0, tp)
         End If
-        For Each tmp As TabPage In TabUserManager.TabPages
+        For Each tmp As TabPage In TabUserManager.TabPages.Cast(Of TabPage)().ToList()
             If tmp IsNot tp Then
                 TabUserManager.TabPages.Remove(tmp)
             End If

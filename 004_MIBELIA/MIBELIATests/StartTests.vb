@@ -1,0 +1,197 @@
+Imports System.IO
+Imports System.Text
+Imports Xunit
+Imports MIBELIA
+
+''' <summary>
+''' The built program (004_MIBELIA/src/bin/&lt;configuration&gt;) copied to a temp folder whose Data
+''' holds only what the build lays there (Script\table\*.sql, lang.db), and started as its users
+''' start it: mono MIBELIA.exe with the sc stand-in on PATH and MONO_IOMAP=all. The first start runs
+''' once for the class: it goes on until the login dialog is up, and is then killed.
+''' </summary>
+Public Class ProgramCopy
+    Implements IDisposable
+
+    Public ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "mibelia-start-" & Guid.NewGuid().ToString("N"))
+    Public ReadOnly FirstStartLog As String
+    Private ReadOnly m_ScDir As String
+
+    Public Sub New()
+        Dim bin As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
+        Dim root As String = bin
+        Do Until File.Exists(Path.Combine(root, "MIBELIA.sln"))
+            root = Path.GetDirectoryName(root)
+        Loop
+        Dim configuration As String = Path.GetFileName(bin)
+        m_ScDir = Path.Combine(root, "stubs", "Sc", "bin", configuration)
+        Try
+            CopyProgram(Path.Combine(root, "004_MIBELIA", "src", "bin", configuration), Dir)
+            ' As root the start runs elevated; for anyone else dev.config keeps it from relaunching
+            ' itself with "runas" (under Mono: again and again).
+            File.WriteAllText(Path.Combine(Dir, "dev.config"), "")
+
+            Using p = Start()
+                WaitFor(Function() LogText().Contains("Begin to G_FormLogin.SetLoginMode") OrElse p.HasExited, 60)
+                If Not p.HasExited Then p.Kill()
+                p.WaitForExit()
+            End Using
+            FirstStartLog = LogText()
+        Catch
+            Dispose()
+            Throw
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' cp keeps the build's "Data" and "data" folders apart: under MONO_IOMAP, which this test run
+    ''' has too, Mono may put a file meant for one into the other. Of Data only what the build lays
+    ''' there is kept.
+    ''' </summary>
+    Private Shared Sub CopyProgram(from As String, dest As String)
+        Using cp = Process.Start("cp", "-r """ & from & """ """ & dest & """")
+            cp.WaitForExit()
+        End Using
+        For Each entry In Directory.GetFileSystemEntries(Path.Combine(dest, "Data"))
+            Select Case Path.GetFileName(entry)
+                Case "Script", "lang.db"
+                Case Else
+                    If Directory.Exists(entry) Then Directory.Delete(entry, True) Else File.Delete(entry)
+            End Select
+        Next
+    End Sub
+
+    Public ReadOnly Property DataDb As String
+        Get
+            Return Path.Combine(Dir, "Data", "data.db")
+        End Get
+    End Property
+
+    Public Function Start() As Process
+        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(Dir, "MIBELIA.exe") & """") With {
+            .UseShellExecute = False, .WorkingDirectory = Dir, .RedirectStandardOutput = True, .RedirectStandardError = True}
+        psi.EnvironmentVariables("PATH") = m_ScDir & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH")
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        Dim p As Process = Process.Start(psi)
+        p.BeginOutputReadLine()
+        p.BeginErrorReadLine()
+        Return p
+    End Function
+
+    ''' <summary>The program's log (Data\Logs\MIBELIA.log), read while the program may write it.</summary>
+    Public Function LogText() As String
+        Dim file As String = Path.Combine(Dir, "Data", "Logs", "MIBELIA.log")
+        If Not IO.File.Exists(file) Then Return ""
+        Using fs As New FileStream(file, FileMode.Open, FileAccess.Read, FileShare.ReadWrite Or FileShare.Delete),
+              rd As New StreamReader(fs, Encoding.UTF8)
+            Return rd.ReadToEnd()
+        End Using
+    End Function
+
+    Public Shared Function WaitFor(cond As Func(Of Boolean), seconds As Integer) As Boolean
+        Dim until As Date = Now.AddSeconds(seconds)
+        Do Until cond()
+            If Now > until Then Return False
+            Threading.Thread.Sleep(100)
+        Loop
+        Return True
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            Directory.Delete(Dir, True)
+        Catch
+        End Try
+    End Sub
+
+End Class
+
+''' <summary>ModMain.Main started as a process: the first start, and a start that logs in by itself.</summary>
+Public Class StartTests
+    Implements IClassFixture(Of ProgramCopy)
+
+    Private ReadOnly m_Program As ProgramCopy
+
+    Public Sub New(program As ProgramCopy)
+        m_Program = program
+    End Sub
+
+    <Fact>
+    Public Sub FirstStartMakesDataDbFromTheScriptsAndOpensTheLogin()
+        Assert.Contains("Begin to G_FormLogin.SetLoginMode", m_Program.FirstStartLog)
+        Dim db As New GSDBLib.ClsDBWorker(m_Program.DataDb)
+        Dim tables = db.GetDataSet("select name from sqlite_master where type='table'").Tables(0).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToList()
+        db.CloseDB()
+        Dim scripts = Directory.GetFiles(Path.Combine(m_Program.Dir, "Data", "Script", "table")).Select(Function(f) Path.GetFileNameWithoutExtension(f)).ToList()
+        Assert.NotEmpty(scripts)
+        Assert.Empty(scripts.Except(tables))
+    End Sub
+
+    <Fact>
+    Public Sub RememberedAutoLoginGoesOnToTheMainWindowWhichTheLicenceRefuses()
+        ' What a login with both choices ticked leaves in data.db.
+        G_DBWorker = New GSDBLib.ClsDBWorker(m_Program.DataDb)
+        G_Users = New ClsDBUsers()
+        Assert.True(G_Users.AddUser(New ClsDBUsers.DBUserInfo With {.UserID = -1, .Username = "alice1", .Password = "pw123", .Question = "pet", .Answer = "cat"}))
+        G_Config = New ClsDBConfig()
+        G_Config.RememberUid = "alice1"
+        G_Config.RememberPwd = "pw123"
+        G_Config.AutoLogin = True
+        Assert.True(G_Config.SaveConfig())
+        G_DBWorker.CloseDB()
+
+        Using p = m_Program.Start()
+            Dim ended As Boolean = p.WaitForExit(60000)
+            If Not ended Then p.Kill()
+            Assert.True(ended, "The program did not end by itself." & vbLf & m_Program.LogText())
+        End Using
+        Dim log As String = m_Program.LogText()
+        Dim mainWindow As Integer = log.IndexOf("Preparing for New FrmMain")
+        Assert.True(mainWindow > 0, log)
+        Assert.Contains("Unauthorized!", log.Substring(mainWindow))
+    End Sub
+
+End Class
+
+''' <summary>Behind the licence: the main window as Main builds it after the login.</summary>
+Public Class MainWindowTests
+    Implements IDisposable
+
+    Private ReadOnly m_Dir As String = StartedGlobals.Make()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        GrantingLicense.Grant(False)
+        G_FormWait.Dispose()
+        G_FormLogin.Dispose()
+        StartedGlobals.Drop(m_Dir)
+    End Sub
+
+    <Fact>
+    Public Sub InitRunsToTheEndWithItsPages()
+        ' What Main sets between the login and New FrmMain; the aid search stays on this machine.
+        StartedGlobals.AddUser("alice1", "pw123", "pet", "cat")
+        G_Users.CurrentLoginUser = G_Users.GetUserInfo("alice1")
+        G_FormLogin = New FrmLogin()
+        G_FormLogin.Init()
+        G_FormLogin.SetLoginMode(CtlUserInfo.UserInfoDisplayModeEnum.Login)
+        G_License = New GSLicense.ClsLicense("")
+        G_FormWait = New FrmWaiting()
+        G_FormWait.Init()
+        G_Points = New ClsDBPoints()
+        G_Devices = New ClsDBDevices()
+        G_Aids = New ClsDBAids()
+        G_Plans = New ClsPlans()
+        G_ICamFeatures = New ClsDBICamFeatures()
+        G_Config.AidIP = "127.0.0.1"
+        GrantingLicense.Grant(True)
+
+        Using frm As New FrmMain()
+            frm.Init()
+            ' Its last step; the timer's first job, CheckCopyright, calls user32 and fails under Mono.
+            Assert.True(frm.TmrMain.Enabled)
+            frm.TmrMain.Stop()
+            Assert.Equal({frm.TpMonitors}, frm.TabMain.TabPages.Cast(Of TabPage)())
+            Assert.Equal({frm.TpUserList}, frm.TabUserManager.TabPages.Cast(Of TabPage)())
+        End Using
+    End Sub
+
+End Class
