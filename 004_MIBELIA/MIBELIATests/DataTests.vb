@@ -4,56 +4,13 @@ Imports Xunit
 Imports MIBELIA
 Imports SysONVIF.MediaConf
 
-''' <summary>
-''' A fresh Data folder on a temp path holding what the build lays beside the program
-''' (Script\table\*.sql, lang.db), with data.db made from the scripts as ModMain.Main makes it on
-''' a first start, and the globals the data classes read set as Main sets them.
-''' </summary>
-Friend Module FreshDataDir
-
-    Friend Function Make() As String
-        Dim shipped As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data")
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "mibelia-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Path.Combine(dir, "Script", "table"))
-        For Each f In Directory.GetFiles(Path.Combine(shipped, "Script", "table"))
-            File.Copy(f, Path.Combine(dir, "Script", "table", Path.GetFileName(f)))
-        Next
-        File.Copy(Path.Combine(shipped, "lang.db"), Path.Combine(dir, "lang.db"))
-
-        ' ModMain.Main, data.db missing.
-        G_DataDirPath = dir
-        G_DBWorker = New GSDBLib.ClsDBWorker()
-        G_Log = New NorneTia.ClsLog()
-        G_Log.Init(G_DataDirPath & "\Logs", Application.ProductName)
-        G_DBWorker.CreateDB(G_DataDirPath & "\data.db")
-        G_DBWorker.ConnectionDB(G_DataDirPath & "\data.db")
-        For Each dbscript As String In Directory.GetFiles(G_DataDirPath & "\Script\table")
-            G_DBWorker.ExecuteNonQuery(My.Computer.FileSystem.ReadAllText(dbscript, Encoding.UTF8))
-        Next
-        G_Config = New ClsDBConfig()
-        G_LangWK = New GSLang.ClsLangWorker(G_DataDirPath & "\lang.db")
-        G_LangWK.CurrentLangID = G_Config.CurrentLangID
-        MireRen.ModAppCtl.G_LangWK = G_LangWK
-        Return dir
-    End Function
-
-    Friend Sub Drop(dir As String)
-        G_DBWorker.CloseDB()
-        Try
-            Directory.Delete(dir, True)
-        Catch
-        End Try
-    End Sub
-
-End Module
-
 Public Class DataTests
     Implements IDisposable
 
-    Private ReadOnly m_Dir As String = FreshDataDir.Make()
+    Private ReadOnly m_Dir As String = StartedGlobals.Make()
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        FreshDataDir.Drop(m_Dir)
+        StartedGlobals.Drop(m_Dir)
     End Sub
 
     ' ---- one test per job

@@ -6,7 +6,7 @@ Imports MIBELIA
 Public Class FormsTests
     Implements IDisposable
 
-    Private ReadOnly m_Dir As String = FreshDataDir.Make()
+    Private ReadOnly m_Dir As String = StartedGlobals.Make()
 
     Public Sub New()
         ' The globals Main sets before the main window is built.
@@ -23,7 +23,7 @@ Public Class FormsTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         GrantingLicense.Grant(False)
-        FreshDataDir.Drop(m_Dir)
+        StartedGlobals.Drop(m_Dir)
     End Sub
 
     <Fact>

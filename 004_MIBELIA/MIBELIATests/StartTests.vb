@@ -165,9 +165,9 @@ Public Class MainWindowTests
         StartedGlobals.Drop(m_Dir)
     End Sub
 
-    <Fact>
-    Public Sub InitRunsToTheEndWithItsPages()
-        ' What Main sets between the login and New FrmMain; the aid search stays on this machine.
+    ''' <summary>What Main sets between the login and New FrmMain, then FrmMain.Init; the aid search
+    ''' stays on this machine.</summary>
+    Private Shared Function NewMainWindow() As FrmMain
         StartedGlobals.AddUser("alice1", "pw123", "pet", "cat")
         G_Users.CurrentLoginUser = G_Users.GetUserInfo("alice1")
         G_FormLogin = New FrmLogin()
@@ -183,14 +183,48 @@ Public Class MainWindowTests
         G_ICamFeatures = New ClsDBICamFeatures()
         G_Config.AidIP = "127.0.0.1"
         GrantingLicense.Grant(True)
+        Dim frm As New FrmMain()
+        frm.Init()
+        Return frm
+    End Function
 
-        Using frm As New FrmMain()
-            frm.Init()
+    <Fact>
+    Public Sub InitRunsToTheEndWithItsPages()
+        Using frm As FrmMain = NewMainWindow()
             ' Its last step; the timer's first job, CheckCopyright, calls user32 and fails under Mono.
             Assert.True(frm.TmrMain.Enabled)
             frm.TmrMain.Stop()
             Assert.Equal({frm.TpMonitors}, frm.TabMain.TabPages.Cast(Of TabPage)())
             Assert.Equal({frm.TpUserList}, frm.TabUserManager.TabPages.Cast(Of TabPage)())
+        End Using
+    End Sub
+
+    ''' <summary>A click on a button of a page that is not shown (PerformClick needs it shown).</summary>
+    Private Shared Sub Click(btn As Button)
+        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(btn, {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub UserPagesAddAUserAndDeleteTheSelectedOne()
+        Using frm As FrmMain = NewMainWindow(), dialogs As New Dialogs()
+            frm.TmrMain.Stop()
+            Dim users = frm.CtlUsers1, info = frm.CtlUserInfo1
+            users.LoadUsers()
+            Click(users.BtnUserAdd)
+            info.Username = "bob123" : info.Password = "pw1" : info.Password1 = "pw1" : info.Question = "pet" : info.Answer = "dog"
+            info.ConfirmClick()
+            ' The list gets the user the database now holds, with its new id.
+            Dim bob = G_Users.GetUserInfo("bob123")
+            users.CurrentSelectedUserID = bob.UserID
+            Assert.Equal("bob123", users.CurrentSelectedUserInfo.Username)
+
+            ' Delete asks first; the message box's default answer is Yes.
+            Click(users.BtnUserDelete)
+            Assert.Equal("bob123", info.Username)
+            info.ConfirmClick()
+            Assert.False(G_Users.ContainsUsername("bob123"))
+            Assert.True(G_Users.ContainsUsername("alice1"))
+            Assert.Single(dialogs.Boxes)
         End Using
     End Sub
 

@@ -226,7 +226,7 @@ Public Class CtlUserInfo
                 userinfo.Answer = Answer
 
                 If G_Users.AddUser(userinfo) Then
-                    UserInfo = G_Users.GetUserInfo(Username)
+                    Me.UserInfo = G_Users.GetUserInfo(Username)
                 End If
                 mode = 0
 
@@ -251,7 +251,7 @@ Public Class CtlUserInfo
                 Dim warnmsg As String = Replace(G_LangWK.GetUnit("msgs").GetUnit("00006").GetText(), "#x#", Username)
                 If SysMsgBox(warnmsg, SysMsgBoxStyle.YesNo, G_MSG_TITLE) = SysMsgBoxResult.Yes Then
                     Dim userinfo As ClsDBUsers.DBUserInfo
-                    userinfo = UserInfo
+                    userinfo = Me.UserInfo
                     userinfo.Username = Username
                     userinfo.Password = Password
                     UserInfo = userinfo
