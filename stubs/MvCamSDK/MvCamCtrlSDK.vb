@@ -1,6 +1,6 @@
 ' Stand-in for the industrial camera SDK (MvCameraControl, the MV_* functions) and for the
 ' GigE/USB3 cameras behind it, which cannot be had here. The cameras are read from icams.xml
-' (beside this dll, or the file named by the environment variable MVCAMSDK_ICAMS); each call
+' (beside the program, or the file named by the environment variable MVCAMSDK_ICAMS); each call
 ' works on their state. This file holds the declarations: constants, enums, structures and
 ' callback types, with only the members the program uses. Layouts and error numbers are the
 ' stand-in's own. The program's class ClsMvCamCtrl inherits this one.

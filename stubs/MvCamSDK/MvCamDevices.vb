@@ -128,7 +128,7 @@ Friend Module MvCamHost
                 m_Cameras = New List(Of MvCamera)
                 Dim file As String = Environment.GetEnvironmentVariable("MVCAMSDK_ICAMS")
                 If String.IsNullOrEmpty(file) Then
-                    file = Path.Combine(Path.GetDirectoryName(GetType(MvCamHost).Assembly.Location), "icams.xml")
+                    file = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "icams.xml")
                 End If
                 If IO.File.Exists(file) Then Load(file)
             End If

@@ -1,5 +1,5 @@
 ' Stand-in for the network cameras behind the vendor's network-camera SDKs (HCNetSDK, PlayCtrl, SADP):
-' the devices themselves are not rebuilt. They are read from devices.xml (beside this dll, or the file
+' the devices themselves are not rebuilt. They are read from devices.xml (beside the program, or the file
 ' named by the environment variable NETCAMSDK_DEVICES); settings that a real device would keep (name,
 ' network, time, presets, OSD strings, rotation) are written back to that file. Pan/tilt/zoom and
 ' logins live in memory. Devices stay on loopback: an address outside 127.0.0.0/8 is refused.
@@ -145,7 +145,7 @@ Friend Module SimDevices
     Private Sub Load()
         m_Path = Environment.GetEnvironmentVariable("NETCAMSDK_DEVICES")
         If String.IsNullOrEmpty(m_Path) Then
-            m_Path = Path.Combine(Path.GetDirectoryName(GetType(SimDevices).Assembly.Location), "devices.xml")
+            m_Path = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "devices.xml")
         End If
         m_Doc = New XmlDocument()
         m_Devices = New List(Of SimDevice)
