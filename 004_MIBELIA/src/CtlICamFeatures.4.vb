@@ -439,7 +439,7 @@ Partial Public Class CtlICamFeatures
                                 ' Six low bytes, highest first, each printed as two upper-case hex
                                 ' digits joined by "-"; PadLeft keeps a byte of &H0A as "0A"
                                 ' rather than "A".
-                                cbo.Text = Hex((v.nCurValue And &HFF0000000000) >> 40).PadLeft(2, "0"c) & "-" & Hex((v.nCurValue And &HFF00000000) >> 32).PadLeft(2, "0"c) & "-" & Hex((v.nCurValue And &HFF000000) >> 24).PadLeft(2, "0"c) & "-" & Hex((v.nCurValue And &HFF0000) >> 16).PadLeft(2, "0"c) & "-" & Hex((v.nCurValue And &HFF00) >> 8).PadLeft(2, "0"c) & "-" & Hex(v.nCurValue And &HFF).PadLeft(2, "0"c)
+                                cbo.Text = Hex((v.nCurValue And &HFF0000000000) >> 40).PadLeft(2, "0"c) & "-" & Hex((v.nCurValue And &HFF00000000) >> 32).PadLeft(2, "0"c) & "-" & Hex((v.nCurValue And &HFF000000L) >> 24).PadLeft(2, "0"c) & "-" & Hex((v.nCurValue And &HFF0000) >> 16).PadLeft(2, "0"c) & "-" & Hex((v.nCurValue And &HFF00) >> 8).PadLeft(2, "0"c) & "-" & Hex(v.nCurValue And &HFF).PadLeft(2, "0"c)
                         End Select
                     End If
                 ElseIf tmpFNode.FeatureType = ClsICamCtrl.FeatureTypeEnum.IBoolean Then

@@ -154,7 +154,7 @@ Partial Public Class CtlICamFeatures
                         Dim ccode = CType(ctrl, CtlTextBox)
                         ' The MAC box is only refreshed from the camera as six dash-separated byte
                         ' pairs. intValue stays at the current value, so nothing is written.
-                        ccode.Text = Hex((pIntValue.nCurValue And &HFF0000000000) >> 40).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF00000000) >> 32).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF000000) >> 24).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF0000) >> 16).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF00) >> 8).PadLeft(2, "0"c) & "-" & Hex(pIntValue.nCurValue And &HFF).PadLeft(2, "0"c)
+                        ccode.Text = Hex((pIntValue.nCurValue And &HFF0000000000) >> 40).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF00000000) >> 32).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF000000L) >> 24).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF0000) >> 16).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF00) >> 8).PadLeft(2, "0"c) & "-" & Hex(pIntValue.nCurValue And &HFF).PadLeft(2, "0"c)
                         intValue = CLng(pIntValue.nCurValue)
                 End Select
                 If intValue <> pIntValue.nCurValue Then

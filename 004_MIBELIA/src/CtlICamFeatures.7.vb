@@ -99,7 +99,7 @@ Partial Public Class CtlICamFeatures
 
         If ModMain.G_ICamFeatures.RemoveICamFavorite(nodetag.FeatureName, ModMain.G_Users.CurrentLoginUser.UserID, m_DeviceInfo.DeviceID) Then
             If m_Features.ContainsKey(panel.Name.Substring(3)) Then
-                m_Features.Remove(panel.Name)
+                m_Features.Remove(panel.Name.Substring(3))
                 panel.Parent.Controls.Remove(panel)
                 ModMain.G_ICamFeatures.SaveICamFeatures()
             End If

@@ -78,7 +78,7 @@ Partial Public Class CtlICamFeatures
                                     tmpICamIntValue.Min = tmpIntValue.nMin
                                     tmpICamIntValue.Inc = tmpIntValue.nInc
                                     tmpICamIntValue.CurValue = tmpIntValue.nCurValue
-                                    tmpValue = GetICamIntValue(tmpIntValue.nMax, tmpIntValue.nMin, tmpIntValue.nInc, tmpIntValue.nCurValue)
+                                    tmpValue = GetICamIntValue(tmpIntValue.nMin, tmpIntValue.nMax, tmpIntValue.nInc, tmpIntValue.nCurValue)
                                 Case FeatureIntValueTypeEnum.Text
                                     tmpValue = CStr(tmpIntValue.nCurValue)
                                 Case FeatureIntValueTypeEnum.Hex
@@ -91,7 +91,7 @@ Partial Public Class CtlICamFeatures
                                     ' Writes six bytes, bits 40–47 first, as hex joined by "-".
                                     ' PadLeft restores the leading zero that Hex drops, so byte
                                     ' 0x0A shows as "0A".
-                                    tmpValue = Hex(((tmpIntValue.nCurValue) And &HFF0000000000) >> 40).PadLeft(2, "0") & "-" & Hex(((tmpIntValue.nCurValue) And &HFF00000000) >> 32).PadLeft(2, "0") & "-" & Hex(((tmpIntValue.nCurValue) And &HFF000000) >> 24).PadLeft(2, "0") & "-" & Hex(((tmpIntValue.nCurValue) And &HFF0000) >> 16).PadLeft(2, "0") & "-" & Hex(((tmpIntValue.nCurValue) And &HFF00) >> 8).PadLeft(2, "0") & "-" & Hex((tmpIntValue.nCurValue) And &HFF).PadLeft(2, "0")
+                                    tmpValue = Hex(((tmpIntValue.nCurValue) And &HFF0000000000) >> 40).PadLeft(2, "0") & "-" & Hex(((tmpIntValue.nCurValue) And &HFF00000000) >> 32).PadLeft(2, "0") & "-" & Hex(((tmpIntValue.nCurValue) And &HFF000000L) >> 24).PadLeft(2, "0") & "-" & Hex(((tmpIntValue.nCurValue) And &HFF0000) >> 16).PadLeft(2, "0") & "-" & Hex(((tmpIntValue.nCurValue) And &HFF00) >> 8).PadLeft(2, "0") & "-" & Hex((tmpIntValue.nCurValue) And &HFF).PadLeft(2, "0")
                             End Select
 
                         End If

@@ -228,7 +228,7 @@ Partial Public Class CtlMonitor
 
                         If secCount >= stopTime Then
                             m_ICamCapturedSW.Stop()
-                            m_IsPicNSaving = False
+                            SavePicN()
                         End If
                     End If
                 End If

@@ -302,7 +302,7 @@ Partial Public Class CtlMonitor
     Private Sub TsmiPicN_Click(sender As Object, e As EventArgs) Handles TsmiPicN.Click
         ' The Tag strings "picN", "picH" and "record" hold the button state. LblRecord's tag
         ' decides what the main button does in TsmiRecord_Click.
-        If LblPicN.Tag <> "picN" Then
+        If LblPicN.Tag = "picN" Then
             LblPicN_Click(LblPicN, New EventArgs)
         End If
 

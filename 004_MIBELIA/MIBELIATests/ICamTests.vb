@@ -1,0 +1,148 @@
+Imports System.IO
+Imports Xunit
+Imports MIBELIA
+
+''' <summary>
+''' Behind the licence, an industrial camera of the stand-in (icams.xml, its first camera) added to
+''' the program's data and opened by the network pass (ModMain.DeviceNetworkCheck), as FrmMain
+''' handles it; no aid address, so no UDP port is bound. The stand-in reads its camera file once per
+''' run and writes changes back, so the run points it at a temp copy.
+''' </summary>
+Public Class ICamTests
+    Implements IDisposable
+
+    Private Shared ReadOnly s_Icams As String = CopyIcams()
+    Private ReadOnly m_Dir As String = StartedGlobals.Make()
+    Private ReadOnly m_Dialogs As New Dialogs()
+    Private ReadOnly m_Frm As FrmMain
+    Private ReadOnly m_Dev As ClsDBDevices.DBDeviceInfo
+
+    Private Shared Function CopyIcams() As String
+        Dim file As String = Path.Combine(Path.GetTempPath(), "mibelia-icams-" & Guid.NewGuid().ToString("N") & ".xml")
+        IO.File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "icams.xml"), file)
+        Return file
+    End Function
+
+    Public Sub New()
+        Environment.SetEnvironmentVariable("MVCAMSDK_ICAMS", s_Icams)
+        G_Host = New List(Of String)
+        StartedGlobals.AddUser("alice1", "pw123", "pet", "cat")
+        G_Users.CurrentLoginUser = G_Users.GetUserInfo("alice1")
+        G_FormLogin = New FrmLogin()
+        G_FormLogin.Init()
+        G_FormLogin.SetLoginMode(CtlUserInfo.UserInfoDisplayModeEnum.Login)
+        G_License = New GSLicense.ClsLicense("")
+        G_FormWait = New FrmWaiting()
+        G_FormWait.Init()
+        G_Points = New ClsDBPoints()
+        G_Devices = New ClsDBDevices()
+        G_Aids = New ClsDBAids()
+        G_Plans = New ClsPlans()
+        G_ICamFeatures = New ClsDBICamFeatures()
+        G_Config.AidIP = ""
+        ' By time: a picture a second, stopping after 3 s (a catalogue of fewer than two pictures
+        ' fails in ClsPictures.AddPicInfos).
+        G_Config.ICamPicN = "1,1,0,1,3,0"
+        GrantingLicense.Grant(True)
+        m_Frm = New FrmMain()
+        m_Frm.Init()
+        m_Frm.TmrMain.Stop()
+
+        ClsMvCamCtrl.EnumDevices()
+        m_Dev = New ClsDBDevices.DBDeviceInfo With {.DeviceID = G_Devices.GetNewDeviceID(), .DeviceName = "Top", .DeviceIP = "127.0.0.21",
+            .DeviceType = ClsDBDevices.DeviceTypeEnum.ICAM, .DeviceSN = "DA0113580", .DeviceMAC = "00-11-1C-F5-0A-01", .UserName = "", .Password = "", .LoginID = -1}
+        Assert.True(G_Devices.Add(m_Dev))
+        m_Dev = G_Devices(m_Dev.DeviceID)
+        DeviceNetworkCheck()
+        Assert.Equal(ClsDBDevices.DeviceStatusEnum.Online, m_Dev.DeviceStatus)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If m_Dev.ICAMFeatureForm IsNot Nothing Then m_Dev.ICAMFeatureForm.Dispose()
+        m_Dev.ICam.CloseICam()
+        m_Frm.Dispose()
+        m_Dialogs.Dispose()
+        GrantingLicense.Grant(False)
+        G_FormWait.Dispose()
+        G_FormLogin.Dispose()
+        StartedGlobals.Drop(m_Dir)
+        File.Delete(s_Icams)
+    End Sub
+
+    Private Shared Function WaitFor(cond As Func(Of Boolean)) As Boolean
+        Dim until As Date = Now.AddSeconds(8)
+        Do Until cond()
+            If Now > until Then Return False
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return True
+    End Function
+
+    <Fact>
+    Public Sub FeatureWindowShowsRangeAndMacSetsAValueAndKeepsFavourites()
+        m_Frm.InitFeatureForm(m_Dev)
+        Dim ctl As CtlICamFeatures = m_Dev.ICAMFeatureForm.CtlICamFeatures1
+        Dim group = Function(name As String) ctl.ScFeature.Panel1.Controls("Pl" & name)
+        Dim width As Panel = group("ImageFormatControl").Controls("Pl_PlImageFormatControl_Width")
+        Dim widthBox = DirectCast(width.Controls(0), MireRen.CtlScrollTextBox)
+        Assert.True(WaitFor(Function() Not ctl.IsBusy AndAlso widthBox.Maximum <> 100))
+        Assert.Equal({64L, 1280L, 640L}, {widthBox.Minimum, widthBox.Maximum, widthBox.Value})
+        Dim mac = group("TransportLayerControl").Controls("Pl_PlTransportLayerControl_GevMACAddress").Controls(0)
+        Assert.Equal("00-11-1C-F5-0A-01", mac.Text)
+
+        widthBox.Value = 800
+        m_Dev.ICam.StopGrabbing()
+        Dim v As New ClsMvCamCtrl.MVCC_INTVALUE_EX
+        Assert.Equal(0, m_Dev.ICam.GetIntValueEx("Width", v))
+        Assert.Equal(800L, v.nCurValue)
+
+        ' The favourites menu on a feature's row, then on its row among the favourites.
+        ctl.TvFeatures.SelectedNode = ctl.TvFeatures.Nodes("FeatureTree").Nodes("ImageFormatControl")
+        Dim favourites = group("Favorites")
+        Dim menu = Sub(row As Panel, item As ToolStripMenuItem)
+                       ' WM_CONTEXTMENU from the keyboard: the row's ContextMenuStrip opens on it.
+                       Dim m As Message = Message.Create(row.Handle, &H7B, row.Handle, New IntPtr(-1))
+                       GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(row, {m})
+                       Assert.Same(row, ctl.CmsFavorites.SourceControl)
+                       Assert.True(item.Visible AndAlso item.Enabled)
+                       item.PerformClick()
+                       ctl.CmsFavorites.Close()
+                   End Sub
+        menu(width, ctl.TsmiFavoritesAdd)
+        Dim favourite As Panel = favourites.Controls("Pl_PlFavorites_Width")
+        Assert.NotNull(favourite)
+        menu(favourite, ctl.TsmiFavoritesRemove)
+        Assert.Empty(favourites.Controls)
+        Assert.False(G_ICamFeatures.ContainsICamFavorite("Width", G_Users.CurrentLoginUser.UserID, m_Dev.DeviceID))
+        menu(width, ctl.TsmiFavoritesAdd)
+        Assert.Single(favourites.Controls)
+        Assert.True(G_ICamFeatures.ContainsICamFavorite("Width", G_Users.CurrentLoginUser.UserID, m_Dev.DeviceID))
+        Assert.Empty(m_Dialogs.Boxes)
+    End Sub
+
+    <Fact>
+    Public Sub TimedPicNOnATileStopsItselfWritingItsCatalogue()
+        Dim tile As CtlMonitor = m_Frm.CtlMonitors1.SelectedMonitor
+        m_Frm.CtlMonitors1.ConnectRealPlay(m_Dev, 1, 0)
+        Try
+            Assert.True(tile.PlayHandle >= 0)
+            tile.TsmiPicN.PerformClick()
+            Assert.Equal("picNStop", tile.LblRecord.Tag)
+            Assert.True(G_PictureSavingDevices.ContainsKey(m_Dev.DeviceID))
+
+            Assert.True(WaitFor(Function() Not G_PictureSavingDevices.ContainsKey(m_Dev.DeviceID)))
+            Assert.Equal("picN", tile.LblRecord.Tag)
+            Assert.False(tile.TmrSavePicture.Enabled)
+            ' The catalogue sits beside the session's folder (Records\<day>\<serial>\<start>), named after it.
+            Dim session As String = Directory.GetDirectories(G_Config.RecordFolder, "*", SearchOption.AllDirectories).
+                Single(Function(d) Path.GetFileName(Path.GetDirectoryName(d)) = m_Dev.DeviceSN)
+            Assert.True(File.ReadAllLines(session & ".dat").Length >= 2)
+        Finally
+            tile.StopRealPlay()
+        End Try
+        Assert.True(tile.PlayHandle < 0)
+        Assert.Empty(m_Dialogs.Boxes)
+    End Sub
+
+End Class
