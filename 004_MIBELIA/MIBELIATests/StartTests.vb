@@ -167,7 +167,7 @@ Public Class MainWindowTests
 
     ''' <summary>What Main sets between the login and New FrmMain, then FrmMain.Init; the aid search
     ''' stays on this machine.</summary>
-    Private Shared Function NewMainWindow() As FrmMain
+    Friend Shared Function NewMainWindow() As FrmMain
         StartedGlobals.AddUser("alice1", "pw123", "pet", "cat")
         G_Users.CurrentLoginUser = G_Users.GetUserInfo("alice1")
         G_FormLogin = New FrmLogin()
@@ -200,8 +200,8 @@ Public Class MainWindowTests
     End Sub
 
     ''' <summary>A click on a button of a page that is not shown (PerformClick needs it shown).</summary>
-    Private Shared Sub Click(btn As Button)
-        GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(btn, {EventArgs.Empty})
+    Friend Shared Sub Click(btn As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(btn, {EventArgs.Empty})
     End Sub
 
     <Fact>

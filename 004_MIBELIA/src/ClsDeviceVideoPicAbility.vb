@@ -104,7 +104,7 @@ Public Class ClsDeviceVideoPicAbility
                                 ' first appearance, across repeated elements as well. For example,
                                 ' "1, 2,1" gives "1", "2". The check is case-sensitive, so "a" and
                                 ' "A" are both kept.
-                                Dim items() As String = Split(node2.Attributes.Item("opt").Value, ",", , CompareMethod.Text)
+                                Dim items() As String = Split(node2.Attributes("opt").Value, ",", , CompareMethod.Text)
                                 For Each item As String In items
                                     If Not (m_OSD.OSDTypes.Contains(Trim(item))) Then
                                         m_OSD.OSDTypes.Add(Trim(item))
@@ -113,21 +113,21 @@ Public Class ClsDeviceVideoPicAbility
                             ElseIf UCase(node2.Name) = UCase("OSDAttrib") Then
                                 ' OSDAttribs holds Int32, so each untrimmed item is converted to a
                                 ' number when checked and added.
-                                Dim items() As String = Split(node2.Attributes.Item("opt").Value, ",", , CompareMethod.Text)
+                                Dim items() As String = Split(node2.Attributes("opt").Value, ",", , CompareMethod.Text)
                                 For Each item As String In items
                                     If Not (m_OSD.OSDAttribs.Contains(item)) Then
                                         m_OSD.OSDAttribs.Add(item)
                                     End If
                                 Next
                             ElseIf UCase(node2.Name) = UCase("OSDHourType") Then
-                                Dim items() As String = Split(node2.Attributes.Item("opt").Value, ",", , CompareMethod.Text)
+                                Dim items() As String = Split(node2.Attributes("opt").Value, ",", , CompareMethod.Text)
                                 For Each item As String In items
                                     If Not (m_OSD.OSDHourTypes.Contains(Trim(item))) Then
                                         m_OSD.OSDHourTypes.Add(Trim(item))
                                     End If
                                 Next
                             ElseIf UCase(node2.Name) = UCase("FontSize") Then
-                                Dim items() As String = Split(node2.Attributes.Item("opt").Value, ",", , CompareMethod.Text)
+                                Dim items() As String = Split(node2.Attributes("opt").Value, ",", , CompareMethod.Text)
                                 For Each item As String In items
                                     If Not (m_OSD.FontSizeList.Contains(Trim(item))) Then
                                         m_OSD.FontSizeList.Add(Trim(item))
@@ -136,14 +136,14 @@ Public Class ClsDeviceVideoPicAbility
                             ElseIf UCase(node2.Name) = UCase("OSDColorType") Then
                                 ' OSDColorTypes holds Int32 as well, so items are stored as
                                 ' numbers, not as the text in the attribute.
-                                Dim items() As String = Split(node2.Attributes.Item("opt").Value, ",", , CompareMethod.Text)
+                                Dim items() As String = Split(node2.Attributes("opt").Value, ",", , CompareMethod.Text)
                                 For Each item As String In items
                                     If Not (m_OSD.OSDColorTypes.Contains(item)) Then
                                         m_OSD.OSDColorTypes.Add(item)
                                     End If
                                 Next
                             ElseIf UCase(node2.Name) = UCase("alignment") Then
-                                Dim items() As String = Split(node2.Attributes.Item("opt").Value, ",", , CompareMethod.Text)
+                                Dim items() As String = Split(node2.Attributes("opt").Value, ",", , CompareMethod.Text)
                                 For Each item As String In items
                                     If Not (m_OSD.Alignments.Contains(Trim(item))) Then
                                         m_OSD.Alignments.Add(Trim(item))
@@ -153,34 +153,34 @@ Public Class ClsDeviceVideoPicAbility
                                 ' Unlike boundary and the text-number limits, min and max here are
                                 ' not checked with IsNumeric first. Both attributes must be
                                 ' present and convert to Integer.
-                                m_OSD.ChannelNumOverlySizeMin = node2.Attributes.Item("min").Value
-                                m_OSD.ChannelNumOverlySizeMax = node2.Attributes.Item("max").Value
+                                m_OSD.ChannelNumOverlySizeMin = node2.Attributes("min").Value
+                                m_OSD.ChannelNumOverlySizeMax = node2.Attributes("max").Value
                             ElseIf UCase(node2.Name) = UCase("boundary") Then
                                 ' A non-numeric limit keeps its -1 default, and min and max are
                                 ' handled independently. Either can be set while the other stays
                                 ' -1.
-                                If Microsoft.VisualBasic.IsNumeric(node2.Attributes.Item("min").Value) Then
-                                    m_OSD.BoundaryMin = node2.Attributes.Item("min").Value
+                                If Microsoft.VisualBasic.IsNumeric(node2.Attributes("min").Value) Then
+                                    m_OSD.BoundaryMin = node2.Attributes("min").Value
                                 End If
-                                If Microsoft.VisualBasic.IsNumeric(node2.Attributes.Item("max").Value) Then
-                                    m_OSD.BoundaryMax = node2.Attributes.Item("max").Value
+                                If Microsoft.VisualBasic.IsNumeric(node2.Attributes("max").Value) Then
+                                    m_OSD.BoundaryMax = node2.Attributes("max").Value
                                 End If
                             ElseIf UCase(node2.Name) = UCase("lowRightTextNumber") Then
-                                If Microsoft.VisualBasic.IsNumeric(node2.Attributes.Item("min").Value) Then
-                                    m_OSD.LowRightTextNumberMin = node2.Attributes.Item("min").Value
+                                If Microsoft.VisualBasic.IsNumeric(node2.Attributes("min").Value) Then
+                                    m_OSD.LowRightTextNumberMin = node2.Attributes("min").Value
                                 End If
-                                If Microsoft.VisualBasic.IsNumeric(node2.Attributes.Item("max").Value) Then
-                                    m_OSD.LowRightTextNumberMax = node2.Attributes.Item("max").Value
+                                If Microsoft.VisualBasic.IsNumeric(node2.Attributes("max").Value) Then
+                                    m_OSD.LowRightTextNumberMax = node2.Attributes("max").Value
                                 End If
                             ElseIf UCase(node2.Name) = UCase("lowLeftTextNumber") Then
-                                If Microsoft.VisualBasic.IsNumeric(node2.Attributes.Item("min").Value) Then
-                                    m_OSD.LowLeftTextNumberMin = node2.Attributes.Item("min").Value
+                                If Microsoft.VisualBasic.IsNumeric(node2.Attributes("min").Value) Then
+                                    m_OSD.LowLeftTextNumberMin = node2.Attributes("min").Value
                                 End If
-                                If Microsoft.VisualBasic.IsNumeric(node2.Attributes.Item("max").Value) Then
-                                    m_OSD.LowLeftTextNumberMax = node2.Attributes.Item("max").Value
+                                If Microsoft.VisualBasic.IsNumeric(node2.Attributes("max").Value) Then
+                                    m_OSD.LowLeftTextNumberMax = node2.Attributes("max").Value
                                 End If
                             ElseIf UCase(node2.Name) = UCase("boudaryOptionShow") Then
-                                Dim items() As String = Split(node2.Attributes.Item("opt").Value, ",", , CompareMethod.Text)
+                                Dim items() As String = Split(node2.Attributes("opt").Value, ",", , CompareMethod.Text)
                                 For Each item As String In items
                                     If Not (m_OSD.BoudaryOptionShowList.Contains(Trim(item))) Then
                                         m_OSD.BoudaryOptionShowList.Add(Trim(item))

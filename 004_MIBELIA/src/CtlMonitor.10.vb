@@ -601,7 +601,7 @@ Partial Public Class CtlMonitor
     Public Sub PTZPreset(presetvalue As Integer, presetAction As CtlPTZ.PresetActionEnum)
         ' The outcome is always reported through PTZPresetEvent, with the SDK error message on
         ' failure and an empty string on success.
-        Dim result As Boolean = ClsHCNet.NET_DVR_PTZPreset_Other(Device.LoginID, Device.Channel, ClsHCNet.GOTO_PRESET, Convert.ToUInt32(Math.Truncate(presetvalue)))
+        Dim result As Boolean = ClsHCNet.NET_DVR_PTZPreset_Other(Device.LoginID, Device.Channel, Choose(presetAction + 1, ClsHCNet.SET_PRESET, ClsHCNet.CLE_PRESET, ClsHCNet.GOTO_PRESET), Convert.ToUInt32(Math.Truncate(presetvalue)))
         If Not result Then
             RaiseEvent PTZPresetEvent(MonitorIndex, Device, Convert.ToInt32(Math.Truncate(presetvalue)), presetAction, False, ClsHCNet.NET_DVR_GetLastErrorMsg())
         Else

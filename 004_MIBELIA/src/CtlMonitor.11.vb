@@ -224,8 +224,9 @@ Partial Public Class CtlMonitor
                     '因为OSD.Tag是Object类型，如果不重新赋值，修改无效
                     pCtl.Tag = pOSD
                 ElseIf m_OSDMode = 1 Then
-                    ' CGI positions use the 704x576 space. Left 400 on a width of 800 gives 352.
-                    pCGIOSD.Pos.X = (pCtl.Left / Me.Width) * CGI_MAX_WIDTH
+                    ' CGI positions use the 704x576 space. Left 390, CaptionLWidth 10 on a width
+                    ' of 800 gives 352, the inverse of the mapping used when showing.
+                    pCGIOSD.Pos.X = ((pCtl.Left + pCtl.CaptionLWidth) / Me.Width) * CGI_MAX_WIDTH
                     pCGIOSD.Pos.Y = (pCtl.Top / Me.Height) * CGI_MAX_HEIGHT
 
                     If pCGIOSD.Pos.X > CGI_MAX_WIDTH - pCtl.Width Then

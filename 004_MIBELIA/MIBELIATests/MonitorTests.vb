@@ -1,0 +1,115 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports System.Xml
+Imports Xunit
+Imports MIBELIA
+
+''' <summary>
+''' The live view's jobs in the main window, on a network camera of the SDK stand-in: the tile opens
+''' as the device tree opens it (CtlMonitors.ConnectRealPlay), the PTZ pad and the OSD editor act on
+''' it. The stand-in's devices file is a temp copy (it writes presets back).
+''' </summary>
+Public Class MonitorTests
+    Implements IDisposable
+
+    Private ReadOnly m_Dir As String = StartedGlobals.Make()
+    Private ReadOnly m_Devices As String = Path.Combine(m_Dir, "devices.xml")
+    Private ReadOnly m_Frm As FrmMain
+    Private ReadOnly m_Dev As New ClsDBDevices.DBDeviceInfo With {
+        .DeviceID = 1, .DeviceName = "Gate PTZ", .DeviceType = ClsDBDevices.DeviceTypeEnum.IPC, .DeviceIP = "127.0.0.1",
+        .DevicePort = 8000, .UserName = "admin", .Password = "admin12345", .Channel = 1, .DisplayBufNum = 1}
+
+    Public Sub New()
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "devices.xml"), m_Devices)
+        UseDevicesFile(m_Devices)
+        m_Frm = MainWindowTests.NewMainWindow()
+        m_Frm.TmrMain.Stop()
+        Assert.Equal(1, InitHCNetSDK())
+        Assert.True(HCLoginDevice(m_Dev) >= 0)
+    End Sub
+
+    ''' <summary>The stand-in reads its devices file once; it is pointed at another and read again.</summary>
+    Private Shared Sub UseDevicesFile(file As String)
+        Environment.SetEnvironmentVariable("NETCAMSDK_DEVICES", file)
+        GetType(ClsHCNet).BaseType.Assembly.GetType("MIBELIA.SimDevices").
+            GetField("m_Devices", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, Nothing)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each mon In m_Frm.CtlMonitors1.Monitors
+            If mon.PlayHandle >= 0 Then mon.StopRealPlay()
+        Next
+        ClsHCNet.NET_DVR_Logout(m_Dev.LoginID)
+        DisposeHCNetSDK()
+        m_Frm.Dispose()
+        UseDevicesFile(Nothing)
+        GrantingLicense.Grant(False)
+        G_FormWait.Dispose()
+        G_FormLogin.Dispose()
+        StartedGlobals.Drop(m_Dir)
+    End Sub
+
+    Private Shared Function Pump(cond As Func(Of Boolean)) As Boolean
+        Dim until As Date = Now.AddSeconds(5)
+        Do Until cond()
+            If Now > until Then Return False
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Return True
+    End Function
+
+    Private Function OpenTile() As CtlMonitor
+        Assert.True(m_Frm.CtlMonitors1.ConnectRealPlay(m_Dev, 1, 0) >= 0)
+        Return m_Frm.CtlMonitors1.SelectedMonitor
+    End Function
+
+    ''' <summary>Preset rows of the PTZ pad: go to 2, set 5 there, clear 3 (set and clear ask first).</summary>
+    <Fact>
+    Public Sub PTZPresetsGoToSetAndClearOnTheDevice()
+        OpenTile()
+        Dim ptz As CtlPTZ = m_Frm.CtlMenus1.CtlPTZ1
+        ' The pad asks the device for its abilities off the UI thread.
+        Dim worker = CType(GetType(CtlPTZ).GetField("_m_InitPresetBW", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(ptz), ComponentModel.BackgroundWorker)
+        Assert.True(Pump(Function() Not worker.IsBusy))
+        Using dialogs As New Dialogs()
+            For Each act In {(1, ptz.PicGotoPresetSet), (4, ptz.PicSetPresetSet), (2, ptz.PicClearPresetSet)}
+                ptz.PlPresetButton.Tag = act.Item1
+                MainWindowTests.Click(act.Item2)
+            Next
+            Assert.Equal(2, dialogs.Boxes.Count)
+        End Using
+        Dim doc As New XmlDocument()
+        doc.Load(m_Devices)
+        Dim preset = Function(no As Integer) CType(doc.SelectSingleNode("//device[@name='Gate PTZ']/preset[@no='" & no & "']"), XmlElement)
+        Assert.NotNull(preset(5))
+        Assert.Equal({"90.0", "20.0", "4.0"}, {"pan", "tilt", "zoom"}.Select(Function(a) preset(5).GetAttribute(a)))
+        Assert.Null(preset(3))
+        Assert.NotNull(preset(1))
+    End Sub
+
+    ''' <summary>The OSD editor on a CGI camera: saved untouched, every text keeps its place.</summary>
+    <Fact>
+    Public Sub CGIOSDSaveKeepsThePositions()
+        Dim probe As New TcpListener(IPAddress.Loopback, 0)
+        probe.Start()
+        Dim port As Integer = CType(probe.LocalEndpoint, IPEndPoint).Port
+        probe.Stop()
+        Using camera As New CameraServer.ClsCameraServer("127.0.0.1", port, "admin", "Cam-12345")
+            m_Dev.CGI = New SysCGI.ClsCGI(camera.Host, "admin", "Cam-12345")
+            Dim tile As CtlMonitor = OpenTile()
+            tile.Size = New Size(704, 576)
+            Dim before = New SysCGI.ClsCGI(camera.Host, "admin", "Cam-12345").Param.OSD.OSDs.Values.Select(Function(o) o.Token & "@" & o.Pos.X & "," & o.Pos.Y).ToList()
+            Dim reloaded As Boolean = False
+            AddHandler tile.MonitorOSDReLoaded, Sub(i, d) reloaded = True
+            MainWindowTests.Click(tile.LblOSDInfo)
+            MainWindowTests.Click(tile.BtnOSDInfoOK)
+            Assert.True(Pump(Function() reloaded))
+            Dim after = New SysCGI.ClsCGI(camera.Host, "admin", "Cam-12345").Param.OSD.OSDs.Values.Select(Function(o) o.Token & "@" & o.Pos.X & "," & o.Pos.Y).ToList()
+            Assert.Equal(before, after)
+        End Using
+    End Sub
+
+End Class
