@@ -446,6 +446,7 @@ Public Class HCNetSDK
         Dim s As LiveSession = Session(lRealHandle)
         If s Is Nothing Then Return False
         Dim e As Integer() = PlayCtrlSDK.Effect(s.Port)
+        If e Is Nothing Then Return Fail(ORDER_ERROR)   ' the stream is being stopped
         pBrightValue = CUInt(e(0)) : pContrastValue = CUInt(e(1)) : pSaturationValue = CUInt(e(2)) : pHueValue = CUInt(e(3))
         Return Ok()
     End Function
