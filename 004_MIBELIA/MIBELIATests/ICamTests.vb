@@ -26,26 +26,10 @@ Public Class ICamTests
     Public Sub New()
         Environment.SetEnvironmentVariable("MVCAMSDK_ICAMS", s_Icams)
         G_Host = New List(Of String)
-        StartedGlobals.AddUser("alice1", "pw123", "pet", "cat")
-        G_Users.CurrentLoginUser = G_Users.GetUserInfo("alice1")
-        G_FormLogin = New FrmLogin()
-        G_FormLogin.Init()
-        G_FormLogin.SetLoginMode(CtlUserInfo.UserInfoDisplayModeEnum.Login)
-        G_License = New GSLicense.ClsLicense("")
-        G_FormWait = New FrmWaiting()
-        G_FormWait.Init()
-        G_Points = New ClsDBPoints()
-        G_Devices = New ClsDBDevices()
-        G_Aids = New ClsDBAids()
-        G_Plans = New ClsPlans()
-        G_ICamFeatures = New ClsDBICamFeatures()
-        G_Config.AidIP = ""
         ' By time: a picture a second, stopping after 3 s (a catalogue of fewer than two pictures
         ' fails in ClsPictures.AddPicInfos).
         G_Config.ICamPicN = "1,1,0,1,3,0"
-        GrantingLicense.Grant(True)
-        m_Frm = New FrmMain()
-        m_Frm.Init()
+        m_Frm = MainWindowTests.NewMainWindow("")
         m_Frm.TmrMain.Stop()
 
         ClsMvCamCtrl.EnumDevices()

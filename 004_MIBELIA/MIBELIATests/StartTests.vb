@@ -167,7 +167,7 @@ Public Class MainWindowTests
 
     ''' <summary>What Main sets between the login and New FrmMain, then FrmMain.Init; the aid search
     ''' stays on this machine.</summary>
-    Friend Shared Function NewMainWindow() As FrmMain
+    Friend Shared Function NewMainWindow(Optional aidIP As String = "127.0.0.1") As FrmMain
         StartedGlobals.AddUser("alice1", "pw123", "pet", "cat")
         G_Users.CurrentLoginUser = G_Users.GetUserInfo("alice1")
         G_FormLogin = New FrmLogin()
@@ -181,7 +181,7 @@ Public Class MainWindowTests
         G_Aids = New ClsDBAids()
         G_Plans = New ClsPlans()
         G_ICamFeatures = New ClsDBICamFeatures()
-        G_Config.AidIP = "127.0.0.1"
+        G_Config.AidIP = aidIP
         GrantingLicense.Grant(True)
         Dim frm As New FrmMain()
         frm.Init()
