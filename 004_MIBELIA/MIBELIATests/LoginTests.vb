@@ -53,6 +53,16 @@ Friend Module StartedGlobals
         Return dir
     End Function
 
+    ''' <summary>The preset icons the build lays beside the program, put where the code reads them:
+    ''' Application.StartupPath, which under the test host is the host's own folder.</summary>
+    Friend Sub ShipIcons()
+        Dim icons As String = Path.Combine(Application.StartupPath, "data", "icons")
+        Directory.CreateDirectory(icons)
+        For Each f In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "icons"))
+            File.Copy(f, Path.Combine(icons, Path.GetFileName(f)), True)
+        Next
+    End Sub
+
     Friend Sub Drop(dir As String)
         G_DBWorker.CloseDB()
         Try

@@ -63,17 +63,22 @@ Public Class MonitorTests
 
     Private Function OpenTile() As CtlMonitor
         Assert.True(m_Frm.CtlMonitors1.ConnectRealPlay(m_Dev, 1, 0) >= 0)
+        WaitForThePTZPad()
         Return m_Frm.CtlMonitors1.SelectedMonitor
     End Function
+
+    ''' <summary>A tile chosen makes the PTZ pad ask the device for its abilities off the UI thread;
+    ''' xunit waits for that worker's end, so a test waits for it too.</summary>
+    Private Sub WaitForThePTZPad()
+        Dim worker = CType(GetType(CtlPTZ).GetField("_m_InitPresetBW", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m_Frm.CtlMenus1.CtlPTZ1), ComponentModel.BackgroundWorker)
+        Assert.True(Pump(Function() Not worker.IsBusy))
+    End Sub
 
     ''' <summary>Preset rows of the PTZ pad: go to 2, set 5 there, clear 3 (set and clear ask first).</summary>
     <Fact>
     Public Sub PTZPresetsGoToSetAndClearOnTheDevice()
         OpenTile()
         Dim ptz As CtlPTZ = m_Frm.CtlMenus1.CtlPTZ1
-        ' The pad asks the device for its abilities off the UI thread.
-        Dim worker = CType(GetType(CtlPTZ).GetField("_m_InitPresetBW", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(ptz), ComponentModel.BackgroundWorker)
-        Assert.True(Pump(Function() Not worker.IsBusy))
         Using dialogs As New Dialogs()
             For Each act In {(1, ptz.PicGotoPresetSet), (4, ptz.PicSetPresetSet), (2, ptz.PicClearPresetSet)}
                 ptz.PlPresetButton.Tag = act.Item1
@@ -88,6 +93,22 @@ Public Class MonitorTests
         Assert.Equal({"90.0", "20.0", "4.0"}, {"pan", "tilt", "zoom"}.Select(Function(a) preset(5).GetAttribute(a)))
         Assert.Null(preset(3))
         Assert.NotNull(preset(1))
+    End Sub
+
+    ''' <summary>A snapshot of the tile, found by the playback page's search and opened in its viewer.</summary>
+    <Fact>
+    Public Sub ASnapshotOpensInThePlaybackViewer()
+        MainWindowTests.Click(OpenTile().LblPicture)
+        WaitForThePTZPad()
+        Dim list = m_Frm.CtlLocalPlayBackList1
+        list.Init(m_Dev, G_Config.RecordFolder, G_Config.PictureFolder)
+        list.CDtEndDate.Value = Now.AddMinutes(1) ' the page's end time is when it was made
+        MainWindowTests.Click(list.BtnSearch)
+        Assert.Equal(1, list.CDgvPictures.Rows.Count)
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).
+            Invoke(list.CDgvPictures, {New DataGridViewCellEventArgs(0, 0)})
+        Dim viewer = CType(GetType(CtlLocalPlayBack).GetField("_PicLocalPlayer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m_Frm.CtlLocalPlayBack1), PictureBox)
+        Assert.NotNull(viewer.Image)
     End Sub
 
     ''' <summary>The OSD editor on a CGI camera: saved untouched, every text keeps its place.</summary>

@@ -199,6 +199,46 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ''' <summary>Each page the menu's buttons choose is the one shown, in the window on screen.</summary>
+    <Fact>
+    Public Sub MenuButtonsShowTheirPages()
+        Using frm As FrmMain = NewMainWindow()
+            frm.TmrMain.Stop()
+            frm.Show()
+            Dim m = frm.CtlMenus1
+            For Each choice In {(m.BtnSystem, frm.TpClientConfig), (m.BtnPlayBack, frm.TpLocalPlayBack), (m.BtnUserManager, frm.TpUserManager),
+                              (m.BtnAbout, frm.TpAbout), (m.BtnMonitorPoints, frm.TpMonitors)}
+                Click(choice.Item1)
+                Application.DoEvents()
+                Assert.True(choice.Item2.Visible AndAlso choice.Item2.IsHandleCreated, choice.Item2.Name)
+            Next
+            Click(m.BtnUserManager)
+            GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                Invoke(m.CtlUserMenus1.CtlPicButton2, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+            Assert.True(frm.TpUserInfo.Visible AndAlso frm.CtlUserInfo1.PlPassword1.Visible)
+        End Using
+    End Sub
+
+    ''' <summary>System settings: a custom preset added with an icon; OK saves it and runs to its end, where
+    ''' the main window gives the PTZ page the new preset and shows the saved prompt.</summary>
+    <Fact>
+    Public Sub ConfigOKSavesAnAddedCustomPresetAndTheMainWindowTakesIt()
+        StartedGlobals.ShipIcons()
+        Using frm As FrmMain = NewMainWindow()
+            frm.TmrMain.Stop()
+            Dim cfg = frm.CtlConfig1
+            Click(cfg.BtnPresetAdd)
+            Click(cfg.FlpPresetImages.Controls("preset_2.png"))
+            cfg.CTxtPresetToolTip.Text = "Door"
+            Click(cfg.BtnOK)
+            Dim saved = New ClsDBPresets().Presets.Single(Function(p) p.PresetTooltip = "Door")
+            Assert.Equal(2, saved.PresetImage)
+            Dim onPTZ = frm.CtlMenus1.CtlPTZ1.CtlCustomPresets1
+            Assert.NotSame(onPTZ.PicBaseImage.Image, CType(onPTZ.Controls(saved.PresetName), MireRen.CtlPicButton).Image)
+            Assert.Equal(G_LangWK.GetUnit("forms").GetUnit("FrmMain").GetUnit("msgs").GetUnit("020").GetText(), frm.TsslblMsg.Text)
+        End Using
+    End Sub
+
     ''' <summary>A click on a button of a page that is not shown (PerformClick needs it shown).</summary>
     Friend Shared Sub Click(btn As Control)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(btn, {EventArgs.Empty})

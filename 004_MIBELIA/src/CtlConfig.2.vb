@@ -430,8 +430,8 @@ Partial Public Class CtlConfig
         Dim ary() As String
 
         For Each sFile As String In sFiles
-            ary = Split(sFile, "\")
-            ' Only the file name after the last "\" is checked, and UCase makes the "PRESET_"
+            ary = Split(sFile, IO.Path.DirectorySeparatorChar) ' under Mono GetFiles joins the name with "/"
+            ' Only the file name after the last separator is checked, and UCase makes the "PRESET_"
             ' prefix case-insensitive.
             If UCase(ary(ary.Length - 1)).StartsWith("PRESET_") Then
                 ' The array grows by one slot per matching file, so each button's Index equals its
@@ -447,8 +447,8 @@ Partial Public Class CtlConfig
                 m_PresetImages(m_PresetImages.Length - 1).Index = m_PresetImages.Length - 1
                 m_PresetImages(m_PresetImages.Length - 1).IsShowCaption = False
                 m_PresetImages(m_PresetImages.Length - 1).CheckMode = True
-                ' Image.FromFile keeps the icon file locked while the image is alive.
-                m_PresetImages(m_PresetImages.Length - 1).Image = Image.FromFile(sFile)
+                ' The icon file stays open (and locked) while the image is alive.
+                m_PresetImages(m_PresetImages.Length - 1).Image = Image.FromStream(IO.File.OpenRead(sFile))
                 m_PresetImages(m_PresetImages.Length - 1).Size = New System.Drawing.Size(32, 32)
                 m_PresetImages(m_PresetImages.Length - 1).NormalImageSize = 32
                 ' The button name is the icon file name, which is how a chosen icon can be matched

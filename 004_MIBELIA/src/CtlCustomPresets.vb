@@ -119,7 +119,7 @@ Public Class CtlCustomPresets
                     Dim preset As ClsDBPresets.DBPresetInfo = ctl.Tag
                     Dim wkfile As String = wkicondir + "\" & value
                     If ModUtility.ExistsFile(wkfile) Then
-                        ctl.Image = Image.FromFile(wkfile)
+                        ctl.Image = Image.FromStream(IO.File.OpenRead(wkfile))
                     Else
                         ctl.Image = PicBaseImage.Image
                     End If
@@ -212,7 +212,7 @@ Public Class CtlCustomPresets
             Dim wkicondir As String = Application.StartupPath + "\data\icons"
             Dim wkfile As String = wkicondir + "\preset_" & pr.PresetImage & ".png"
             If ModUtility.ExistsFile(wkfile) Then
-                m_Presets(wkpicidx).Image = Image.FromFile(wkfile)
+                m_Presets(wkpicidx).Image = Image.FromStream(IO.File.OpenRead(wkfile))
             Else
                 m_Presets(wkpicidx).Image = PicBaseImage.Image
             End If

@@ -233,9 +233,9 @@ Public Class CtlImage
         End If
     End Sub
     Public Sub OpenFile(imagePath As String)
-        ' Image.FromFile throws if the file cannot be decoded, and nothing here catches it. GDI+
-        ' keeps the file open while the image is alive.
-        Image = Image.FromFile(imagePath)
+        ' Image.FromStream throws if the file cannot be decoded, and nothing here catches it. The
+        ' file stays open while the image is alive.
+        Image = Image.FromStream(IO.File.OpenRead(imagePath))
     End Sub
 #End Region
 

@@ -152,7 +152,7 @@ Public Class CtlImages
     End Sub
 
     Public Sub LoadImage(ByVal imageIndex As Integer, ByVal filename As String)
-        m_Images(imageIndex).Image = System.Drawing.Image.FromFile(filename)
+        m_Images(imageIndex).Image = System.Drawing.Image.FromStream(IO.File.OpenRead(filename))
     End Sub
 
     Public Sub OpenFile(ByVal imageIndex As Integer)

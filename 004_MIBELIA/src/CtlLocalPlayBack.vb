@@ -172,7 +172,7 @@ Public Class CtlLocalPlayBack
 
             Marshal.FreeHGlobal(unmanagedBuf)
         Else
-            PicLocalPlayer.Image = Image.FromFile(fileName)
+            PicLocalPlayer.Image = Image.FromStream(IO.File.OpenRead(fileName))
         End If
     End Sub
 

@@ -39,7 +39,7 @@ Public Class CtlPlanActionInfo
       ' shown as checked.
       If ExistsFile(presetimagepath) Then
         Dim presettext As String = G_LangWK.GetUnit("commons").GetUnit("preset").GetUnit(presetinfo.PresetValue).GetText
-        IlstOrders.Images.Add(presetinfo.PresetName, Image.FromFile(presetimagepath))
+        IlstOrders.Images.Add(presetinfo.PresetName, Image.FromStream(IO.File.OpenRead(presetimagepath)))
         ' The index Count - 1 ties the item to the image just added.
         Dim itm As ListViewItem = LvOrders.Items.Add(presetinfo.PresetName, presettext, IlstOrders.Images.Count - 1)
         itm.Tag = presetinfo

@@ -198,11 +198,13 @@ Partial Public Class FrmMain
 
     Private Sub SetTabMainDisplay(ByVal tp As TabPage)
         Me.SuspendLayout()
-        ' Only tp stays in TabMain. It is inserted at index 0 when absent and every other page is
-        ' removed, so exactly one page is shown.
+        ' Only tp stays in TabMain. It is added when absent and selected while the shown page is
+        ' still there (under Mono a page inserted at the selected index is never shown), then every
+        ' other page is removed, so exactly one page is shown.
         If Not TabMain.TabPages.Contains(tp) Then
-            TabMain.TabPages.Insert(0, tp)
+            TabMain.TabPages.Add(tp)
         End If
+        TabMain.SelectedTab = tp
         For Each tmp As TabPage In TabMain.TabPages.Cast(Of TabPage)().ToList() ' a copy: under Mono the collection enumerates live, and each removal skipped the next page
             If tmp IsNot tp Then
                 If (TabMain.TabPages.Contains(tmp)) Then
@@ -217,8 +219,9 @@ Partial Public Class FrmMain
         Me.SuspendLayout()
         ' Same rule as SetTabMainDisplay, applied to the user manager tabs.
         If Not TabUserManager.TabPages.Contains(tp) Then
-            TabUserManager.TabPages.Insert(0, tp)
+            TabUserManager.TabPages.Add(tp)
         End If
+        TabUserManager.SelectedTab = tp
         For Each tmp As TabPage In TabUserManager.TabPages.Cast(Of TabPage)().ToList()
             If tmp IsNot tp Then
                 TabUserManager.TabPages.Remove(tmp)

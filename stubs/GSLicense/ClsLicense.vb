@@ -1,7 +1,7 @@
 ' Stand-in for the maker's licence library (GSLicense), which cannot be had here.
 ' Its checks always refuse: IsAuthorization answers False for every key, and no key, setting
 ' or file changes that. Product details come plainly from the entry assembly's attributes
-' and are empty where there are none.
+' and are empty where there are none; the languages are those the program ships in lang.db.
 Imports System.Reflection
 
 Public Class ClsLicense
@@ -74,6 +74,13 @@ Public Class ClsLicense
 
     Public ReadOnly Property ProductLogo As System.Drawing.Image = Nothing
 
-    Public ReadOnly Property LangList As New List(Of Integer)
+    ' The languages the program ships: those in lang.db beside it (Data\lang.db), none without it.
+    Public ReadOnly Property LangList As List(Of Integer)
+        Get
+            Dim langDb As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "lang.db")
+            If Not IO.File.Exists(langDb) Then Return New List(Of Integer)
+            Return New GSLang.ClsLangWorker(langDb).GetLangs().Select(Function(l) l.LangID).ToList()
+        End Get
+    End Property
 
 End Class
