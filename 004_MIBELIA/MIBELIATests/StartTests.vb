@@ -228,4 +228,23 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ''' <summary>ModMain.LogOff as the menu's log off runs it, logging on again as another user: the
+    ''' title is what the copyright check compares.</summary>
+    <Fact>
+    Public Sub LogOffAndOnAsAnotherUserKeepsTheTitleTheCopyrightCheckWants()
+        Using frm As FrmMain = NewMainWindow(), dialogs As New Dialogs()
+            frm.TmrMain.Stop()
+            StartedGlobals.AddUser("bob123", "pw1", "pet", "dog")
+            G_FormMain = frm
+            dialogs.When(Of FrmLogin)(Sub(f)
+                                          f.CtlUserInfo1.Username = "bob123"
+                                          f.CtlUserInfo1.Password = "pw1"
+                                          f.BtnLogin.PerformClick()
+                                      End Sub)
+            LogOff()
+            Assert.Equal("bob123", G_Users.CurrentLoginUser.Username)
+            Assert.Equal(G_License.CompanyName(G_LangWK.CurrentLangID), frm.Text)
+        End Using
+    End Sub
+
 End Class

@@ -452,8 +452,8 @@ Public Module ModMain
 
 		AddUserAct(4, G_Users.CurrentLoginUser.UserID, G_Users.CurrentLoginUser.Username, G_Users.CurrentLoginUser.Password)
 		If LogIn() Then
-			G_FormMain.SetLang()
 			G_FormMain.SetTitle()
+			G_FormMain.SetLang()
 			G_FormMain.Show()
 		Else
 			AddUserAct(5, G_Users.CurrentLoginUser.UserID, G_Users.CurrentLoginUser.Username, G_Users.CurrentLoginUser.Password)
