@@ -219,16 +219,21 @@ Public Class LoginTests
         Assert.Null(G_Users.CurrentLoginUser)
     End Sub
 
+    ''' <summary>Twice, as after a log off: the login hands on the superuser Main set up.</summary>
     <Fact>
     Public Sub SuperUserLogsInWithTheCodesPassword()
-        Using frm = NewLogin()
-            m_Dialogs.When(Of FrmLogin)(Sub(f)
-                                            Type(f, G_SuperUser.Username, G_SuperUser.Password)
-                                            f.BtnLogin.PerformClick()
-                                        End Sub)
-            Assert.Equal(DialogResult.OK, m_Dialogs.Show(frm))
-        End Using
-        Assert.Same(G_SuperUser, G_Users.CurrentLoginUser)
+        Dim pwd As String = G_SuperUser.Password
+        For Each attempt In {1, 2}
+            Using frm = NewLogin()
+                m_Dialogs.When(Of FrmLogin)(Sub(f)
+                                                Type(f, "vmsadmin", pwd)
+                                                f.BtnLogin.PerformClick()
+                                            End Sub)
+                Assert.Equal(DialogResult.OK, m_Dialogs.Show(frm))
+            End Using
+            Assert.Same(G_SuperUser, G_Users.CurrentLoginUser)
+            Assert.Equal({"vmsadmin", "-888"}, {G_SuperUser.Username, CStr(G_SuperUser.UserID)})
+        Next
     End Sub
 
     <Fact>

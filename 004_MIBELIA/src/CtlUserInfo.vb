@@ -266,8 +266,6 @@ Public Class CtlUserInfo
             ElseIf UserInfoDisplayMode = UserInfoDisplayModeEnum.Login Then
 
                 If Username = G_SuperUser.Username AndAlso (Password = "mibelia123" OrElse Password = G_SuperUser.Password) Then
-                    G_SuperUser = New ClsDBUsers.DBUserInfo
-                    G_SuperUser.Password = Password
                     UserInfo = G_SuperUser
                 Else
                     If G_Users.ContainsUsername(Username) Then
