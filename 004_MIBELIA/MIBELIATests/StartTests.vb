@@ -247,4 +247,18 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ''' <summary>System settings' Cancel runs CtlConfig.Init again.</summary>
+    <Fact>
+    Public Sub ConfigCancelShowsTheStoredRecordFormatAndEachAidAddressOnce()
+        G_Config.RecordFormat = "ASF"
+        Using frm As FrmMain = NewMainWindow()
+            frm.TmrMain.Stop()
+            Click(frm.CtlConfig1.BtnCancel)
+            Assert.Equal("ASF", frm.CtlConfig1.CCboRecordFormat.SelectedValue)
+            Dim aidIPs = frm.CtlConfig1.CCboAidIPSelect.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToList()
+            Assert.NotEmpty(aidIPs)
+            Assert.Equal(aidIPs.Distinct(), aidIPs)
+        End Using
+    End Sub
+
 End Class

@@ -164,7 +164,7 @@ Partial Public Class CtlConfig
         CCboRecordFormat.AddItem(VideoFormatEnum.MP4.ToString, VideoFormatEnum.MP4.ToString, -1)
         CCboRecordFormat.AddItem(VideoFormatEnum.ASF.ToString, VideoFormatEnum.ASF.ToString, -1)
         If CCboRecordFormat.Items.Count > 0 Then
-            CCboRecordFormat.SelectedValue = G_Config.PictureFormat
+            CCboRecordFormat.SelectedValue = G_Config.RecordFormat
             If CCboRecordFormat.SelectedIndex = -1 Then
                 CCboRecordFormat.SelectedIndex = 0
             End If
@@ -534,6 +534,7 @@ Partial Public Class CtlConfig
         hostName = System.Net.Dns.GetHostName()
         ipHost = Dns.GetHostEntry(hostName)
 
+        CCboAidIPSelect.Items.Clear()
         For Each ipa As IPAddress In ipHost.AddressList
             ' Only IPv4 addresses are offered; "InterNetwork" is the AddressFamily name for IPv4.
             If ipa.AddressFamily.ToString = "InterNetwork" Then
