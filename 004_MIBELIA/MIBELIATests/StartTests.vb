@@ -268,4 +268,37 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ''' <summary>ModMain.LogOff as the menu's log off runs it, logging on again as another user: the
+    ''' title is what the copyright check compares.</summary>
+    <Fact>
+    Public Sub LogOffAndOnAsAnotherUserKeepsTheTitleTheCopyrightCheckWants()
+        Using frm As FrmMain = NewMainWindow(), dialogs As New Dialogs()
+            frm.TmrMain.Stop()
+            StartedGlobals.AddUser("bob123", "pw1", "pet", "dog")
+            G_FormMain = frm
+            dialogs.When(Of FrmLogin)(Sub(f)
+                                          f.CtlUserInfo1.Username = "bob123"
+                                          f.CtlUserInfo1.Password = "pw1"
+                                          f.BtnLogin.PerformClick()
+                                      End Sub)
+            LogOff()
+            Assert.Equal("bob123", G_Users.CurrentLoginUser.Username)
+            Assert.Equal(G_License.CompanyName(G_LangWK.CurrentLangID), frm.Text)
+        End Using
+    End Sub
+
+    ''' <summary>System settings' Cancel runs CtlConfig.Init again.</summary>
+    <Fact>
+    Public Sub ConfigCancelShowsTheStoredRecordFormatAndEachAidAddressOnce()
+        G_Config.RecordFormat = "ASF"
+        Using frm As FrmMain = NewMainWindow()
+            frm.TmrMain.Stop()
+            Click(frm.CtlConfig1.BtnCancel)
+            Assert.Equal("ASF", frm.CtlConfig1.CCboRecordFormat.SelectedValue)
+            Dim aidIPs = frm.CtlConfig1.CCboAidIPSelect.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToList()
+            Assert.NotEmpty(aidIPs)
+            Assert.Equal(aidIPs.Distinct(), aidIPs)
+        End Using
+    End Sub
+
 End Class
