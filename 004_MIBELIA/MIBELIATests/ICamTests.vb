@@ -26,9 +26,6 @@ Public Class ICamTests
     Public Sub New()
         Environment.SetEnvironmentVariable("MVCAMSDK_ICAMS", s_Icams)
         G_Host = New List(Of String)
-        ' By time: a picture a second, stopping after 3 s (a catalogue of fewer than two pictures
-        ' fails in ClsPictures.AddPicInfos).
-        G_Config.ICamPicN = "1,1,0,1,3,0"
         m_Frm = MainWindowTests.NewMainWindow("")
         m_Frm.TmrMain.Stop()
 
@@ -105,8 +102,22 @@ Public Class ICamTests
         Assert.Empty(m_Dialogs.Boxes)
     End Sub
 
-    <Fact>
-    Public Sub TimedPicNOnATileStopsItselfWritingItsCatalogue()
+    ''' <summary>The lines of the tile's session catalogue, which sits beside the session's folder
+    ''' (Records\<day>\<serial>\<start>) named after it.</summary>
+    Private Function Catalogue() As String()
+        Dim session As String = Directory.GetDirectories(G_Config.RecordFolder, "*", SearchOption.AllDirectories).
+            Single(Function(d) Path.GetFileName(Path.GetDirectoryName(d)) = m_Dev.DeviceSN)
+        Return File.ReadAllLines(session & ".dat")
+    End Function
+
+    <Theory>
+    <InlineData("1,1,0,1,3,0", 2, 4)> ' by time: a picture a second, stopping after 3 s
+    <InlineData("2,2,0,1,5,0", 5, 5)> ' by frame: every 2nd frame, stopping at 5 pictures
+    Public Sub PicNOnATileStopsItselfWritingItsCatalogue(picN As String, least As Integer, most As Integer)
+        G_Config.ICamPicN = picN
+        ' By frame, the grab thread stops the session through Invoke, which needs the window's
+        ' handle (a shown window has it).
+        Dim handle As IntPtr = m_Frm.Handle
         Dim tile As CtlMonitor = m_Frm.CtlMonitors1.SelectedMonitor
         m_Frm.CtlMonitors1.ConnectRealPlay(m_Dev, 1, 0)
         Try
@@ -118,10 +129,7 @@ Public Class ICamTests
             Assert.True(WaitFor(Function() Not G_PictureSavingDevices.ContainsKey(m_Dev.DeviceID)))
             Assert.Equal("picN", tile.LblRecord.Tag)
             Assert.False(tile.TmrSavePicture.Enabled)
-            ' The catalogue sits beside the session's folder (Records\<day>\<serial>\<start>), named after it.
-            Dim session As String = Directory.GetDirectories(G_Config.RecordFolder, "*", SearchOption.AllDirectories).
-                Single(Function(d) Path.GetFileName(Path.GetDirectoryName(d)) = m_Dev.DeviceSN)
-            Assert.True(File.ReadAllLines(session & ".dat").Length >= 2)
+            Assert.InRange(Catalogue().Length, least, most)
         Finally
             tile.StopRealPlay()
         End Try

@@ -129,9 +129,10 @@ Partial Public Class CtlMonitor
                             End If
 
                         Else
-                            ' Otherwise a frame is saved when the processed count is a multiple of
-                            ' PicNEv and, if a stop count is set, still below PicNStopVal.
-                            If m_ICamProcessed Mod m_PicNConfig.PicNEv = 0 AndAlso
+                            ' Otherwise a frame is saved when the captured count is a multiple of
+                            ' PicNEv and, if a stop count is set, the saved count is still below
+                            ' PicNStopVal.
+                            If m_ICamCaptured Mod m_PicNConfig.PicNEv = 0 AndAlso
                             (Not m_PicNConfig.PicNStop OrElse m_ICamProcessed < m_PicNConfig.PicNStopVal) Then
                                 ICamSavePicRAW(FrameInfo, PicInfo)
                                 m_PicInfoLst.Add(PicInfo)
