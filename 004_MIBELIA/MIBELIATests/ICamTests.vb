@@ -103,11 +103,11 @@ Public Class ICamTests
     End Sub
 
     ''' <summary>The lines of the tile's session catalogue, which sits beside the session's folder
-    ''' (Records\<day>\<serial>\<start>) named after it.</summary>
-    Private Function Catalogue() As String()
+    ''' (Records\<day>\<serial>\<start>) named after it; or of the device's record file beside it.</summary>
+    Private Function Catalogue(Optional ofTheDevice As Boolean = False) As String()
         Dim session As String = Directory.GetDirectories(G_Config.RecordFolder, "*", SearchOption.AllDirectories).
             Single(Function(d) Path.GetFileName(Path.GetDirectoryName(d)) = m_Dev.DeviceSN)
-        Return File.ReadAllLines(session & ".dat")
+        Return File.ReadAllLines(If(ofTheDevice, Path.Combine(Path.GetDirectoryName(session), m_Dev.DeviceSN), session) & ".dat")
     End Function
 
     <Theory>
@@ -134,6 +134,29 @@ Public Class ICamTests
             tile.StopRealPlay()
         End Try
         Assert.True(tile.PlayHandle < 0)
+        Assert.Empty(m_Dialogs.Boxes)
+    End Sub
+
+    ''' <summary>A picture every 10 s without a stop, stopped from the menu after the one at second 0.</summary>
+    <Fact>
+    Public Sub TimedPicNStoppedAfterItsFirstPictureEndsWithACatalogueOfOne()
+        G_Config.ICamPicN = "1,10,0,0,3,0"
+        Dim tile As CtlMonitor = m_Frm.CtlMonitors1.SelectedMonitor
+        m_Frm.CtlMonitors1.ConnectRealPlay(m_Dev, 1, 0)
+        Try
+            tile.TsmiPicN.PerformClick()
+            Assert.True(WaitFor(Function() tile.LblICamSavedVal.Text = "1"))
+            tile.TsmiPicN.PerformClick()
+            Assert.False(G_PictureSavingDevices.ContainsKey(m_Dev.DeviceID))
+            Assert.Equal("picN", tile.LblRecord.Tag)
+            Assert.False(tile.TmrSavePicture.Enabled)
+            Dim pic As String = Catalogue().Single().Split("|"c)(1)
+            ' The device's record of the session starts and ends at that picture.
+            Dim rec As String() = Catalogue(True).Single().Split("|"c)
+            Assert.Equal({"REC", pic, pic, "0"}, {rec(0), rec(1), rec(2), rec(5)})
+        Finally
+            tile.StopRealPlay()
+        End Try
         Assert.Empty(m_Dialogs.Boxes)
     End Sub
 

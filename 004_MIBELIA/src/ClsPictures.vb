@@ -82,12 +82,12 @@ Public Class ClsPictures
         For i As Integer = 0 To picInfos.Length - 1
             Dim picInfo As PictureInfoStructure
             picInfo = picInfos(i)
-            ' Start time comes from the first element and end time from the last. With a single
-            ' picture the ElseIf never runs and sEndTime stays empty. An empty array gives a
-            ' zero-length line array and leaves both times empty.
+            ' Start time comes from the first element and end time from the last (one picture is
+            ' both). An empty array gives a zero-length line array and leaves both times empty.
             If i = 0 Then
                 sStartTime = picInfo.PicTime
-            ElseIf i = picInfos.Length - 1 Then
+            End If
+            If i = picInfos.Length - 1 Then
                 sEndTime = picInfo.PicTime
             End If
             lRecFileSize = lRecFileSize + picInfo.PicFileSize
@@ -125,7 +125,8 @@ Public Class ClsPictures
             picInfo = picInfos(i)
             If i = 0 Then
                 sStartTime = picInfo.PicTime
-            ElseIf i = picInfos.Length - 1 Then
+            End If
+            If i = picInfos.Length - 1 Then
                 sEndTime = picInfo.PicTime
             End If
             lRecFileSize = lRecFileSize + picInfo.PicFileSize

@@ -104,6 +104,8 @@ Partial Public Class CtlMonitor
             LblRecordSaveAs.Enabled = Not m_IsPicNSaving
             PlICamInfo.BringToFront()
             RaiseEvent MonitorStartPictureSaving(MonitorIndex, m_DevInfo)
+            ' The first tick runs at once, so a timed session takes its picture at second 0.
+            TmrSavePicture_Tick(TmrSavePicture, EventArgs.Empty)
         End If
         Return True
     End Function
