@@ -160,4 +160,26 @@ Public Class ICamTests
         Assert.Empty(m_Dialogs.Boxes)
     End Sub
 
+    ''' <summary>PicH chosen on the tile's button, then started and stopped from the menu.</summary>
+    <Fact>
+    Public Sub MenusPicHWithPicHChosenTakesPictures()
+        Dim tile As CtlMonitor = m_Frm.CtlMonitors1.SelectedMonitor
+        m_Frm.CtlMonitors1.ConnectRealPlay(m_Dev, 1, 0)
+        Try
+            MainWindowTests.Click(tile.LblPicH)
+            tile.TsmiPicH.PerformClick()
+            Assert.Equal("picHStop", tile.LblRecord.Tag)
+            Assert.False(G_RecordingDevices.ContainsKey(m_Dev.DeviceID))
+            Assert.True(WaitFor(Function() tile.LblICamCapturedVal.Text <> "0"))
+            tile.TsmiPicH.PerformClick()
+            Assert.Equal("picH", tile.LblRecord.Tag)
+            ' The pictures are written in the background; its end stops the timer and writes the catalogue.
+            Assert.True(WaitFor(Function() Not tile.TmrSavePicture.Enabled))
+            Assert.NotEmpty(Catalogue())
+        Finally
+            tile.StopRealPlay()
+        End Try
+        Assert.Empty(m_Dialogs.Boxes)
+    End Sub
+
 End Class

@@ -352,7 +352,7 @@ Partial Public Class CtlMonitor
 
 #Region "菜单选择拍照-高清"
     Private Sub TsmiPicH_Click(sender As Object, e As EventArgs) Handles TsmiPicH.Click
-        If LblPicN.Tag <> "picH" Then
+        If LblPicH.Tag = "picH" Then
             LblPicH_Click(LblPicH, New EventArgs)
         End If
 
