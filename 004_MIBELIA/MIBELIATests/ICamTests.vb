@@ -26,9 +26,6 @@ Public Class ICamTests
     Public Sub New()
         Environment.SetEnvironmentVariable("MVCAMSDK_ICAMS", s_Icams)
         G_Host = New List(Of String)
-        ' By time: a picture a second, stopping after 3 s (a catalogue of fewer than two pictures
-        ' fails in ClsPictures.AddPicInfos).
-        G_Config.ICamPicN = "1,1,0,1,3,0"
         m_Frm = MainWindowTests.NewMainWindow("")
         m_Frm.TmrMain.Stop()
 
@@ -105,8 +102,22 @@ Public Class ICamTests
         Assert.Empty(m_Dialogs.Boxes)
     End Sub
 
-    <Fact>
-    Public Sub TimedPicNOnATileStopsItselfWritingItsCatalogue()
+    ''' <summary>The lines of the tile's session catalogue, which sits beside the session's folder
+    ''' (Records\<day>\<serial>\<start>) named after it; or of the device's record file beside it.</summary>
+    Private Function Catalogue(Optional ofTheDevice As Boolean = False) As String()
+        Dim session As String = Directory.GetDirectories(G_Config.RecordFolder, "*", SearchOption.AllDirectories).
+            Single(Function(d) Path.GetFileName(Path.GetDirectoryName(d)) = m_Dev.DeviceSN)
+        Return File.ReadAllLines(If(ofTheDevice, Path.Combine(Path.GetDirectoryName(session), m_Dev.DeviceSN), session) & ".dat")
+    End Function
+
+    <Theory>
+    <InlineData("1,1,0,1,3,0", 2, 4)> ' by time: a picture a second, stopping after 3 s
+    <InlineData("2,2,0,1,5,0", 5, 5)> ' by frame: every 2nd frame, stopping at 5 pictures
+    Public Sub PicNOnATileStopsItselfWritingItsCatalogue(picN As String, least As Integer, most As Integer)
+        G_Config.ICamPicN = picN
+        ' By frame, the grab thread stops the session through Invoke, which needs the window's
+        ' handle (a shown window has it).
+        Dim handle As IntPtr = m_Frm.Handle
         Dim tile As CtlMonitor = m_Frm.CtlMonitors1.SelectedMonitor
         m_Frm.CtlMonitors1.ConnectRealPlay(m_Dev, 1, 0)
         Try
@@ -118,14 +129,56 @@ Public Class ICamTests
             Assert.True(WaitFor(Function() Not G_PictureSavingDevices.ContainsKey(m_Dev.DeviceID)))
             Assert.Equal("picN", tile.LblRecord.Tag)
             Assert.False(tile.TmrSavePicture.Enabled)
-            ' The catalogue sits beside the session's folder (Records\<day>\<serial>\<start>), named after it.
-            Dim session As String = Directory.GetDirectories(G_Config.RecordFolder, "*", SearchOption.AllDirectories).
-                Single(Function(d) Path.GetFileName(Path.GetDirectoryName(d)) = m_Dev.DeviceSN)
-            Assert.True(File.ReadAllLines(session & ".dat").Length >= 2)
+            Assert.InRange(Catalogue().Length, least, most)
         Finally
             tile.StopRealPlay()
         End Try
         Assert.True(tile.PlayHandle < 0)
+        Assert.Empty(m_Dialogs.Boxes)
+    End Sub
+
+    ''' <summary>A picture every 10 s without a stop, stopped from the menu after the one at second 0.</summary>
+    <Fact>
+    Public Sub TimedPicNStoppedAfterItsFirstPictureEndsWithACatalogueOfOne()
+        G_Config.ICamPicN = "1,10,0,0,3,0"
+        Dim tile As CtlMonitor = m_Frm.CtlMonitors1.SelectedMonitor
+        m_Frm.CtlMonitors1.ConnectRealPlay(m_Dev, 1, 0)
+        Try
+            tile.TsmiPicN.PerformClick()
+            Assert.True(WaitFor(Function() tile.LblICamSavedVal.Text = "1"))
+            tile.TsmiPicN.PerformClick()
+            Assert.False(G_PictureSavingDevices.ContainsKey(m_Dev.DeviceID))
+            Assert.Equal("picN", tile.LblRecord.Tag)
+            Assert.False(tile.TmrSavePicture.Enabled)
+            Dim pic As String = Catalogue().Single().Split("|"c)(1)
+            ' The device's record of the session starts and ends at that picture.
+            Dim rec As String() = Catalogue(True).Single().Split("|"c)
+            Assert.Equal({"REC", pic, pic, "0"}, {rec(0), rec(1), rec(2), rec(5)})
+        Finally
+            tile.StopRealPlay()
+        End Try
+        Assert.Empty(m_Dialogs.Boxes)
+    End Sub
+
+    ''' <summary>PicH chosen on the tile's button, then started and stopped from the menu.</summary>
+    <Fact>
+    Public Sub MenusPicHWithPicHChosenTakesPictures()
+        Dim tile As CtlMonitor = m_Frm.CtlMonitors1.SelectedMonitor
+        m_Frm.CtlMonitors1.ConnectRealPlay(m_Dev, 1, 0)
+        Try
+            MainWindowTests.Click(tile.LblPicH)
+            tile.TsmiPicH.PerformClick()
+            Assert.Equal("picHStop", tile.LblRecord.Tag)
+            Assert.False(G_RecordingDevices.ContainsKey(m_Dev.DeviceID))
+            Assert.True(WaitFor(Function() tile.LblICamCapturedVal.Text <> "0"))
+            tile.TsmiPicH.PerformClick()
+            Assert.Equal("picH", tile.LblRecord.Tag)
+            ' The pictures are written in the background; its end stops the timer and writes the catalogue.
+            Assert.True(WaitFor(Function() Not tile.TmrSavePicture.Enabled))
+            Assert.NotEmpty(Catalogue())
+        Finally
+            tile.StopRealPlay()
+        End Try
         Assert.Empty(m_Dialogs.Boxes)
     End Sub
 
