@@ -208,14 +208,21 @@ Public Class SysAidJobTests
     End Sub
 
     <Fact>
-    Public Sub Colour_ModeAndBrightness_ChangeTheBox()
+    Public Sub Colour_ModeEffectAndBrightness_ChangeTheBox()
         Using ctl = F.NewPanel()
-            Click(ctl.CtlColor1.RdbBlue)
-            TypeIn(ctl.CtlColor1.CSTxtRGBBrightness, "40")
+            With ctl.CtlColor1
+                Click(.RdbBlue)
+                TypeIn(.CSTxtRGBBrightness, "40")
+                F.Expect("resp|" & MAC & "|NET_CMD_COLOUR_MODEL - 0")
+                F.Expect("resp|" & MAC & "|NET_CMD_COLOUR_RGB - 0")
+                F.Status(Function(i) i.ColorInfo.ColorMode = ClsAid.COLOUR_MODEL_BLUE AndAlso i.ColorInfo.RGBBrightness = 40)
+                ' The effect mode sends the effect shown, then each effect chosen.
+                .CCboColorMode.SelectedValue = ClsAid.g_ColorMode_RGBEffect
+                F.Status(Function(i) i.ColorInfo.ColorMode = ClsAid.COLOUR_MODEL_BREATHLAMP)
+                .CCboRGBEffect.SelectedValue = ClsAid.g_CmdSelect_RGBEect_FullColorScroll
+                F.Status(Function(i) i.ColorInfo.ColorMode = ClsAid.COLOUR_MODEL_ALLROLL)
+            End With
         End Using
-        F.Expect("resp|" & MAC & "|NET_CMD_COLOUR_MODEL - 0")
-        F.Expect("resp|" & MAC & "|NET_CMD_COLOUR_RGB - 0")
-        F.Status(Function(i) i.ColorInfo.ColorMode = ClsAid.COLOUR_MODEL_BLUE AndAlso i.ColorInfo.RGBBrightness = 40)
     End Sub
 
     <Fact>

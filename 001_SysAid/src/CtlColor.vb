@@ -97,6 +97,7 @@ Public Class CtlColor
 
             RemoveHandler CCboColorMode.SelectedIndexChanged, AddressOf CCboColorMode_SelectedIndexChanged
             RemoveHandler CCboColorControl.SelectedIndexChanged, AddressOf CCboColorControl_SelectedIndexChanged
+            RemoveHandler CCboRGBEffect.SelectedIndexChanged, AddressOf CCboRGBEffect_SelectedIndexChanged
 
             CCboColorControl.SelectedValue = colorInfo.ColorControl
             If CStr(colorInfo.ColorMode) = 0 Then
@@ -196,6 +197,7 @@ Public Class CtlColor
             AddHandler RdbPurple.Click, AddressOf RdbRed_Click
             AddHandler CCboColorMode.SelectedIndexChanged, AddressOf CCboColorMode_SelectedIndexChanged
             AddHandler CCboColorControl.SelectedIndexChanged, AddressOf CCboColorControl_SelectedIndexChanged
+            AddHandler CCboRGBEffect.SelectedIndexChanged, AddressOf CCboRGBEffect_SelectedIndexChanged
 
             ' Device state is applied only once per request. Later calls are ignored until
             ' GetDeviceInfo sets the flag again, so periodic updates cannot overwrite the panel
@@ -243,6 +245,8 @@ Public Class CtlColor
             ' Always sends the red code on switching to single colour, whichever radio is checked,
             ' because RdbRed is passed as the sender.
             RdbRed_Click(RdbRed, New EventArgs)
+        ElseIf Me.CCboColorMode.SelectedValue = ClsAid.g_ColorMode_RGBEffect Then
+            CCboRGBEffect_SelectedIndexChanged(CCboRGBEffect, New EventArgs)
         End If
 
     End Sub
@@ -274,6 +278,7 @@ Public Class CtlColor
 
     Private Sub CCboRGBEffect_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CCboRGBEffect.SelectedIndexChanged
         CCboColorMode.Tag = CCboRGBEffect.SelectedValue
+        If CCboColorMode.SelectedValue = ClsAid.g_ColorMode_RGBEffect Then ColorModelSetUp()
     End Sub
 
 
