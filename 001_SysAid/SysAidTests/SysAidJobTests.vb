@@ -208,6 +208,26 @@ Public Class SysAidJobTests
     End Sub
 
     <Fact>
+    Public Sub Light_PeriodicSetUp_LeavesTheEventBrightness()
+        F.Aid.UdpSend(MAC, IP, ClsAid.NET_CMD_LEDPARAMETER_SET, Light(71))
+        Dim info = F.Status(Function(i) i.LightInfo.ManualBrightness = 71)
+        Using ctl = F.NewPanel()
+            ctl.LoadStatus(info)
+            With ctl.CtlLight1
+                .CCboLightType.SelectedValue = "1"
+                .CCboLightMode.SelectedValue = "3"
+                .CSTxtBrightness.Value = 30
+                Click(.BtnSetUp)
+                ' The event mode then shows, and sends back, the box's event brightness.
+                .CCboLightMode.SelectedValue = "2"
+                Assert.Equal(50L, .CSTxtBrightness.Value)
+                Click(.BtnSetUp)
+            End With
+        End Using
+        Assert.Equal(50, F.Status(Function(i) i.LightInfo.ControlMode = 2).LightInfo.TimeBrightness)
+    End Sub
+
+    <Fact>
     Public Sub Colour_ModeEffectAndBrightness_ChangeTheBox()
         Using ctl = F.NewPanel()
             With ctl.CtlColor1

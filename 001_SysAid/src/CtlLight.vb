@@ -92,7 +92,11 @@ Public Class CtlLight
                 arrLightData(3) = m_LightInfo.AutoBrightness
                 arrLightData(6) = m_LightInfo.TimeBrightness
             End If
-            m_LightInfo.TimeBrightness = CSTxtBrightness.Value
+            If CCboLightType.SelectedValue = "4" Then
+                m_LightInfo.UvPeriodicBrightness = CSTxtBrightness.Value
+            Else
+                m_LightInfo.RedWhitePeriodicBrightness = CSTxtBrightness.Value
+            End If
         End If
         ' These boxes are limited to 0 to 23, 0 to 30 and 0 to 20 in the designer, so each value
         ' fits in a byte.
