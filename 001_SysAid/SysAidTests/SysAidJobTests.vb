@@ -330,7 +330,7 @@ Public Class SysAidJobTests
     End Sub
 
     <Fact>
-    Public Sub PanTilt_MovesWhileHeldAndStops()
+    Public Sub PanTilt_MovesWhileHeldStopsAndResets()
         Using ctl = F.NewPanel()
             With ctl.CtlPTZ1
                 .TbPTZSpeed.Value = 60
@@ -338,6 +338,8 @@ Public Class SysAidJobTests
                 Assert.True(F.WaitFor(Function() F.Box.PtzMoving AndAlso F.Box.PtzDirection = 2 AndAlso F.Box.PtzSpeed = 60))
                 Raise(.BtnPTZLeft, "OnMouseUp", Mouse)
                 Assert.True(F.WaitFor(Function() Not F.Box.PtzMoving))
+                Click(.BtnPTZReset)
+                F.Expect("resp|" & MAC & "|NET_CMD_CLOUD_HOMING - 0")
             End With
         End Using
     End Sub

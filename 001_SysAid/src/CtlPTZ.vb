@@ -1,7 +1,7 @@
 Public Class CtlPTZ
 
     ''' <summary>
-    ''' data is Nothing for stop and step-down, so handlers must allow it.
+    ''' data is Nothing for stop, reset and step-down, so handlers must allow it.
     ''' </summary>
     Public Event PTZSetUpEvent(cmd As Byte, data() As Byte)
 
@@ -38,6 +38,10 @@ Public Class CtlPTZ
         BtnPTZLeft.MouseUp, BtnPTZRight.MouseUp
         ' All four buttons share this stop, sent with no payload.
         RaiseEvent PTZSetUpEvent(192, Nothing)
+    End Sub
+
+    Private Sub BtnPTZReset_Click(sender As Object, e As EventArgs) Handles BtnPTZReset.Click
+        RaiseEvent PTZSetUpEvent(ClsAid.NET_CMD_CLOUD_HOMING, Nothing)
     End Sub
 
     Private Sub BtnStepDown_Click(sender As Object, e As EventArgs) Handles BtnStepDown.Click
