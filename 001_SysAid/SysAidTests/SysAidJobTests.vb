@@ -352,10 +352,18 @@ Public Class SysAidJobTests
             Click(ctl.CtlStatus1.BtnSave)
             F.Expect("resp|" & MAC & "|NET_CMD_SET_SYSTEM - 0")
             F.Aid.UdpSend(MAC, IP, ClsAid.NET_CMD_LEDPARAMETER_SET, Light(20))
-            F.Status(Function(i) i.LightInfo.ManualBrightness = 20)
+            Dim before = F.Status(Function(i) i.LightInfo.ManualBrightness = 20)
+            ctl.LoadStatus(before)
             Click(ctl.CtlStatus1.BtnDefaultSetting)
             F.Expect("resp|" & MAC & "|NET_CMD_RECOVER_DEFAULT - 0")
             F.Status(Function(i) i.LightInfo.ManualBrightness = 50)
+            ' The main window hands the panels the last status it has, first the one from before
+            ' the restore; the light panel comes to show the box's default.
+            ctl.LoadStatus(before)
+            Assert.True(F.WaitFor(Function()
+                                      ctl.LoadStatus(F.LastInfo)
+                                      Return ctl.CtlLight1.CSTxtBrightness.Value = 50
+                                  End Function))
         End Using
         F.Aid.AidRestart(MAC, IP)
         F.Status(Function(i) i.LightInfo.ManualBrightness = 70)

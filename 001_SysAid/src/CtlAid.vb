@@ -93,13 +93,14 @@ Public Class CtlAid
     '恢复默认设置
     Private Sub CtlStatus1_AidRecoverDefaultEvent() Handles CtlStatus1.AidRecoverDefaultEvent
         ' A restore-defaults command carries no payload. Afterwards the capture, colour, light and
-        ' wiper panels query the unit again so they show the restored values.
+        ' wiper panels start their reload timers, as their Set buttons do, so they show the
+        ' restored values rather than a report from before the restore.
         RaiseEvent AidSetUpEvent(MAC, IP, &H30, Nothing)
 
-        CtlCapture1.GetDeviceInfo()
-        CtlColor1.GetDeviceInfo()
-        CtlLight1.GetDeviceInfo()
-        CtlWiper1.GetDeviceInfo()
+        CtlCapture1.TmrCapture.Start()
+        CtlColor1.TmrColor.Start()
+        CtlLight1.TmrLight.Start()
+        CtlWiper1.TmrWiper.Start()
     End Sub
 
     '保存设置
