@@ -38,6 +38,8 @@ Public Class AidLoopback
 
     Public Sub New()
         SetUdpLicense(New GrantingLicense)
+        ' CtlAids' grid columns check MireRen's.
+        MireRen.ModAppCtl.G_License = New GrantingLicense
         LangWK = New GSLang.ClsLangWorker(EmptyLangDb())
         Server = New ClsAidBoxServer(IP, {New ClsAidBox(New Dictionary(Of String, String) From {
             {"mac", "02:00:00:00:a1:01"}, {"temperature", "23.5"}, {"heading", "12.5"}})}, 200)
@@ -392,6 +394,49 @@ Public Class SysAidJobTests
         F.Expect("sought|" & MAC & "|127.0.0.2|255.255.0.0|17166")
         F.Aid.AidNetworkModify(MAC, "127.0.0.2", IP, "255.0.0.0", IP)
         Assert.True(F.WaitFor(Function() F.Box.IP = IP))
+    End Sub
+
+    <Fact>
+    Public Sub AidList_HostedByACaller_FindsVerifiesSavesRestoresReaddressesAndRestartsTheBox()
+        Using form As New Form, ctl As New CtlAids
+            form.Controls.Add(ctl)
+            ctl.Init(F.LangWK)
+            ctl.SetLang()
+            form.Show()
+            AddHandler ctl.AidSearchEvent, Sub() F.Aid.UdpAidSearch()
+            AddHandler ctl.AidVerifyEvent, Sub(m, i) F.Aid.UdpSend(m, i, ClsAid.NET_CMD_VERIFY, Nothing)
+            AddHandler ctl.AidSaveParameterEvent, Sub(m, i) F.Aid.UdpSend(m, i, ClsAid.NET_CMD_SET_SYSTEM, Nothing)
+            AddHandler ctl.AidRecoverDefaultEvent, Sub(m, i) F.Aid.UdpSend(m, i, ClsAid.NET_CMD_RECOVER_DEFAULT, Nothing)
+            AddHandler ctl.AidNetworkModifyEvent, Sub(m, i, newIP, mask, gateway) F.Aid.AidNetworkModify(m, i, newIP, mask, gateway)
+            AddHandler ctl.AidRestartEvent, Sub(m, i) F.Aid.AidRestart(m, i)
+            ' Replies come on pool threads: the caller hands them to the list's thread.
+            Dim sought As ClsAid.AidSoughtEventEventHandler = Sub(m, i, mask, gateway, dns, port) ctl.BeginInvoke(New CtlAids.AddAidToGridDelegate(AddressOf ctl.AddAidToGrid), m, i, mask, gateway, port)
+            AddHandler F.Aid.AidSoughtEvent, sought
+            Try
+                Click(ctl.BtnAidSearch)
+                Assert.True(F.WaitFor(Function() ctl.SelectedMac = MAC AndAlso ctl.BtnVerify.Enabled))
+                Click(ctl.BtnVerify)
+                F.Expect("resp|" & MAC & "|NET_CMD_VERIFY - true")
+                Click(ctl.BtnSave)
+                F.Expect("resp|" & MAC & "|NET_CMD_SET_SYSTEM - 0")
+                Click(ctl.BtnDefaultSetting)
+                F.Expect("resp|" & MAC & "|NET_CMD_RECOVER_DEFAULT - 0")
+                Click(ctl.BtnNetworkModify)
+                ctl.CTxtIP.Text = "127.0.0.2"
+                Click(ctl.BtnNetworkOk)
+                Assert.True(F.WaitFor(Function() F.Box.IP = "127.0.0.2"))
+                Click(ctl.BtnAidSearch)
+                Assert.True(F.WaitFor(Function() ctl.SelectedIP = "127.0.0.2" AndAlso ctl.BtnAidRestart.Enabled))
+                Dim restarts As Integer = F.Box.Restarts
+                Click(ctl.BtnAidRestart)
+                Assert.True(F.WaitFor(Function() F.Box.Restarts = restarts + 1))
+            Finally
+                RemoveHandler F.Aid.AidSoughtEvent, sought
+                ctl.StopTimer()
+                F.Aid.AidNetworkModify(MAC, "127.0.0.2", IP, "255.0.0.0", IP)
+                F.WaitFor(Function() F.Box.IP = IP)
+            End Try
+        End Using
     End Sub
 
     <Fact>
