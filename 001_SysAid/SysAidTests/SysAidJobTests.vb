@@ -38,6 +38,8 @@ Public Class AidLoopback
 
     Public Sub New()
         SetUdpLicense(New GrantingLicense)
+        ' CtlAids' grid columns check MireRen's.
+        MireRen.ModAppCtl.G_License = New GrantingLicense
         LangWK = New GSLang.ClsLangWorker(EmptyLangDb())
         Server = New ClsAidBoxServer(IP, {New ClsAidBox(New Dictionary(Of String, String) From {
             {"mac", "02:00:00:00:a1:01"}, {"temperature", "23.5"}, {"heading", "12.5"}})}, 200)
@@ -208,14 +210,41 @@ Public Class SysAidJobTests
     End Sub
 
     <Fact>
-    Public Sub Colour_ModeAndBrightness_ChangeTheBox()
+    Public Sub Light_PeriodicSetUp_LeavesTheEventBrightness()
+        F.Aid.UdpSend(MAC, IP, ClsAid.NET_CMD_LEDPARAMETER_SET, Light(71))
+        Dim info = F.Status(Function(i) i.LightInfo.ManualBrightness = 71)
         Using ctl = F.NewPanel()
-            Click(ctl.CtlColor1.RdbBlue)
-            TypeIn(ctl.CtlColor1.CSTxtRGBBrightness, "40")
+            ctl.LoadStatus(info)
+            With ctl.CtlLight1
+                .CCboLightType.SelectedValue = "1"
+                .CCboLightMode.SelectedValue = "3"
+                .CSTxtBrightness.Value = 30
+                Click(.BtnSetUp)
+                ' The event mode then shows, and sends back, the box's event brightness.
+                .CCboLightMode.SelectedValue = "2"
+                Assert.Equal(50L, .CSTxtBrightness.Value)
+                Click(.BtnSetUp)
+            End With
         End Using
-        F.Expect("resp|" & MAC & "|NET_CMD_COLOUR_MODEL - 0")
-        F.Expect("resp|" & MAC & "|NET_CMD_COLOUR_RGB - 0")
-        F.Status(Function(i) i.ColorInfo.ColorMode = ClsAid.COLOUR_MODEL_BLUE AndAlso i.ColorInfo.RGBBrightness = 40)
+        Assert.Equal(50, F.Status(Function(i) i.LightInfo.ControlMode = 2).LightInfo.TimeBrightness)
+    End Sub
+
+    <Fact>
+    Public Sub Colour_ModeEffectAndBrightness_ChangeTheBox()
+        Using ctl = F.NewPanel()
+            With ctl.CtlColor1
+                Click(.RdbBlue)
+                TypeIn(.CSTxtRGBBrightness, "40")
+                F.Expect("resp|" & MAC & "|NET_CMD_COLOUR_MODEL - 0")
+                F.Expect("resp|" & MAC & "|NET_CMD_COLOUR_RGB - 0")
+                F.Status(Function(i) i.ColorInfo.ColorMode = ClsAid.COLOUR_MODEL_BLUE AndAlso i.ColorInfo.RGBBrightness = 40)
+                ' The effect mode sends the effect shown, then each effect chosen.
+                .CCboColorMode.SelectedValue = ClsAid.g_ColorMode_RGBEffect
+                F.Status(Function(i) i.ColorInfo.ColorMode = ClsAid.COLOUR_MODEL_BREATHLAMP)
+                .CCboRGBEffect.SelectedValue = ClsAid.g_CmdSelect_RGBEect_FullColorScroll
+                F.Status(Function(i) i.ColorInfo.ColorMode = ClsAid.COLOUR_MODEL_ALLROLL)
+            End With
+        End Using
     End Sub
 
     <Fact>
@@ -303,7 +332,7 @@ Public Class SysAidJobTests
     End Sub
 
     <Fact>
-    Public Sub PanTilt_MovesWhileHeldAndStops()
+    Public Sub PanTilt_MovesWhileHeldStopsAndResets()
         Using ctl = F.NewPanel()
             With ctl.CtlPTZ1
                 .TbPTZSpeed.Value = 60
@@ -311,6 +340,8 @@ Public Class SysAidJobTests
                 Assert.True(F.WaitFor(Function() F.Box.PtzMoving AndAlso F.Box.PtzDirection = 2 AndAlso F.Box.PtzSpeed = 60))
                 Raise(.BtnPTZLeft, "OnMouseUp", Mouse)
                 Assert.True(F.WaitFor(Function() Not F.Box.PtzMoving))
+                Click(.BtnPTZReset)
+                F.Expect("resp|" & MAC & "|NET_CMD_CLOUD_HOMING - 0")
             End With
         End Using
     End Sub
@@ -323,10 +354,18 @@ Public Class SysAidJobTests
             Click(ctl.CtlStatus1.BtnSave)
             F.Expect("resp|" & MAC & "|NET_CMD_SET_SYSTEM - 0")
             F.Aid.UdpSend(MAC, IP, ClsAid.NET_CMD_LEDPARAMETER_SET, Light(20))
-            F.Status(Function(i) i.LightInfo.ManualBrightness = 20)
+            Dim before = F.Status(Function(i) i.LightInfo.ManualBrightness = 20)
+            ctl.LoadStatus(before)
             Click(ctl.CtlStatus1.BtnDefaultSetting)
             F.Expect("resp|" & MAC & "|NET_CMD_RECOVER_DEFAULT - 0")
             F.Status(Function(i) i.LightInfo.ManualBrightness = 50)
+            ' The main window hands the panels the last status it has, first the one from before
+            ' the restore; the light panel comes to show the box's default.
+            ctl.LoadStatus(before)
+            Assert.True(F.WaitFor(Function()
+                                      ctl.LoadStatus(F.LastInfo)
+                                      Return ctl.CtlLight1.CSTxtBrightness.Value = 50
+                                  End Function))
         End Using
         F.Aid.AidRestart(MAC, IP)
         F.Status(Function(i) i.LightInfo.ManualBrightness = 70)
@@ -355,6 +394,49 @@ Public Class SysAidJobTests
         F.Expect("sought|" & MAC & "|127.0.0.2|255.255.0.0|17166")
         F.Aid.AidNetworkModify(MAC, "127.0.0.2", IP, "255.0.0.0", IP)
         Assert.True(F.WaitFor(Function() F.Box.IP = IP))
+    End Sub
+
+    <Fact>
+    Public Sub AidList_HostedByACaller_FindsVerifiesSavesRestoresReaddressesAndRestartsTheBox()
+        Using form As New Form, ctl As New CtlAids
+            form.Controls.Add(ctl)
+            ctl.Init(F.LangWK)
+            ctl.SetLang()
+            form.Show()
+            AddHandler ctl.AidSearchEvent, Sub() F.Aid.UdpAidSearch()
+            AddHandler ctl.AidVerifyEvent, Sub(m, i) F.Aid.UdpSend(m, i, ClsAid.NET_CMD_VERIFY, Nothing)
+            AddHandler ctl.AidSaveParameterEvent, Sub(m, i) F.Aid.UdpSend(m, i, ClsAid.NET_CMD_SET_SYSTEM, Nothing)
+            AddHandler ctl.AidRecoverDefaultEvent, Sub(m, i) F.Aid.UdpSend(m, i, ClsAid.NET_CMD_RECOVER_DEFAULT, Nothing)
+            AddHandler ctl.AidNetworkModifyEvent, Sub(m, i, newIP, mask, gateway) F.Aid.AidNetworkModify(m, i, newIP, mask, gateway)
+            AddHandler ctl.AidRestartEvent, Sub(m, i) F.Aid.AidRestart(m, i)
+            ' Replies come on pool threads: the caller hands them to the list's thread.
+            Dim sought As ClsAid.AidSoughtEventEventHandler = Sub(m, i, mask, gateway, dns, port) ctl.BeginInvoke(New CtlAids.AddAidToGridDelegate(AddressOf ctl.AddAidToGrid), m, i, mask, gateway, port)
+            AddHandler F.Aid.AidSoughtEvent, sought
+            Try
+                Click(ctl.BtnAidSearch)
+                Assert.True(F.WaitFor(Function() ctl.SelectedMac = MAC AndAlso ctl.BtnVerify.Enabled))
+                Click(ctl.BtnVerify)
+                F.Expect("resp|" & MAC & "|NET_CMD_VERIFY - true")
+                Click(ctl.BtnSave)
+                F.Expect("resp|" & MAC & "|NET_CMD_SET_SYSTEM - 0")
+                Click(ctl.BtnDefaultSetting)
+                F.Expect("resp|" & MAC & "|NET_CMD_RECOVER_DEFAULT - 0")
+                Click(ctl.BtnNetworkModify)
+                ctl.CTxtIP.Text = "127.0.0.2"
+                Click(ctl.BtnNetworkOk)
+                Assert.True(F.WaitFor(Function() F.Box.IP = "127.0.0.2"))
+                Click(ctl.BtnAidSearch)
+                Assert.True(F.WaitFor(Function() ctl.SelectedIP = "127.0.0.2" AndAlso ctl.BtnAidRestart.Enabled))
+                Dim restarts As Integer = F.Box.Restarts
+                Click(ctl.BtnAidRestart)
+                Assert.True(F.WaitFor(Function() F.Box.Restarts = restarts + 1))
+            Finally
+                RemoveHandler F.Aid.AidSoughtEvent, sought
+                ctl.StopTimer()
+                F.Aid.AidNetworkModify(MAC, "127.0.0.2", IP, "255.0.0.0", IP)
+                F.WaitFor(Function() F.Box.IP = IP)
+            End Try
+        End Using
     End Sub
 
     <Fact>
