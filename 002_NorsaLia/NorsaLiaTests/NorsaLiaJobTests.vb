@@ -17,6 +17,25 @@ Friend Class GrantingLicense
     End Property
 End Class
 
+''' <summary>
+''' Runs posted work on pool threads, as a caller without a window does, and keeps what it throws:
+''' there that ends the process (this test host's legacy policy would let it pass unseen).
+''' </summary>
+Friend Class PoolContext
+    Inherits Threading.SynchronizationContext
+    Public ReadOnly Thrown As New Concurrent.ConcurrentQueue(Of Exception)
+    Public Overrides Sub Post(d As Threading.SendOrPostCallback, state As Object)
+        Threading.ThreadPool.QueueUserWorkItem(Sub()
+                                                   SetSynchronizationContext(Me)
+                                                   Try
+                                                       d(state)
+                                                   Catch ex As Exception
+                                                       Thrown.Enqueue(ex)
+                                                   End Try
+                                               End Sub)
+    End Sub
+End Class
+
 ' One class: the tests share NorsaLia's licence holder, so they must not run side by side.
 Public Class NorsaLiaJobTests
 
@@ -58,12 +77,14 @@ Public Class NorsaLiaJobTests
     End Sub
 
     <Fact>
-    Public Sub ClsSocket_ReceivesMessagesAndFilesFromAClient_AndTheLicenceRefusesOtherwise()
+    Public Sub ClsSocket_ReceivesMessagesAndFilesFromAClient_ServesAgainAfterAStop_AndTheLicenceRefusesOtherwise()
         G_License = New GSLicense.ClsLicense("")
         Assert.Equal("Unauthorized!", Assert.Throws(Of Exception)(Function() New ClsUdp()).Message)
         Assert.Equal("Unauthorized!", Assert.Throws(Of Exception)(Function() New ClsSocket()).Message)
 
         G_License = New GrantingLicense
+        Dim context As New PoolContext
+        Threading.SynchronizationContext.SetSynchronizationContext(context)
         Dim port As Integer = FreePort()
         Dim server As New ClsSocket("127.0.0.1", port)
         Dim messages As New Concurrent.ConcurrentQueue(Of String)
@@ -82,6 +103,16 @@ Public Class NorsaLiaJobTests
             Assert.Equal("127.0.0.1|hello" & vbCrLf & "world", messages.First())
             Assert.Equal(IO.Path.GetFileName(file) & "|" & New String("x"c, 20000), files.First())
             client.Close()
+            ' Stopped, the server leaves the process running; started again, it serves on the same port.
+            server.Abort()
+            server.Start()
+            client = New ClsSocketClient
+            client.MyBaseSocket.Connect(New IPEndPoint(IPAddress.Loopback, port))
+            Assert.True(client.Send(StringToBytes("again")))
+            WaitFor(Function() messages.Count > 1)
+            Assert.Equal("127.0.0.1|again", messages.Last())
+            client.Close()
+            Assert.Empty(context.Thrown)
         Finally
             server.Abort()
         End Try

@@ -59,7 +59,10 @@ Public Class ClsSocket
                 RaiseEvent ReceivedMsgEvent(result.socket, result.ip, result.port, result.msg)
             End If
         End While
-        m_Bw.RunWorkerAsync()
+        ' Only the running server's worker goes on: Abort clears m_Bw, Start replaces it.
+        If sender Is m_Bw Then
+            CType(sender, BackgroundWorker).RunWorkerAsync()
+        End If
     End Sub
 
 
