@@ -118,6 +118,63 @@ Public Class NorsaLiaJobTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ClsTcpClient_LogsInAndGetsAStringAnswered()
+        G_License = New GrantingLicense
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim server = Threading.Tasks.Task.Run(Sub() ServeFramedTcp(listener, Function(data) If(data = "sys", "KEY-1", "ECHO:" & data)))
+        Try
+            Dim key As String = "sys"
+            Dim client As New ClsTcpClient("127.0.0.1", CType(listener.LocalEndpoint, IPEndPoint).Port, ModNetwork.TcpClientModeEnum.Read, "XX", key)
+            Assert.Equal("KEY-1", key)
+            Dim reply As String = ""
+            client.SendString("hello camera", reply)
+            Assert.Equal("ECHO:hello camera", reply)
+            client.Close()
+            Assert.True(server.Wait(5000))
+        Finally
+            listener.Stop()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The peer of ClsTcpClient's framed exchange for one connection: acknowledges start, units and end,
+    ''' then sends back answer(the text sent) in one unit. Its frames are 1024 bytes, step code at 16.
+    ''' </summary>
+    Private Shared Sub ServeFramedTcp(listener As TcpListener, answer As Func(Of String, String))
+        Using s As Socket = listener.AcceptSocket()
+            Dim frame(1023) As Byte
+            Dim data As String = ""
+            Dim answered As Boolean = False
+            While s.Receive(frame) > 0
+                Dim received As String = Text.Encoding.UTF8.GetString(frame)
+                Select Case received.Substring(16, 2)
+                    Case "05" : data = "" : answered = False : s.Send(TcpFrame("06", ""))
+                    Case "02" : s.Send(TcpFrame("06", ""))
+                    Case "00" : data &= received.Substring(30).TrimEnd(ChrW(0)) : s.Send(TcpFrame("06", ""))
+                    Case "04" : If Not answered Then s.Send(TcpFrame("05", ""))
+                    Case "06"
+                        If answered Then
+                            s.Send(TcpFrame("04", ""))
+                        Else
+                            answered = True
+                            s.Send(TcpFrame("02", ""))
+                            s.Send(TcpFrame("00", answer(data)))
+                        End If
+                End Select
+                Array.Clear(frame, 0, frame.Length)
+            End While
+        End Using
+    End Sub
+
+    Private Shared Function TcpFrame(code As String, payload As String) As Byte()
+        Dim frame(1023) As Byte
+        Text.Encoding.UTF8.GetBytes("XX".PadRight(16, "0"c) & code).CopyTo(frame, 0)
+        Text.Encoding.UTF8.GetBytes(payload).CopyTo(frame, 30)
+        Return frame
+    End Function
+
     Private Shared Function Checksum(body As String) As String
         Dim sum As Integer = 0
         For Each c As Char In body

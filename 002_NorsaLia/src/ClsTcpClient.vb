@@ -158,7 +158,7 @@ Public Class ClsTcpClient
         Dim rcvbuffer() As Byte = Nothing
         CustomSend(text.Encoding.utf8.getbytes(str), TcpClientCommandEnum.CMD_STRING, rcvbuffer)
         If Not rcvbuffer Is Nothing Then
-            rcvstr = text.Encoding.utf8.getstring(rcvbuffer)
+            rcvstr = Replace(text.Encoding.utf8.getstring(rcvbuffer), vbNullChar, "")
         End If
     End Sub
 
