@@ -175,6 +175,34 @@ Public Class NorsaLiaJobTests
         Return frame
     End Function
 
+    <Fact>
+    Public Sub ClsHttp_GetAndPostSendTheCallersUserAgentContentTypeAndHeaders()
+        Dim host As String = "127.0.0.1:" & FreePort()
+        Dim listener As New HttpListener
+        listener.Prefixes.Add("http://" & host & "/")
+        listener.Start()
+        ' The server answers with what it received.
+        Dim server = Threading.Tasks.Task.Run(
+            Sub()
+                For i As Integer = 1 To 2
+                    Dim c As HttpListenerContext = listener.GetContext()
+                    Dim body As Byte() = Text.Encoding.UTF8.GetBytes(c.Request.HttpMethod & "|" & c.Request.UserAgent & "|" & c.Request.ContentType & "|" & c.Request.Headers("Authorization"))
+                    c.Response.OutputStream.Write(body, 0, body.Length)
+                    c.Response.Close()
+                Next
+            End Sub)
+        Try
+            ' As SysCGI's OSD calls it: one header collection for both requests.
+            Dim headers As New WebHeaderCollection
+            headers.Add("Authorization", "Basic dXNlcjpwYXNz")
+            Dim http As New ClsHttp
+            Assert.Equal("GET|IPC_CGI|text/html|Basic dXNlcjpwYXNz", http.HttpGet("http://" & host & "/cgi-bin/param.cgi?action=list", "IPC_CGI", host, "text/html", headers))
+            Assert.Equal("POST|IPC_CGI|text/html|Basic dXNlcjpwYXNz", http.HttpPost("http://" & host & "/cgi-bin/param.cgi?action=update", "IPC_CGI", host, "text/html", headers, "a=1"))
+        Finally
+            listener.Stop()
+        End Try
+    End Sub
+
     Private Shared Function Checksum(body As String) As String
         Dim sum As Integer = 0
         For Each c As Char In body

@@ -118,10 +118,10 @@ Public Class ClsHttp
         request.Accept = ""
         request.AllowAutoRedirect = False
 
+        request.Headers = headers
         request.UserAgent = userAgent
         request.Host = host
         request.ContentType = contentType
-        request.Headers = headers
 
         response = request.GetResponse()
         responseStream = response.GetResponseStream()
@@ -149,10 +149,10 @@ Public Class ClsHttp
         request.AllowAutoRedirect = False
 
 
+        If headers IsNot Nothing Then request.Headers = headers
         If userAgent <> "" Then request.UserAgent = userAgent
         If host <> "" Then request.Host = host
         If contentType <> "" Then request.ContentType = contentType
-        If headers IsNot Nothing Then request.Headers = headers
 
         postData = Encoding.UTF8.GetBytes(data)
         request.ContentLength = postData.Length
