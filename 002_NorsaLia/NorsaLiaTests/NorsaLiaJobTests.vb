@@ -17,6 +17,25 @@ Friend Class GrantingLicense
     End Property
 End Class
 
+''' <summary>
+''' Runs posted work on pool threads, as a caller without a window does, and keeps what it throws:
+''' there that ends the process (this test host's legacy policy would let it pass unseen).
+''' </summary>
+Friend Class PoolContext
+    Inherits Threading.SynchronizationContext
+    Public ReadOnly Thrown As New Concurrent.ConcurrentQueue(Of Exception)
+    Public Overrides Sub Post(d As Threading.SendOrPostCallback, state As Object)
+        Threading.ThreadPool.QueueUserWorkItem(Sub()
+                                                   SetSynchronizationContext(Me)
+                                                   Try
+                                                       d(state)
+                                                   Catch ex As Exception
+                                                       Thrown.Enqueue(ex)
+                                                   End Try
+                                               End Sub)
+    End Sub
+End Class
+
 ' One class: the tests share NorsaLia's licence holder, so they must not run side by side.
 Public Class NorsaLiaJobTests
 
@@ -58,12 +77,14 @@ Public Class NorsaLiaJobTests
     End Sub
 
     <Fact>
-    Public Sub ClsSocket_ReceivesMessagesAndFilesFromAClient_AndTheLicenceRefusesOtherwise()
+    Public Sub ClsSocket_ReceivesMessagesAndFilesFromAClient_ServesAgainAfterAStop_AndTheLicenceRefusesOtherwise()
         G_License = New GSLicense.ClsLicense("")
         Assert.Equal("Unauthorized!", Assert.Throws(Of Exception)(Function() New ClsUdp()).Message)
         Assert.Equal("Unauthorized!", Assert.Throws(Of Exception)(Function() New ClsSocket()).Message)
 
         G_License = New GrantingLicense
+        Dim context As New PoolContext
+        Threading.SynchronizationContext.SetSynchronizationContext(context)
         Dim port As Integer = FreePort()
         Dim server As New ClsSocket("127.0.0.1", port)
         Dim messages As New Concurrent.ConcurrentQueue(Of String)
@@ -82,8 +103,103 @@ Public Class NorsaLiaJobTests
             Assert.Equal("127.0.0.1|hello" & vbCrLf & "world", messages.First())
             Assert.Equal(IO.Path.GetFileName(file) & "|" & New String("x"c, 20000), files.First())
             client.Close()
+            ' Stopped, the server leaves the process running; started again, it serves on the same port.
+            server.Abort()
+            server.Start()
+            client = New ClsSocketClient
+            client.MyBaseSocket.Connect(New IPEndPoint(IPAddress.Loopback, port))
+            Assert.True(client.Send(StringToBytes("again")))
+            WaitFor(Function() messages.Count > 1)
+            Assert.Equal("127.0.0.1|again", messages.Last())
+            client.Close()
+            Assert.Empty(context.Thrown)
         Finally
             server.Abort()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ClsTcpClient_LogsInAndGetsAStringAnswered()
+        G_License = New GrantingLicense
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim server = Threading.Tasks.Task.Run(Sub() ServeFramedTcp(listener, Function(data) If(data = "sys", "KEY-1", "ECHO:" & data)))
+        Try
+            Dim key As String = "sys"
+            Dim client As New ClsTcpClient("127.0.0.1", CType(listener.LocalEndpoint, IPEndPoint).Port, ModNetwork.TcpClientModeEnum.Read, "XX", key)
+            Assert.Equal("KEY-1", key)
+            Dim reply As String = ""
+            client.SendString("hello camera", reply)
+            Assert.Equal("ECHO:hello camera", reply)
+            client.Close()
+            Assert.True(server.Wait(5000))
+        Finally
+            listener.Stop()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The peer of ClsTcpClient's framed exchange for one connection: acknowledges start, units and end,
+    ''' then sends back answer(the text sent) in one unit. Its frames are 1024 bytes, step code at 16.
+    ''' </summary>
+    Private Shared Sub ServeFramedTcp(listener As TcpListener, answer As Func(Of String, String))
+        Using s As Socket = listener.AcceptSocket()
+            Dim frame(1023) As Byte
+            Dim data As String = ""
+            Dim answered As Boolean = False
+            While s.Receive(frame) > 0
+                Dim received As String = Text.Encoding.UTF8.GetString(frame)
+                Select Case received.Substring(16, 2)
+                    Case "05" : data = "" : answered = False : s.Send(TcpFrame("06", ""))
+                    Case "02" : s.Send(TcpFrame("06", ""))
+                    Case "00" : data &= received.Substring(30).TrimEnd(ChrW(0)) : s.Send(TcpFrame("06", ""))
+                    Case "04" : If Not answered Then s.Send(TcpFrame("05", ""))
+                    Case "06"
+                        If answered Then
+                            s.Send(TcpFrame("04", ""))
+                        Else
+                            answered = True
+                            s.Send(TcpFrame("02", ""))
+                            s.Send(TcpFrame("00", answer(data)))
+                        End If
+                End Select
+                Array.Clear(frame, 0, frame.Length)
+            End While
+        End Using
+    End Sub
+
+    Private Shared Function TcpFrame(code As String, payload As String) As Byte()
+        Dim frame(1023) As Byte
+        Text.Encoding.UTF8.GetBytes("XX".PadRight(16, "0"c) & code).CopyTo(frame, 0)
+        Text.Encoding.UTF8.GetBytes(payload).CopyTo(frame, 30)
+        Return frame
+    End Function
+
+    <Fact>
+    Public Sub ClsHttp_GetAndPostSendTheCallersUserAgentContentTypeAndHeaders()
+        Dim host As String = "127.0.0.1:" & FreePort()
+        Dim listener As New HttpListener
+        listener.Prefixes.Add("http://" & host & "/")
+        listener.Start()
+        ' The server answers with what it received.
+        Dim server = Threading.Tasks.Task.Run(
+            Sub()
+                For i As Integer = 1 To 2
+                    Dim c As HttpListenerContext = listener.GetContext()
+                    Dim body As Byte() = Text.Encoding.UTF8.GetBytes(c.Request.HttpMethod & "|" & c.Request.UserAgent & "|" & c.Request.ContentType & "|" & c.Request.Headers("Authorization"))
+                    c.Response.OutputStream.Write(body, 0, body.Length)
+                    c.Response.Close()
+                Next
+            End Sub)
+        Try
+            ' As SysCGI's OSD calls it: one header collection for both requests.
+            Dim headers As New WebHeaderCollection
+            headers.Add("Authorization", "Basic dXNlcjpwYXNz")
+            Dim http As New ClsHttp
+            Assert.Equal("GET|IPC_CGI|text/html|Basic dXNlcjpwYXNz", http.HttpGet("http://" & host & "/cgi-bin/param.cgi?action=list", "IPC_CGI", host, "text/html", headers))
+            Assert.Equal("POST|IPC_CGI|text/html|Basic dXNlcjpwYXNz", http.HttpPost("http://" & host & "/cgi-bin/param.cgi?action=update", "IPC_CGI", host, "text/html", headers, "a=1"))
+        Finally
+            listener.Stop()
         End Try
     End Sub
 
