@@ -112,4 +112,19 @@ Public Class MonitorTests
         End Using
     End Sub
 
+    ''' <summary>The network pass with Preload on, on a camera whose web side gives no ONVIF or CGI
+    ''' login (the NVR has none): it logs the camera in and completes.</summary>
+    <Fact>
+    Public Sub NetworkPassWithPreloadTakesACameraWithoutAWebLogin()
+        G_Config.Preload = True
+        Dim nvr As New ClsDBDevices.DBDeviceInfo With {.DeviceID = G_Devices.GetNewDeviceID(), .DeviceName = "Yard NVR", .DeviceType = ClsDBDevices.DeviceTypeEnum.IPC,
+            .DeviceIP = "127.0.0.2", .DevicePort = 8000, .UserName = "admin", .Password = "nvr12345", .LoginID = -1}
+        Assert.True(G_Devices.Add(nvr))
+        Dim checked = DeviceNetworkCheck().Single(Function(d) d.DeviceID = nvr.DeviceID)
+        Assert.Equal(ClsDBDevices.DeviceStatusEnum.Online, checked.DeviceStatus)
+        Assert.True(checked.LoginID >= 0)
+        Assert.Null(checked.OSDs)
+        ClsHCNet.NET_DVR_Logout(checked.LoginID)
+    End Sub
+
 End Class

@@ -846,7 +846,7 @@ Public Module ModMain
 					Next
 
 					devInfo.OSDs = osds
-				ElseIf devInfo.CGI IsNot Nothing AndAlso devInfo.CGI.Param.OSD IsNot Nothing Then
+				ElseIf devInfo.CGI IsNot Nothing AndAlso devInfo.CGI.Param.OSD.OSDs IsNot Nothing Then
 					Dim osds As ClsDBDevices.DBDeviceInfo.OSDInfoStructure() = Nothing
 					devInfo.CGI.Param.OSD.GetOSDs()
 					For Each osd As SysCGI.Param.ClsOSD.OSDStructure In devInfo.CGI.Param.OSD.OSDs.Values
