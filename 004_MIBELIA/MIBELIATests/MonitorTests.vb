@@ -43,6 +43,7 @@ Public Class MonitorTests
         Next
         ClsHCNet.NET_DVR_Logout(m_Dev.LoginID)
         DisposeHCNetSDK()
+        If m_Dev.ICAMFeatureForm IsNot Nothing Then m_Dev.ICAMFeatureForm.Dispose()
         m_Frm.Dispose()
         UseDevicesFile(Nothing)
         GrantingLicense.Grant(False)
@@ -125,6 +126,31 @@ Public Class MonitorTests
         Assert.True(checked.LoginID >= 0)
         Assert.Null(checked.OSDs)
         ClsHCNet.NET_DVR_Logout(checked.LoginID)
+    End Sub
+
+    ''' <summary>A delayed tile (1 s) opened on the shown main window before any network pass: the
+    ''' tile's feature window is made, and its worker waits out each packet's delay without keeping a
+    ''' processor busy.</summary>
+    <Fact>
+    Public Sub DelayedTileBeforeThePassWaitsOutItsDelayIdly()
+        Dim tile As CtlMonitor = m_Frm.CtlMonitors1.SelectedMonitor
+        m_Frm.Show()
+        Dim delayed As Boolean = False
+        AddHandler m_Frm.CtlMonitors1.MonitorDelayed, Sub(i, d) delayed = True
+        Assert.True(tile.DelayPreview(m_Dev, 0, 1))
+        Assert.True(Pump(Function() delayed))
+        Assert.NotNull(m_Dev.ICAMFeatureForm)
+        ' The worker starts the player on this thread; then this thread rests while the process's
+        ' processor time is taken.
+        Dim playing As Date = Now.AddSeconds(1.5)
+        Assert.True(Pump(Function() Now > playing))
+        Dim cpu As TimeSpan = Process.GetCurrentProcess().TotalProcessorTime
+        Threading.Thread.Sleep(1000)
+        Assert.InRange((Process.GetCurrentProcess().TotalProcessorTime - cpu).TotalMilliseconds, 0, 500)
+        ' The worker ends once the tile stops; its end is reported on this thread.
+        Dim worker = CType(GetType(CtlMonitor).GetField("_m_BWDelayPreview", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(tile), ComponentModel.BackgroundWorker)
+        tile.StopRealPlay()
+        Assert.True(Pump(Function() Not worker.IsBusy))
     End Sub
 
 End Class

@@ -559,7 +559,7 @@ Partial Public Class CtlMonitor
                                         ' interval. With a 5000 ms delay, a packet stamped at t
                                         ' plays at about t + 5 s.
                                         Do While (Now - realData.dt).TotalMilliseconds < TmrDelayPreview.Interval
-                                            Application.DoEvents()
+                                            Thread.Sleep(1)
                                         Loop
                                         If isPlaying Then
                                             ClsPlayCtrl.PlayM4_InputData(m_PlayerPort, realData.pBuffer, realData.dwBufSize)

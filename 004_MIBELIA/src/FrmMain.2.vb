@@ -487,6 +487,7 @@ Partial Public Class FrmMain
         CtlMenus1.SelectedMonitorPlayHandle = CtlMonitors1.Monitors(index).PlayHandle
         CtlMenus1.SetStreamDealy(CtlMonitors1.Monitors(index).StreamType, CtlMonitors1.Monitors(index).DelayTime)
         '更新ICAM对话框
+        InitFeatureForm(devInfo)
         devInfo.ICAMFeatureForm.DeviceInfo = devInfo
         devInfo.ICAMFeatureForm.InitDeviceInfo()
         ' A delayed event also counts as a new connection, the same as MonitorConnected.
