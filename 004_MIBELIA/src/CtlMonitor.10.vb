@@ -581,6 +581,8 @@ Partial Public Class CtlMonitor
                     Else
                         Dim a As Integer = 1
                     End If
+                Else
+                    Thread.Sleep(1)
                 End If
             Catch ex As Exception
                 Dim a As Integer = 1
