@@ -153,4 +153,27 @@ Public Class MonitorTests
         Assert.True(Pump(Function() Not worker.IsBusy))
     End Sub
 
+    ''' <summary>Record "save as" on a tile: the clip is the name entered (&lt;name&gt;\&lt;name&gt;.mp4, in the
+    ''' folder's catalogue), so the same name again asks to overwrite; the catalogue lists clips only.</summary>
+    <Fact>
+    Public Sub RecordSaveAsNamesTheClip()
+        Dim tile As CtlMonitor = OpenTile()
+        tile.Size = New Size(704, 576)
+        Dim folder As String = Path.Combine(G_Config.RecordSaveAs, "gate")
+        Dim saveAs = Sub()
+                         MainWindowTests.Click(tile.LblRecordSaveAs)
+                         tile.CTxtRecSaveAs.Text = "gate"
+                         MainWindowTests.Click(tile.BtnRecSaveAsOK)
+                         Threading.Thread.Sleep(500)
+                         MainWindowTests.Click(tile.LblRecord)
+                         Assert.True(File.Exists(Path.Combine(folder, "gate.mp4")))
+                     End Sub
+        Using dialogs As New Dialogs()
+            saveAs()
+            saveAs()
+            Assert.Single(dialogs.Boxes)
+        End Using
+        Assert.All(File.ReadAllLines(Path.Combine(folder, "gate.dat")), Sub(l) Assert.EndsWith("gate.mp4|", l))
+    End Sub
+
 End Class

@@ -321,9 +321,9 @@ Partial Public Class CtlMonitor
                     m_VideoFolder = String.Format("{0}\{1}\{2}_{3}_{4}\{5}", G_Config.RecordFolder, Format(m_VideoStartTime, "yyyyMMdd"), m_DevInfo.DeviceIP, m_DevInfo.DevicePort, m_DevInfo.Channel, Format(m_VideoStartTime, "yyyyMMddHHmmss"))
                 End If
             End If
-            ' This 17-digit start stamp is the prefix the after-record worker uses to find this
-            ' recording's files.
-            m_VideoFileName = Format(m_VideoStartTime, "yyyyMMddHHmmssfff")
+            ' This 17-digit start stamp (in save-as mode the name entered) is the prefix the
+            ' after-record worker uses to find this recording's files.
+            m_VideoFileName = If(m_IsRecordSaveAs, Path.GetFileNameWithoutExtension(m_RecordSaveAsPath), Format(m_VideoStartTime, "yyyyMMddHHmmssfff"))
 
             If Not Directory.Exists(m_VideoFolder) Then
                 Directory.CreateDirectory(m_VideoFolder)
@@ -483,8 +483,9 @@ Partial Public Class CtlMonitor
             For Each f In files
                 tmpName = Path.GetFileNameWithoutExtension(f)
                 ' This matches the base file and any split segments that start with the base name,
-                ' e.g. "<name>_1.mp4".
-                If tmpName = m_VideoFileName OrElse tmpName.StartsWith(m_VideoFileName) Then
+                ' e.g. "<name>_1.mp4", but not the folder's catalogue, which in save-as mode shares
+                ' the name.
+                If (tmpName = m_VideoFileName OrElse tmpName.StartsWith(m_VideoFileName)) AndAlso Path.GetExtension(f) <> ".dat" Then
                     If m_IsRecording Then
                         ' While recording, a lone file is the one still being written and is left
                         ' alone.
