@@ -62,8 +62,12 @@ Public Class MonitorTests
         Return True
     End Function
 
+    ''' <summary>Opens the tile; the PTZ pad then asks the device for its abilities off the UI thread,
+    ''' and that worker's end comes back to this thread.</summary>
     Private Function OpenTile() As CtlMonitor
         Assert.True(m_Frm.CtlMonitors1.ConnectRealPlay(m_Dev, 1, 0) >= 0)
+        Dim worker = CType(GetType(CtlPTZ).GetField("_m_InitPresetBW", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m_Frm.CtlMenus1.CtlPTZ1), ComponentModel.BackgroundWorker)
+        Assert.True(Pump(Function() Not worker.IsBusy))
         Return m_Frm.CtlMonitors1.SelectedMonitor
     End Function
 
@@ -72,9 +76,6 @@ Public Class MonitorTests
     Public Sub PTZPresetsGoToSetAndClearOnTheDevice()
         OpenTile()
         Dim ptz As CtlPTZ = m_Frm.CtlMenus1.CtlPTZ1
-        ' The pad asks the device for its abilities off the UI thread.
-        Dim worker = CType(GetType(CtlPTZ).GetField("_m_InitPresetBW", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(ptz), ComponentModel.BackgroundWorker)
-        Assert.True(Pump(Function() Not worker.IsBusy))
         Using dialogs As New Dialogs()
             For Each act In {(1, ptz.PicGotoPresetSet), (4, ptz.PicSetPresetSet), (2, ptz.PicClearPresetSet)}
                 ptz.PlPresetButton.Tag = act.Item1
@@ -174,6 +175,23 @@ Public Class MonitorTests
             Assert.Single(dialogs.Boxes)
         End Using
         Assert.All(File.ReadAllLines(Path.Combine(folder, "gate.dat")), Sub(l) Assert.EndsWith("gate.mp4|", l))
+    End Sub
+
+    ''' <summary>Rotate (with corridor mode) and an OSD text from a tile reach the camera through the
+    ''' tile's own login, here not the first session of the SDK.</summary>
+    <Fact>
+    Public Sub RotateAndOSDTextReachTheCamera()
+        ' A new session for the camera: the tile's login is then not the SDK's first one (0).
+        ClsHCNet.NET_DVR_Logout(m_Dev.LoginID)
+        Assert.True(HCLoginDevice(m_Dev) > 0)
+        Dim tile As CtlMonitor = OpenTile()
+        tile.SetRotate()
+        tile.SetOSDText(1, "Yard side", 16, 64)
+        Dim doc As New XmlDocument()
+        doc.Load(m_Devices)
+        Dim dev = CType(doc.SelectSingleNode("//device[@name='Gate PTZ']"), XmlElement)
+        Assert.Equal({"90", "1"}, {dev.GetAttribute("rotate"), dev.GetAttribute("corridor")})
+        Assert.Equal("Yard side", dev.SelectSingleNode("osd[@no='1']").InnerText)
     End Sub
 
 End Class

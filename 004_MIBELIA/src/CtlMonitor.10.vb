@@ -22,13 +22,13 @@ Partial Public Class CtlMonitor
         Dim vPoint As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(vNetDvrCorridorMode))
         Marshal.StructureToPtr(vNetDvrCorridorMode, vPoint, False)
         '鳳龰隙秶陔崝賦壽資桶
-        Dim vBResult As Boolean = ClsHCNet.NET_DVR_GetDVRConfig(m_HCUserID, 3354, 1, vPoint, system.runtime.interopservices.marshal.sizeof(vNetDvrCorridorMode), vDwReturn)
+        Dim vBResult As Boolean = ClsHCNet.NET_DVR_GetDVRConfig(m_DevInfo.LoginID, 3354, 1, vPoint, system.runtime.interopservices.marshal.sizeof(vNetDvrCorridorMode), vDwReturn)
         vNetDvrCorridorMode.byEnableCorridorMode = 1
 
         Dim vPoint2 As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(vNetDvrCorridorMode))
         Marshal.StructureToPtr(vNetDvrCorridorMode, vPoint2, False)
         '扴崝賦壽資桶
-        vBResult = ClsHCNet.NET_DVR_SetDVRConfig(m_HCUserID, 3355, 1, vPoint2, system.runtime.interopservices.marshal.sizeof(vNetDvrCorridorMode))
+        vBResult = ClsHCNet.NET_DVR_SetDVRConfig(m_DevInfo.LoginID, 3355, 1, vPoint2, system.runtime.interopservices.marshal.sizeof(vNetDvrCorridorMode))
         Marshal.FreeCoTaskMem(vPoint)
         Marshal.FreeCoTaskMem(vPoint2)
     End Sub

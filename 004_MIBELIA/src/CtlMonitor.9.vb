@@ -717,7 +717,7 @@ Partial Public Class CtlMonitor
         Dim cfgUint As Integer = 0
         Dim buffer As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(osdtxt))  '分配非托管缓冲区
         Marshal.StructureToPtr(osdtxt, buffer, False)
-        Dim res As Boolean = ClsHCNet.NET_DVR_GetDVRConfig(m_HCUserID, ClsHCNet.NET_DVR_GET_SHOWSTRING_V30, 1, buffer, CUInt(Marshal.SizeOf(osdtxt)), CUInt(cfgUint))
+        Dim res As Boolean = ClsHCNet.NET_DVR_GetDVRConfig(m_DevInfo.LoginID, ClsHCNet.NET_DVR_GET_SHOWSTRING_V30, 1, buffer, CUInt(Marshal.SizeOf(osdtxt)), CUInt(cfgUint))
 
         osdtxt = CType(Marshal.PtrToStructure(buffer, GetType(ClsHCNet.NET_DVR_SHOWSTRING_V30)), ClsHCNet.NET_DVR_SHOWSTRING_V30)
         ' An index past the array leaves every slot unchanged, but the config is still written
@@ -735,7 +735,7 @@ Partial Public Class CtlMonitor
         Dim dwSizes As Integer = Marshal.SizeOf(osdtxt)
         Dim ptrStructure As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(osdtxt)) '分配非托管缓冲区
         Marshal.StructureToPtr(osdtxt, ptrStructure, False)
-        res = ClsHCNet.NET_DVR_SetDVRConfig(m_HCUserID, ClsHCNet.NET_DVR_SET_SHOWSTRING_V30, 1, ptrStructure, CUInt(Marshal.SizeOf(osdtxt)))
+        res = ClsHCNet.NET_DVR_SetDVRConfig(m_DevInfo.LoginID, ClsHCNet.NET_DVR_SET_SHOWSTRING_V30, 1, ptrStructure, CUInt(Marshal.SizeOf(osdtxt)))
         Marshal.FreeCoTaskMem(buffer)
         Marshal.FreeCoTaskMem(ptrStructure)
     End Sub
@@ -760,14 +760,14 @@ Partial Public Class CtlMonitor
         Dim cfgUint As Integer = 0
         Dim buffer As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(cameraConfig))  '分配非托管缓冲区
         Marshal.StructureToPtr(cameraConfig, buffer, False)
-        Dim res As Boolean = ClsHCNet.NET_DVR_GetDVRConfig(m_HCUserID, 3007, 1, buffer, CUInt(Marshal.SizeOf(cameraConfig)), CUInt(cfgUint))
+        Dim res As Boolean = ClsHCNet.NET_DVR_GetDVRConfig(m_DevInfo.LoginID, 3007, 1, buffer, CUInt(Marshal.SizeOf(cameraConfig)), CUInt(cfgUint))
         EnabledCorridorMode()
         cameraConfig.fRotateAngle = 90
 
 
         Dim ptrStructure As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(cameraConfig)) '分配非托管缓冲区
         Marshal.StructureToPtr(cameraConfig, ptrStructure, False)
-        res = ClsHCNet.NET_DVR_SetDVRConfig(m_HCUserID, 3008, 1, ptrStructure, CUInt(Marshal.SizeOf(cameraConfig)))
+        res = ClsHCNet.NET_DVR_SetDVRConfig(m_DevInfo.LoginID, 3008, 1, ptrStructure, CUInt(Marshal.SizeOf(cameraConfig)))
         Marshal.FreeCoTaskMem(buffer)
         Marshal.FreeCoTaskMem(ptrStructure)
 
