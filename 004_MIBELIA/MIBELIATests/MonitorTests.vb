@@ -194,4 +194,21 @@ Public Class MonitorTests
         Assert.Equal("Yard side", dev.SelectSingleNode("osd[@no='1']").InnerText)
     End Sub
 
+    ''' <summary>Two-way talk on the SDK's first sessions (stream and talk handle 0, as after a start):
+    ''' Talk starts, and stops again.</summary>
+    <Fact>
+    Public Sub TalkStartsAndStopsOnFirstSessions()
+        ' The stand-in counts its handles from 0 through the whole run; here they begin again.
+        For Each counter In {"m_NextPlay", "m_NextTalk"}
+            GetType(ClsHCNet).BaseType.GetField(counter, BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, 0)
+        Next
+        Dim tile As CtlMonitor = OpenTile()
+        Assert.Equal(0, tile.PlayHandle)
+        Dim talk = CType(GetType(CtlMonitor).GetField("_TsmiTalk", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(tile), ToolStripMenuItem)
+        talk.PerformClick()
+        Assert.True(talk.Checked)
+        talk.PerformClick()
+        Assert.False(talk.Checked)
+    End Sub
+
 End Class

@@ -273,9 +273,8 @@ Partial Public Class CtlMonitor
 
 #Region "开始/关闭语音对讲"
     Private Sub TsmiTalk_Click(sender As Object, e As EventArgs) Handles TsmiTalk.Click
-        ' Talk requires a handle above 0, so a handle of 0 is rejected here even though other
-        ' handlers accept it.
-        If m_PlayHandle <= 0 Then Return
+        ' Talk needs an open stream; handle 0 is one, as for the other handlers.
+        If m_PlayHandle < 0 Then Return
 
         If TsmiTalk.Checked Then
             If ClsHCNet.NET_DVR_StopVoiceCom(m_iTalkhandle) Then
@@ -283,8 +282,8 @@ Partial Public Class CtlMonitor
             End If
         Else
             m_iTalkhandle = ClsHCNet.NET_DVR_StartVoiceCom(m_DevInfo.LoginID, Nothing, 0)
-            ' Only a handle above 0 marks talk as started.
-            If m_iTalkhandle > 0 Then
+            ' Any handle but the SDK's failure value -1 marks talk as started.
+            If m_iTalkhandle >= 0 Then
                 TsmiTalk.Checked = True
             End If
         End If
