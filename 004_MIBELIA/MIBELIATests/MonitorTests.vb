@@ -8,8 +8,9 @@ Imports MIBELIA
 
 ''' <summary>
 ''' The live view's jobs in the main window, on a network camera of the SDK stand-in: the tile opens
-''' as the device tree opens it (CtlMonitors.ConnectRealPlay), the PTZ pad and the OSD editor act on
-''' it. The stand-in's devices file is a temp copy (it writes presets back).
+''' as the device tree opens it (CtlMonitors.ConnectRealPlay), the PTZ pad, the OSD editor, recording,
+''' rotate and talk act on it; a delayed tile and the network pass. The stand-in's devices file is a
+''' temp copy (it writes presets, rotate and OSD texts back).
 ''' </summary>
 Public Class MonitorTests
     Implements IDisposable
