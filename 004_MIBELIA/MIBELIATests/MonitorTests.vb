@@ -8,8 +8,9 @@ Imports MIBELIA
 
 ''' <summary>
 ''' The live view's jobs in the main window, on a network camera of the SDK stand-in: the tile opens
-''' as the device tree opens it (CtlMonitors.ConnectRealPlay), the PTZ pad and the OSD editor act on
-''' it. The stand-in's devices file is a temp copy (it writes presets back).
+''' as the device tree opens it (CtlMonitors.ConnectRealPlay), the PTZ pad, the OSD editor, recording,
+''' rotate and talk act on it; a delayed tile and the network pass. The stand-in's devices file is a
+''' temp copy (it writes presets, rotate and OSD texts back).
 ''' </summary>
 Public Class MonitorTests
     Implements IDisposable
@@ -43,6 +44,7 @@ Public Class MonitorTests
         Next
         ClsHCNet.NET_DVR_Logout(m_Dev.LoginID)
         DisposeHCNetSDK()
+        If m_Dev.ICAMFeatureForm IsNot Nothing Then m_Dev.ICAMFeatureForm.Dispose()
         m_Frm.Dispose()
         UseDevicesFile(Nothing)
         GrantingLicense.Grant(False)
@@ -131,6 +133,103 @@ Public Class MonitorTests
             Dim after = New SysCGI.ClsCGI(camera.Host, "admin", "Cam-12345").Param.OSD.OSDs.Values.Select(Function(o) o.Token & "@" & o.Pos.X & "," & o.Pos.Y).ToList()
             Assert.Equal(before, after)
         End Using
+    End Sub
+
+    ''' <summary>The network pass with Preload on, on a camera whose web side gives no ONVIF or CGI
+    ''' login (the NVR has none): it logs the camera in and completes.</summary>
+    <Fact>
+    Public Sub NetworkPassWithPreloadTakesACameraWithoutAWebLogin()
+        G_Config.Preload = True
+        Dim nvr As New ClsDBDevices.DBDeviceInfo With {.DeviceID = G_Devices.GetNewDeviceID(), .DeviceName = "Yard NVR", .DeviceType = ClsDBDevices.DeviceTypeEnum.IPC,
+            .DeviceIP = "127.0.0.2", .DevicePort = 8000, .UserName = "admin", .Password = "nvr12345", .LoginID = -1}
+        Assert.True(G_Devices.Add(nvr))
+        Dim checked = DeviceNetworkCheck().Single(Function(d) d.DeviceID = nvr.DeviceID)
+        Assert.Equal(ClsDBDevices.DeviceStatusEnum.Online, checked.DeviceStatus)
+        Assert.True(checked.LoginID >= 0)
+        Assert.Null(checked.OSDs)
+        ClsHCNet.NET_DVR_Logout(checked.LoginID)
+    End Sub
+
+    ''' <summary>A delayed tile (1 s) opened on the shown main window before any network pass: the
+    ''' tile's feature window is made, and its worker waits out each packet's delay without keeping a
+    ''' processor busy.</summary>
+    <Fact>
+    Public Sub DelayedTileBeforeThePassWaitsOutItsDelayIdly()
+        Dim tile As CtlMonitor = m_Frm.CtlMonitors1.SelectedMonitor
+        m_Frm.Show()
+        Dim delayed As Boolean = False
+        AddHandler m_Frm.CtlMonitors1.MonitorDelayed, Sub(i, d) delayed = True
+        Assert.True(tile.DelayPreview(m_Dev, 0, 1))
+        Assert.True(Pump(Function() delayed))
+        Assert.NotNull(m_Dev.ICAMFeatureForm)
+        ' The worker starts the player on this thread; then this thread rests while the process's
+        ' processor time is taken.
+        Dim playing As Date = Now.AddSeconds(1.5)
+        Assert.True(Pump(Function() Now > playing))
+        Dim cpu As TimeSpan = Process.GetCurrentProcess().TotalProcessorTime
+        Threading.Thread.Sleep(1000)
+        Assert.InRange((Process.GetCurrentProcess().TotalProcessorTime - cpu).TotalMilliseconds, 0, 500)
+        ' The worker ends once the tile stops; its end is reported on this thread.
+        Dim worker = CType(GetType(CtlMonitor).GetField("_m_BWDelayPreview", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(tile), ComponentModel.BackgroundWorker)
+        tile.StopRealPlay()
+        Assert.True(Pump(Function() Not worker.IsBusy))
+    End Sub
+
+    ''' <summary>Record "save as" on a tile: the clip is the name entered (&lt;name&gt;\&lt;name&gt;.mp4, in the
+    ''' folder's catalogue), so the same name again asks to overwrite; the catalogue lists clips only.</summary>
+    <Fact>
+    Public Sub RecordSaveAsNamesTheClip()
+        Dim tile As CtlMonitor = OpenTile()
+        tile.Size = New Size(704, 576)
+        Dim folder As String = Path.Combine(G_Config.RecordSaveAs, "gate")
+        Dim saveAs = Sub()
+                         MainWindowTests.Click(tile.LblRecordSaveAs)
+                         tile.CTxtRecSaveAs.Text = "gate"
+                         MainWindowTests.Click(tile.BtnRecSaveAsOK)
+                         Threading.Thread.Sleep(500)
+                         MainWindowTests.Click(tile.LblRecord)
+                         Assert.True(File.Exists(Path.Combine(folder, "gate.mp4")))
+                     End Sub
+        Using dialogs As New Dialogs()
+            saveAs()
+            saveAs()
+            Assert.Single(dialogs.Boxes)
+        End Using
+        Assert.All(File.ReadAllLines(Path.Combine(folder, "gate.dat")), Sub(l) Assert.EndsWith("gate.mp4|", l))
+    End Sub
+
+    ''' <summary>Rotate (with corridor mode) and an OSD text from a tile reach the camera through the
+    ''' tile's own login, here not the first session of the SDK.</summary>
+    <Fact>
+    Public Sub RotateAndOSDTextReachTheCamera()
+        ' A new session for the camera: the tile's login is then not the SDK's first one (0).
+        ClsHCNet.NET_DVR_Logout(m_Dev.LoginID)
+        Assert.True(HCLoginDevice(m_Dev) > 0)
+        Dim tile As CtlMonitor = OpenTile()
+        tile.SetRotate()
+        tile.SetOSDText(1, "Yard side", 16, 64)
+        Dim doc As New XmlDocument()
+        doc.Load(m_Devices)
+        Dim dev = CType(doc.SelectSingleNode("//device[@name='Gate PTZ']"), XmlElement)
+        Assert.Equal({"90", "1"}, {dev.GetAttribute("rotate"), dev.GetAttribute("corridor")})
+        Assert.Equal("Yard side", dev.SelectSingleNode("osd[@no='1']").InnerText)
+    End Sub
+
+    ''' <summary>Two-way talk on the SDK's first sessions (stream and talk handle 0, as after a start):
+    ''' Talk starts, and stops again.</summary>
+    <Fact>
+    Public Sub TalkStartsAndStopsOnFirstSessions()
+        ' The stand-in counts its handles from 0 through the whole run; here they begin again.
+        For Each counter In {"m_NextPlay", "m_NextTalk"}
+            GetType(ClsHCNet).BaseType.GetField(counter, BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, 0)
+        Next
+        Dim tile As CtlMonitor = OpenTile()
+        Assert.Equal(0, tile.PlayHandle)
+        Dim talk = CType(GetType(CtlMonitor).GetField("_TsmiTalk", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(tile), ToolStripMenuItem)
+        talk.PerformClick()
+        Assert.True(talk.Checked)
+        talk.PerformClick()
+        Assert.False(talk.Checked)
     End Sub
 
 End Class

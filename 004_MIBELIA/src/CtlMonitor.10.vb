@@ -22,13 +22,13 @@ Partial Public Class CtlMonitor
         Dim vPoint As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(vNetDvrCorridorMode))
         Marshal.StructureToPtr(vNetDvrCorridorMode, vPoint, False)
         '鳳龰隙秶陔崝賦壽資桶
-        Dim vBResult As Boolean = ClsHCNet.NET_DVR_GetDVRConfig(m_HCUserID, 3354, 1, vPoint, system.runtime.interopservices.marshal.sizeof(vNetDvrCorridorMode), vDwReturn)
+        Dim vBResult As Boolean = ClsHCNet.NET_DVR_GetDVRConfig(m_DevInfo.LoginID, 3354, 1, vPoint, system.runtime.interopservices.marshal.sizeof(vNetDvrCorridorMode), vDwReturn)
         vNetDvrCorridorMode.byEnableCorridorMode = 1
 
         Dim vPoint2 As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(vNetDvrCorridorMode))
         Marshal.StructureToPtr(vNetDvrCorridorMode, vPoint2, False)
         '扴崝賦壽資桶
-        vBResult = ClsHCNet.NET_DVR_SetDVRConfig(m_HCUserID, 3355, 1, vPoint2, system.runtime.interopservices.marshal.sizeof(vNetDvrCorridorMode))
+        vBResult = ClsHCNet.NET_DVR_SetDVRConfig(m_DevInfo.LoginID, 3355, 1, vPoint2, system.runtime.interopservices.marshal.sizeof(vNetDvrCorridorMode))
         Marshal.FreeCoTaskMem(vPoint)
         Marshal.FreeCoTaskMem(vPoint2)
     End Sub
@@ -559,7 +559,7 @@ Partial Public Class CtlMonitor
                                         ' interval. With a 5000 ms delay, a packet stamped at t
                                         ' plays at about t + 5 s.
                                         Do While (Now - realData.dt).TotalMilliseconds < TmrDelayPreview.Interval
-                                            Application.DoEvents()
+                                            Thread.Sleep(1)
                                         Loop
                                         If isPlaying Then
                                             ClsPlayCtrl.PlayM4_InputData(m_PlayerPort, realData.pBuffer, realData.dwBufSize)
@@ -581,6 +581,8 @@ Partial Public Class CtlMonitor
                     Else
                         Dim a As Integer = 1
                     End If
+                Else
+                    Thread.Sleep(1)
                 End If
             Catch ex As Exception
                 Dim a As Integer = 1

@@ -273,9 +273,8 @@ Partial Public Class CtlMonitor
 
 #Region "开始/关闭语音对讲"
     Private Sub TsmiTalk_Click(sender As Object, e As EventArgs) Handles TsmiTalk.Click
-        ' Talk requires a handle above 0, so a handle of 0 is rejected here even though other
-        ' handlers accept it.
-        If m_PlayHandle <= 0 Then Return
+        ' Talk needs an open stream; handle 0 is one, as for the other handlers.
+        If m_PlayHandle < 0 Then Return
 
         If TsmiTalk.Checked Then
             If ClsHCNet.NET_DVR_StopVoiceCom(m_iTalkhandle) Then
@@ -283,8 +282,8 @@ Partial Public Class CtlMonitor
             End If
         Else
             m_iTalkhandle = ClsHCNet.NET_DVR_StartVoiceCom(m_DevInfo.LoginID, Nothing, 0)
-            ' Only a handle above 0 marks talk as started.
-            If m_iTalkhandle > 0 Then
+            ' Any handle but the SDK's failure value -1 marks talk as started.
+            If m_iTalkhandle >= 0 Then
                 TsmiTalk.Checked = True
             End If
         End If
@@ -717,7 +716,7 @@ Partial Public Class CtlMonitor
         Dim cfgUint As Integer = 0
         Dim buffer As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(osdtxt))  '分配非托管缓冲区
         Marshal.StructureToPtr(osdtxt, buffer, False)
-        Dim res As Boolean = ClsHCNet.NET_DVR_GetDVRConfig(m_HCUserID, ClsHCNet.NET_DVR_GET_SHOWSTRING_V30, 1, buffer, CUInt(Marshal.SizeOf(osdtxt)), CUInt(cfgUint))
+        Dim res As Boolean = ClsHCNet.NET_DVR_GetDVRConfig(m_DevInfo.LoginID, ClsHCNet.NET_DVR_GET_SHOWSTRING_V30, 1, buffer, CUInt(Marshal.SizeOf(osdtxt)), CUInt(cfgUint))
 
         osdtxt = CType(Marshal.PtrToStructure(buffer, GetType(ClsHCNet.NET_DVR_SHOWSTRING_V30)), ClsHCNet.NET_DVR_SHOWSTRING_V30)
         ' An index past the array leaves every slot unchanged, but the config is still written
@@ -735,7 +734,7 @@ Partial Public Class CtlMonitor
         Dim dwSizes As Integer = Marshal.SizeOf(osdtxt)
         Dim ptrStructure As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(osdtxt)) '分配非托管缓冲区
         Marshal.StructureToPtr(osdtxt, ptrStructure, False)
-        res = ClsHCNet.NET_DVR_SetDVRConfig(m_HCUserID, ClsHCNet.NET_DVR_SET_SHOWSTRING_V30, 1, ptrStructure, CUInt(Marshal.SizeOf(osdtxt)))
+        res = ClsHCNet.NET_DVR_SetDVRConfig(m_DevInfo.LoginID, ClsHCNet.NET_DVR_SET_SHOWSTRING_V30, 1, ptrStructure, CUInt(Marshal.SizeOf(osdtxt)))
         Marshal.FreeCoTaskMem(buffer)
         Marshal.FreeCoTaskMem(ptrStructure)
     End Sub
@@ -760,14 +759,14 @@ Partial Public Class CtlMonitor
         Dim cfgUint As Integer = 0
         Dim buffer As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(cameraConfig))  '分配非托管缓冲区
         Marshal.StructureToPtr(cameraConfig, buffer, False)
-        Dim res As Boolean = ClsHCNet.NET_DVR_GetDVRConfig(m_HCUserID, 3007, 1, buffer, CUInt(Marshal.SizeOf(cameraConfig)), CUInt(cfgUint))
+        Dim res As Boolean = ClsHCNet.NET_DVR_GetDVRConfig(m_DevInfo.LoginID, 3007, 1, buffer, CUInt(Marshal.SizeOf(cameraConfig)), CUInt(cfgUint))
         EnabledCorridorMode()
         cameraConfig.fRotateAngle = 90
 
 
         Dim ptrStructure As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(cameraConfig)) '分配非托管缓冲区
         Marshal.StructureToPtr(cameraConfig, ptrStructure, False)
-        res = ClsHCNet.NET_DVR_SetDVRConfig(m_HCUserID, 3008, 1, ptrStructure, CUInt(Marshal.SizeOf(cameraConfig)))
+        res = ClsHCNet.NET_DVR_SetDVRConfig(m_DevInfo.LoginID, 3008, 1, ptrStructure, CUInt(Marshal.SizeOf(cameraConfig)))
         Marshal.FreeCoTaskMem(buffer)
         Marshal.FreeCoTaskMem(ptrStructure)
 
