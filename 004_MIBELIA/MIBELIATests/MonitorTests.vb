@@ -113,15 +113,21 @@ Public Class MonitorTests
         Assert.NotNull(viewer.Image)
     End Sub
 
-    ''' <summary>The OSD editor on a CGI camera: saved untouched, every text keeps its place.</summary>
-    <Fact>
-    Public Sub CGIOSDSaveKeepsThePositions()
+    ''' <summary>The camera's web side (stand-in) on a free loopback port; the device takes it as its CGI.</summary>
+    Private Function StartCGICamera() As CameraServer.ClsCameraServer
         Dim probe As New TcpListener(IPAddress.Loopback, 0)
         probe.Start()
         Dim port As Integer = CType(probe.LocalEndpoint, IPEndPoint).Port
         probe.Stop()
-        Using camera As New CameraServer.ClsCameraServer("127.0.0.1", port, "admin", "Cam-12345")
-            m_Dev.CGI = New SysCGI.ClsCGI(camera.Host, "admin", "Cam-12345")
+        Dim camera As New CameraServer.ClsCameraServer("127.0.0.1", port, "admin", "Cam-12345")
+        m_Dev.CGI = New SysCGI.ClsCGI(camera.Host, "admin", "Cam-12345")
+        Return camera
+    End Function
+
+    ''' <summary>The OSD editor on a CGI camera: saved untouched, every text keeps its place.</summary>
+    <Fact>
+    Public Sub CGIOSDSaveKeepsThePositions()
+        Using camera As CameraServer.ClsCameraServer = StartCGICamera()
             Dim tile As CtlMonitor = OpenTile()
             tile.Size = New Size(704, 576)
             Dim before = New SysCGI.ClsCGI(camera.Host, "admin", "Cam-12345").Param.OSD.OSDs.Values.Select(Function(o) o.Token & "@" & o.Pos.X & "," & o.Pos.Y).ToList()
@@ -132,6 +138,28 @@ Public Class MonitorTests
             Assert.True(Pump(Function() reloaded))
             Dim after = New SysCGI.ClsCGI(camera.Host, "admin", "Cam-12345").Param.OSD.OSDs.Values.Select(Function(o) o.Token & "@" & o.Pos.X & "," & o.Pos.Y).ToList()
             Assert.Equal(before, after)
+        End Using
+    End Sub
+
+    ''' <summary>A GPS position, as the receiver's NMEA text gives it, reaches the previewing CGI camera's
+    ''' OSD texts (the camera has TEXT1 and TEXT2): with latitude set to none ("-1,2,3") only the
+    ''' longitude is written, with "1,2,3" both.</summary>
+    <Fact>
+    Public Sub GPSPositionReachesTheCGICameraOSD()
+        Dim gps As New NorsaLia.ClsGPS
+        gps.ParseGPSInfo("$GPGGA,064036.289,4836.5375,N,00740.9373,E,1,04,3.2,200.2,M,,,,0000*0E" & vbCrLf)
+        Using camera As CameraServer.ClsCameraServer = StartCGICamera()
+            Dim tile As CtlMonitor = OpenTile()
+            Dim texts = Function(gpsOSD As String)
+                            G_Config.GPSOSD = gpsOSD
+                            m_Frm.CtlMonitors1.UpdateGPSInfo(gps.GPSInfo)
+                            Dim worker = CType(GetType(CtlMonitor).GetField("_m_SetGPSOSDBW", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(tile), ComponentModel.BackgroundWorker)
+                            Assert.True(Pump(Function() Not worker.IsBusy))
+                            Dim osds = New SysCGI.ClsCGI(camera.Host, "admin", "Cam-12345").Param.OSD.OSDs
+                            Return {osds("TEXT1").Cont, osds("TEXT2").Cont}
+                        End Function
+            Assert.Equal({"Gate 1", gps.GPSInfo.LongitudeWGS84}, texts("-1,2,3"))
+            Assert.Equal({gps.GPSInfo.LatitudeWGS84, gps.GPSInfo.LongitudeWGS84}, texts("1,2,3"))
         End Using
     End Sub
 

@@ -102,12 +102,12 @@ Partial Public Class CtlMonitor
                         End If
                     Next
 
-                    ' Grows the array by one element for each field with a usable slot, so
-                    ' osdConfs(i) exists below.
+                    ' Grows the array up to the field's index, so osdConfs(i) exists below; a
+                    ' field left out before it stays a default element.
                     If IsNothing(osdConfs) Then
-                        ReDim osdConfs(0)
+                        ReDim osdConfs(i)
                     Else
-                        ReDim Preserve osdConfs(osdConfs.Length)
+                        ReDim Preserve osdConfs(i)
                     End If
 
                     ' Matches the slot by token name "TEXT" plus the slot number. If no token
