@@ -84,14 +84,16 @@ End Module
 
 ''' <summary>
 ''' Drives the program's modal dialogs from a test. While it lives, every message box that comes up
-''' (SysMsgBox's plain Form) is answered with its default button and its text kept in Boxes; When
-''' runs a step on the first shown form of a type. A step that throws, or 15 s without an end,
-''' cancels every open dialog, and Show then throws: a broken job fails its test alone.
+''' (SysMsgBox's plain Form, or MessageBox.Show's) is answered with its default button and its text
+''' kept in Boxes; When runs a step on the first shown form of a type. A step that throws, or 15 s
+''' without an end, cancels every open dialog, and Show then throws: a broken job fails its test alone.
 ''' </summary>
 Friend Class Dialogs
     Implements IDisposable
 
     Public ReadOnly Boxes As New List(Of String)
+    ''' <summary>The text of MessageBox.Show's own form (Mono's), which draws it rather than a label.</summary>
+    Private Shared ReadOnly s_MessageBoxText As FieldInfo = GetType(MessageBox).GetNestedType("MessageBoxForm", BindingFlags.NonPublic).GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
     Private ReadOnly m_Timer As New Timer With {.Interval = 50}
     Private ReadOnly m_Timers As New List(Of Timer)
     Private ReadOnly m_Deadline As Date = Now.AddSeconds(15)
@@ -104,9 +106,9 @@ Friend Class Dialogs
 
     Private Sub AnswerBoxes(sender As Object, e As EventArgs)
         If Now > m_Deadline AndAlso m_Failure Is Nothing Then Fail(New TimeoutException("A dialog was left open."))
-        Dim box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType() Is GetType(Form) AndAlso f.Visible)
+        Dim box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) (f.GetType() Is GetType(Form) OrElse f.GetType() Is s_MessageBoxText.DeclaringType) AndAlso f.Visible)
         If box Is Nothing Then Return
-        Boxes.Add(String.Join(" ", AllControls(box).OfType(Of Label)().Select(Function(l) l.Text)))
+        Boxes.Add(If(box.GetType() Is GetType(Form), String.Join(" ", AllControls(box).OfType(Of Label)().Select(Function(l) l.Text)), CStr(s_MessageBoxText.GetValue(box))))
         CType(box.AcceptButton, Button).PerformClick()
     End Sub
 

@@ -9,8 +9,9 @@ Imports MIBELIA
 ''' <summary>
 ''' The live view's jobs in the main window, on a network camera of the SDK stand-in: the tile opens
 ''' as the device tree opens it (CtlMonitors.ConnectRealPlay), the PTZ pad, the OSD editor, recording,
-''' rotate and talk act on it; a delayed tile and the network pass. The stand-in's devices file is a
-''' temp copy (it writes presets, rotate and OSD texts back).
+''' rotate and talk act on it; a delayed tile and the network pass; the camera's configuration page.
+''' The stand-in's devices file is a temp copy (it writes presets, rotate, OSD texts and settings back).
+''' The window is the super user's, whose menu also has "Device config".
 ''' </summary>
 Public Class MonitorTests
     Implements IDisposable
@@ -25,7 +26,7 @@ Public Class MonitorTests
     Public Sub New()
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "devices.xml"), m_Devices)
         UseDevicesFile(m_Devices)
-        m_Frm = MainWindowTests.NewMainWindow()
+        m_Frm = MainWindowTests.NewMainWindow(superUser:=True)
         m_Frm.TmrMain.Stop()
         Assert.Equal(1, InitHCNetSDK())
         Assert.True(HCLoginDevice(m_Dev) >= 0)
@@ -213,6 +214,49 @@ Public Class MonitorTests
         Dim dev = CType(doc.SelectSingleNode("//device[@name='Gate PTZ']"), XmlElement)
         Assert.Equal({"90", "1"}, {dev.GetAttribute("rotate"), dev.GetAttribute("corridor")})
         Assert.Equal("Yard side", dev.SelectSingleNode("osd[@no='1']").InnerText)
+    End Sub
+
+    ''' <summary>"Device config", then the camera picked in the menu's tree, not logged in yet: its page shows
+    ''' what the camera holds; Apply sends a new name and HTTP port, Refresh reads them back, Exit
+    ''' returns to the live view.</summary>
+    <Fact>
+    Public Sub DeviceConfigShowsAndAppliesTheCamerasSettings()
+        ClsHCNet.NET_DVR_Logout(m_Dev.LoginID)
+        m_Dev.LoginID = -1
+        Dim yard As New ClsDBPoints.DBPointInfo With {.PointID = G_Points.GetNewPointID(), .PointName = "Yard"}
+        G_Points.Add(yard.PointName, yard)
+        m_Dev.PointID = yard.PointID
+        G_Devices.Add(m_Dev)
+        m_Frm.CtlMenus1.InitMonitorPoints()
+        MainWindowTests.Click(m_Frm.CtlMenus1.BtnDeviceConfig)
+        Dim tree = m_Frm.CtlMenus1.CtlMonitorPoints1.TvMonitorPoints
+        tree.SelectedNode = tree.Nodes.Find("Device_Gate PTZ", True).Single()
+
+        Dim cfg = CType(m_Frm.TabMain.TabPages.Cast(Of TabPage)().Single().Controls(0), CtlDeviceConfig)
+        Dim info = cfg.CtlDeviceInfo1, net = cfg.CtlDeviceNetwork1.GrpNetwork
+        Dim box = Function(parent As Control, name As String) parent.Controls.Find(name, True).First()
+        Dim shown = Function(boxes As Control()) boxes.Select(Function(c) c.Text.TrimEnd(ChrW(0)))
+        Assert.Equal({"Gate PTZ", "Gate PTZ", "SIMPTZ422520240115AAWR000001", "SIM-PTZ-4225", "V5.7.3 Build 20240115", "127.0.0.1", "8080"},
+                     shown({box(info.TpDeviceLocal, "CTxtDevName"), box(info.TpDeviceInfo, "CTxtDevName"), box(info.TpDeviceInfo, "CTxtDevSerialNumber"), box(info.TpTemp, "CTxtDevType"),
+                            box(info.TpTemp, "CTxtDevMasterVersion"), box(net, "CTxtDevIPv4Address"), box(net, "CTxtHTTPPort")}))
+        Assert.InRange(cfg.CtlDeviceDateTime1.CDtLocalDateTime.Value, Now.AddMinutes(-1), Now.AddMinutes(1))
+
+        box(info.TpDeviceInfo, "CTxtDevName").Text = "Gate East"
+        box(net, "CTxtHTTPPort").Text = "8090"
+        Using dialogs As New Dialogs()
+            MainWindowTests.Click(cfg.BtnApply)
+            Assert.Equal(2, dialogs.Boxes.Count)
+        End Using
+        Dim doc As New XmlDocument()
+        doc.Load(m_Devices)
+        Dim dev = CType(doc.SelectSingleNode("//device[@serial='SIMPTZ422520240115AAWR000001']"), XmlElement)
+        Assert.Equal({"Gate East", "8090"}, {dev.GetAttribute("name"), dev.GetAttribute("httpPort")})
+        box(info.TpDeviceInfo, "CTxtDevName").Text = ""
+        MainWindowTests.Click(cfg.BtnRefresh)
+        Assert.Equal({"Gate East"}, shown({box(info.TpDeviceInfo, "CTxtDevName")}))
+
+        MainWindowTests.Click(cfg.BtnExit)
+        Assert.Equal({m_Frm.TpMonitors}, m_Frm.TabMain.TabPages.Cast(Of TabPage)())
     End Sub
 
     ''' <summary>Two-way talk on the SDK's first sessions (stream and talk handle 0, as after a start):

@@ -166,10 +166,10 @@ Public Class MainWindowTests
     End Sub
 
     ''' <summary>What Main sets between the login and New FrmMain, then FrmMain.Init; the aid search
-    ''' stays on this machine.</summary>
-    Friend Shared Function NewMainWindow(Optional aidIP As String = "127.0.0.1") As FrmMain
+    ''' stays on this machine. The user is alice1, or the super user the login hands on.</summary>
+    Friend Shared Function NewMainWindow(Optional aidIP As String = "127.0.0.1", Optional superUser As Boolean = False) As FrmMain
         StartedGlobals.AddUser("alice1", "pw123", "pet", "cat")
-        G_Users.CurrentLoginUser = G_Users.GetUserInfo("alice1")
+        G_Users.CurrentLoginUser = If(superUser, G_SuperUser, G_Users.GetUserInfo("alice1"))
         G_FormLogin = New FrmLogin()
         G_FormLogin.Init()
         G_FormLogin.SetLoginMode(CtlUserInfo.UserInfoDisplayModeEnum.Login)

@@ -66,6 +66,13 @@ Public Class CtlDeviceConfig
     End Sub
 
     Private Sub BtnApply_Click(sender As Object, e As EventArgs) Handles BtnApply.Click
+        ' As in LoginID, a negative login ID has loaded nothing, so nothing is applied.
+        If m_LoginID < 0 Then Return
+        CtlDeviceInfo1.ApplyDeviceInfo(m_LoginID)
+        CtlDeviceNetwork1.ApplyDeviceNetwork(m_LoginID)
+    End Sub
+    Private Sub BtnRefresh_Click(sender As Object, e As EventArgs) Handles BtnRefresh.Click
+        LoginID = m_LoginID
     End Sub
     Private Sub BtnExit_Click(sender As Object, e As EventArgs) Handles BtnExit.Click
         RaiseEvent CancelEvent()

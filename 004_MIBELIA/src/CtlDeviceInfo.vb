@@ -19,7 +19,7 @@ Public Class CtlDeviceInfo
     Public Sub LoadDeviceInfo(ByVal devInfo As ClsDBDevices.DBDeviceInfo)
         If devInfo IsNot Nothing Then
             Dim pointName = ModMain.G_Points.PointName(devInfo.PointID)
-            CtlDeviceLoginInfo1.LoadDeviceInfo(pointName, devInfo.DeviceID, devInfo.DeviceMAC, devInfo.DeviceName, devInfo.DeviceIP, devInfo.DevicePort, devInfo.DeviceSN, devInfo.UserName, devInfo.Password)
+            CtlDeviceLoginInfo1.LoadDeviceInfo(pointName, devInfo.DeviceID, devInfo.DeviceName, devInfo.DeviceMAC, devInfo.DeviceIP, devInfo.DevicePort, devInfo.DeviceSN, devInfo.UserName, devInfo.Password)
             If devInfo.ONVIF Is Nothing Then
                 If TabDeviceInfo.TabPages.Contains(TpDeviceInfo) Then
                     TabDeviceInfo.TabPages.Remove(TpDeviceInfo)

@@ -436,6 +436,27 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub LoadDeviceConfig(ByRef devInfo As ClsDBDevices.DBDeviceInfo)
+        If m_CtlDeviceConfig Is Nothing Then
+            m_CtlDeviceConfig = New CtlDeviceConfig With {.Dock = DockStyle.Fill}
+            m_CtlDeviceConfig.Init()
+            m_CtlDeviceConfig.SetLang()
+            m_TpDeviceConfig = New TabPage(CtlMenus1.BtnDeviceConfig.Text)
+            m_TpDeviceConfig.Controls.Add(m_CtlDeviceConfig)
+        End If
+        ' A device not logged in yet is logged in as the tree does; on a failure its stored record
+        ' is still shown.
+        If devInfo.LoginID < 0 Then
+            Dim errorMsg As String = ""
+            If HCLoginDevice(devInfo, errorMsg) < 0 Then SysMsgBox(errorMsg, SysMsgBoxStyle.Information, G_MSG_TITLE)
+        End If
+        m_CtlDeviceConfig.Device = devInfo
+        m_CtlDeviceConfig.LoginID = devInfo.LoginID
+        SetTabMainDisplay(m_TpDeviceConfig)
+    End Sub
+
+    Private Sub m_CtlDeviceConfig_CancelEvent() Handles m_CtlDeviceConfig.CancelEvent
+        CtlMenus1.Enabled = True
+        SetTabMainDisplay(TpMonitors)
     End Sub
 
     Private Sub MonitorPreview(ByRef devInfo As ClsDBDevices.DBDeviceInfo, streamType As Integer)

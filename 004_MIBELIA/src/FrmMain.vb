@@ -46,6 +46,9 @@ Partial Public Class FrmMain
     Private m_CPUBusyThreshold As Single
     Private m_CheckCopyright As Boolean
     Private m_MouseDownPoint As Point
+    ''' <summary>The device configuration page of the main area, made on its first use.</summary>
+    Private WithEvents m_CtlDeviceConfig As CtlDeviceConfig
+    Private m_TpDeviceConfig As TabPage
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
