@@ -213,8 +213,7 @@ Public Class MainWindowTests
                 Assert.True(choice.Item2.Visible AndAlso choice.Item2.IsHandleCreated, choice.Item2.Name)
             Next
             Click(m.BtnUserManager)
-            GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
-                Invoke(m.CtlUserMenus1.CtlPicButton2, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+            LeftClick(m.CtlUserMenus1.CtlPicButton2)
             Assert.True(frm.TpUserInfo.Visible AndAlso frm.CtlUserInfo1.PlPassword1.Visible)
         End Using
     End Sub
@@ -242,6 +241,51 @@ Public Class MainWindowTests
     ''' <summary>A click on a button of a page that is not shown (PerformClick needs it shown).</summary>
     Friend Shared Sub Click(btn As Control)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(btn, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>A left mouse click, for the picture buttons of the sub-menus.</summary>
+    Private Shared Sub LeftClick(btn As Control)
+        GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+            Invoke(btn, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+    End Sub
+
+    ''' <summary>Two aid boxes added by hand under a camera on the monitor-points page, each with its MAC
+    ''' typed in the form, beside one stored with an empty MAC (as hand-added aids were): after each
+    ''' save the live tree keeps both cameras, and the camera's feature window shows every aid.</summary>
+    <Fact>
+    Public Sub HandAddedAidsShowInTheFeatureWindowAndKeepTheTreeWhole()
+        Using frm As FrmMain = NewMainWindow()
+            frm.TmrMain.Stop()
+            Dim yard As New ClsDBPoints.DBPointInfo With {.PointID = G_Points.GetNewPointID(), .PointName = "Yard"}
+            G_Points.Add(yard.PointName, yard)
+            For Each name In {"Gate", "Lobby"}
+                G_Devices.Add(New ClsDBDevices.DBDeviceInfo With {.DeviceID = G_Devices.GetNewDeviceID(), .DeviceName = name, .PointID = yard.PointID, .DeviceIP = "127.0.0.1", .UserName = "admin", .Password = "pw", .LoginID = -1})
+            Next
+            Dim gate = G_Devices.GetDevices(yard.PointID).First()
+            G_Aids.Add(New ClsDBAids.DBAidInfo With {.AidID = G_Aids.GetNewAidID(), .DeviceID = gate.DeviceID, .AidName = "Old", .AidIP = "127.0.0.1", .AidMAC = "", .UserName = "", .Password = ""})
+            frm.InitFeatureForm(gate)
+            frm.CtlMonitorPoints1.Init()
+            frm.Show()
+            Click(frm.CtlMenus1.BtnSystem)
+            LeftClick(frm.CtlMenus1.CtlSystemMenus1.CtlPicButton1)
+
+            Dim editor = frm.CtlMonitorPoints1, form = editor.CtlDeviceLoginInfo1
+            Dim live = frm.CtlMenus1.CtlMonitorPoints1.TvMonitorPoints
+            For Each mac In {"02-00-5E-20-00-01", "02-00-5E-20-00-02"}
+                editor.TvMonitorPoints.SelectedNode = editor.TvMonitorPoints.Nodes.Find("Device_Gate", True).Single()
+                Click(editor.BtnAddDevice)
+                Assert.True(form.PlMAC.Visible)
+                form.PlDevName.Controls("CTxtDevName").Text = "Lamp " & mac.Last()
+                form.PlMAC.Controls("CTxtMAC").Text = mac
+                form.CTxtIP.Text = "127.0.0.1"
+                Click(form.BtnOK)
+                Assert.Equal({1, 1}, {"Device_Gate", "Device_Lobby"}.Select(Function(n) live.Nodes.Find(n, True).Length))
+            Next
+            Assert.Equal({"(Old)", "02-00-5E-20-00-01(Lamp 1)", "02-00-5E-20-00-02(Lamp 2)"},
+                         live.Nodes.Find("Device_Gate", True).Single().Nodes.Cast(Of TreeNode)().Where(Function(n) n.Name.StartsWith("Aid_")).Select(Function(n) n.Text))
+            Assert.Equal({"Old", "Lamp 1", "Lamp 2"}, gate.ICAMFeatureForm.CtlICamFeatures1.TabAids.TabPages.Cast(Of TabPage)().Select(Function(p) p.Text))
+            gate.ICAMFeatureForm.Dispose()
+        End Using
     End Sub
 
     <Fact>

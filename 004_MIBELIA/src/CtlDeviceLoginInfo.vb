@@ -368,8 +368,9 @@ Public Class CtlDeviceLoginInfo
 
     Private Sub CCboDevType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CCboDevType.SelectedIndexChanged
 
-        ' The MAC and serial-number rows are hidden for every device type.
-        PlMAC.Visible = False
+        ' The MAC row is shown for an aid box only, which its MAC names; the serial-number row is
+        ' hidden for every device type.
+        PlMAC.Visible = (CInt(CCboDevType.SelectedValue) = ClsDBDevices.DeviceTypeEnum.AID)
         PlSN.Visible = False
 
         ' m_DeviceType follows the combo selection, so the required-field checks and the login

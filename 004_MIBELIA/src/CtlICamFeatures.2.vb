@@ -228,8 +228,8 @@ Partial Public Class CtlICamFeatures
                         ctlAid.SetLang()
                         AddHandler ctlAid.AidSetUpEvent, AddressOf Me.CtlAid_AidSetUpEvent
 
-                        Me.TabAids.TabPages.Add(aid.AidMAC, aid.AidName)
-                        Me.TabAids.TabPages(aid.AidMAC).Controls.Add(ctlAid)
+                        Me.TabAids.TabPages.Add("Tp" & aid.AidMAC, aid.AidName)
+                        Me.TabAids.TabPages("Tp" & aid.AidMAC).Controls.Add(ctlAid)
                         m_CtlAids.Add(aid.AidMAC, ctlAid)
                     End If
                 Next
