@@ -113,6 +113,29 @@ Public Class MonitorTests
         Assert.NotNull(viewer.Image)
     End Sub
 
+    ''' <summary>A new plan on the storage plan page (every day, as Add makes it) takes a snapshot
+    ''' action every 5 s through the action dialog.</summary>
+    <Fact>
+    Public Sub ANewEveryDayPlanTakesAnAction()
+        G_Points.Add("Gate", New ClsDBPoints.DBPointInfo With {.PointID = 1, .PointName = "Gate"})
+        m_Dev.PointID = 1
+        G_Devices.Add(m_Dev)
+        Dim page As CtlStoragePlan = m_Frm.CtlStoragePlan1
+        page.InitMonitorPoints()
+        page.CtlMonitorPoints1.SelectedDevice = m_Dev
+        MainWindowTests.Click(page.BtnPlanAdd)
+        Using dialogs As New Dialogs()
+            dialogs.When(Of FrmPlanActionInfo)(Sub(f)
+                                                   f.CtlPlanActionInfo1.CDtActInterval.Value = NorneTia.ClsUtility.HHmmss2Date("000005")
+                                                   MainWindowTests.Click(f.CtlPlanActionInfo1.BtnOK)
+                                               End Sub)
+            MainWindowTests.Click(page.BtnActionAdd0)
+        End Using
+        Assert.Equal("5", page.CDgvActions0.Rows.Cast(Of DataGridViewRow)().Single().Cells("ActionInterval").Value)
+        Dim plan = G_Plans(m_Dev.DeviceID).Single()
+        Assert.Equal({5}, plan(plan.PlanType).Single().PlanActions(0).Select(Function(a) a.ActionInterval))
+    End Sub
+
     ''' <summary>The OSD editor on a CGI camera: saved untouched, every text keeps its place.</summary>
     <Fact>
     Public Sub CGIOSDSaveKeepsThePositions()

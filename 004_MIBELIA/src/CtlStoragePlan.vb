@@ -286,14 +286,15 @@ Public Class CtlStoragePlan
                             G_Plans.PlanDates.SavePlanDates()
                         End If
                     End SyncLock
-                    ' The single row is still added to the collapsed date grid, because the action
-                    ' lists read the plan date from that grid's selected row.
+                    ' The single row is still added to the collapsed date grid, and selected, because
+                    ' the action lists read the plan date from that grid's selected row.
                     Dim dgvr2 As DataGridViewRow = CDgvPlanDates.AddNewRow
                     dgvr2.Cells(PlanDateColumnEnum.PlanDateID.ToString).Value = pland.PlanDateID
                     dgvr2.Cells(PlanDateColumnEnum.PlanDate.ToString).Tag = pland.PlanDate
                     dgvr2.Cells(PlanDateColumnEnum.PlanDate.ToString).Value = GetWeekString(CType(pland.PlanDate, Integer))
                     dgvr2.Cells(PlanDateColumnEnum.PlanDateStatus.ToString).Value = (pland.PlanDateStatus Mod 10 <> 0)
                     dgvr2.Tag = pland
+                    dgvr2.Selected = True
                     LoadPlanActions()
                 Case ClsPlans.PlanTypeEnum.Week '每周
                     ScPlanDates.Panel1Collapsed = False
