@@ -9,8 +9,9 @@ Imports MIBELIA
 ''' <summary>
 ''' The live view's jobs in the main window, on a network camera of the SDK stand-in: the tile opens
 ''' as the device tree opens it (CtlMonitors.ConnectRealPlay), the PTZ pad, the OSD editor, recording,
-''' rotate and talk act on it; a delayed tile and the network pass. The stand-in's devices file is a
-''' temp copy (it writes presets, rotate and OSD texts back).
+''' rotate and talk act on it; a delayed tile and the network pass; a storage plan and the plan
+''' scheduler acting on the tile. The stand-in's devices file is a temp copy (it writes presets,
+''' rotate and OSD texts back).
 ''' </summary>
 Public Class MonitorTests
     Implements IDisposable
@@ -97,15 +98,21 @@ Public Class MonitorTests
         Assert.NotNull(preset(1))
     End Sub
 
+    ''' <summary>The playback page's search for the camera, up to now.</summary>
+    Private Function SearchPlayback() As CtlLocalPlayBackList
+        Dim list = m_Frm.CtlLocalPlayBackList1
+        list.Init(m_Dev, G_Config.RecordFolder, G_Config.PictureFolder)
+        list.CDtEndDate.Value = Now.AddMinutes(1) ' the page's end time is when it was made
+        MainWindowTests.Click(list.BtnSearch)
+        Return list
+    End Function
+
     ''' <summary>A snapshot of the tile, found by the playback page's search and opened in its viewer.</summary>
     <Fact>
     Public Sub ASnapshotOpensInThePlaybackViewer()
         MainWindowTests.Click(OpenTile().LblPicture)
         WaitForThePTZPad()
-        Dim list = m_Frm.CtlLocalPlayBackList1
-        list.Init(m_Dev, G_Config.RecordFolder, G_Config.PictureFolder)
-        list.CDtEndDate.Value = Now.AddMinutes(1) ' the page's end time is when it was made
-        MainWindowTests.Click(list.BtnSearch)
+        Dim list = SearchPlayback()
         Assert.Equal(1, list.CDgvPictures.Rows.Count)
         GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).
             Invoke(list.CDgvPictures, {New DataGridViewCellEventArgs(0, 0)})
@@ -134,6 +141,37 @@ Public Class MonitorTests
         Assert.Equal("5", page.CDgvActions0.Rows.Cast(Of DataGridViewRow)().Single().Cells("ActionInterval").Value)
         Dim plan = G_Plans(m_Dev.DeviceID).Single()
         Assert.Equal({5}, plan(plan.PlanType).Single().PlanActions(0).Select(Function(a) a.ActionInterval))
+    End Sub
+
+    ''' <summary>The plan worker that TmrMain starts each tick, driven here pass by pass, on the viewed
+    ''' camera's enabled every-day plan: a snapshot each second for 2 s, and a recording that stops at
+    ''' its window's end, renamed and catalogued; the playback page's search lists both. The tile's
+    ''' record timer (loop mode) ticks between a pass's end and its report, as it may in the program.</summary>
+    <Fact>
+    Public Sub ScheduledSnapshotsAndRecordingAreListedByPlayback()
+        Dim tile As CtlMonitor = OpenTile()
+        Dim start As Date = Now, recEnd As Date = start.AddSeconds(3)
+        Dim planid As Integer = G_Plans.GetNewPlanID()
+        G_Plans.AddPlan(planid, New ClsPlans.PlanInfo With {.PlanID = planid, .PlanName = "Gate", .PlanType = ClsPlans.PlanTypeEnum.Day, .PlanEnabled = 1, .DeviceID = m_Dev.DeviceID})
+        Dim day As New ClsPlanDates.PlanDateInfo With {.PlanDateID = G_Plans.PlanDates.GetNewPlanDateID(), .PlanID = planid, .PlanDate = "00000000", .PlanDateStatus = 111}
+        G_Plans.PlanDates.AddPlanDateInfo(day)
+        For Each act In {(0, recEnd.AddSeconds(-1), 1), (1, recEnd, 0)}
+            G_Plans.PlanDates.Actions.AddAction(New ClsPlanActions.PlanActionInfo With {.PlanDateID = day.PlanDateID, .ActionType = act.Item1,
+                .ActionStartTime = Format(start, "HHmmss"), .ActionEndTime = Format(act.Item2, "HHmmss"), .ActionInterval = act.Item3, .ActionOrder = ""})
+        Next
+        Dim worker = CType(GetType(FrmMain).GetField("_m_BwStoPlan", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m_Frm), ComponentModel.BackgroundWorker)
+        Do
+            ' The pass ends on its thread; its report waits for this one, and the tick comes first.
+            worker.RunWorkerAsync()
+            Threading.Thread.Sleep(100)
+            If tile.IsRecording Then GetType(Timer).GetMethod("OnTick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tile.TmrRecord, {EventArgs.Empty})
+            Threading.Thread.Sleep(100)
+            Assert.True(Pump(Function() Not worker.IsBusy))
+        Loop Until Now > recEnd.AddSeconds(2)
+        Assert.False(tile.IsRecording)
+        Dim list = SearchPlayback()
+        Assert.Equal(1, list.CDgvVideos.Rows.Count)
+        Assert.InRange(list.CDgvPictures.Rows.Count, 2, 3)
     End Sub
 
     ''' <summary>The OSD editor on a CGI camera: saved untouched, every text keeps its place.</summary>

@@ -447,10 +447,12 @@ Partial Public Class CtlMonitor
             PicMonitor.CreateGraphics.Clear(PicMonitor.BackColor)
             ' The rename pass runs on a worker while the UI thread pumps messages until it ends.
             ' The files are therefore renamed and catalogued before StopRecord returns, and the
-            ' form keeps repainting meanwhile.
-            If Not m_BWAfterRec.IsBusy Then
-                m_BWAfterRec.RunWorkerAsync()
-            End If
+            ' form keeps repainting meanwhile. A pass the record timer started is waited out first,
+            ' so that this last pass runs too.
+            Do While m_BWAfterRec.IsBusy
+                Application.DoEvents()
+            Loop
+            m_BWAfterRec.RunWorkerAsync()
 
             Do While m_BWAfterRec.IsBusy
                 Application.DoEvents()
