@@ -110,10 +110,12 @@ Public Class ICamTests
         Return File.ReadAllLines(If(ofTheDevice, Path.Combine(Path.GetDirectoryName(session), m_Dev.DeviceSN), session) & ".dat")
     End Function
 
+    ''' <summary>The session stops itself; the stopped tile's panel shows its final counts. By frame
+    ''' the first frame is saved, so 5 pictures every 2nd frame take 9 frames.</summary>
     <Theory>
-    <InlineData("1,1,0,1,3,0", 2, 4)> ' by time: a picture a second, stopping after 3 s
-    <InlineData("2,2,0,1,5,0", 5, 5)> ' by frame: every 2nd frame, stopping at 5 pictures
-    Public Sub PicNOnATileStopsItselfWritingItsCatalogue(picN As String, least As Integer, most As Integer)
+    <InlineData("1,1,0,1,3,0", 2, 4, Nothing)> ' by time: a picture a second, stopping after 3 s
+    <InlineData("2,2,0,1,5,0", 5, 5, "9")> ' by frame: every 2nd frame, stopping at 5 pictures
+    Public Sub PicNOnATileStopsItselfWritingItsCatalogue(picN As String, least As Integer, most As Integer, captured As String)
         G_Config.ICamPicN = picN
         ' By frame, the grab thread stops the session through Invoke, which needs the window's
         ' handle (a shown window has it).
@@ -130,6 +132,8 @@ Public Class ICamTests
             Assert.Equal("picN", tile.LblRecord.Tag)
             Assert.False(tile.TmrSavePicture.Enabled)
             Assert.InRange(Catalogue().Length, least, most)
+            Assert.Equal(CStr(Catalogue().Length), tile.LblICamSavedVal.Text)
+            If captured IsNot Nothing Then Assert.Equal(captured, tile.LblICamCapturedVal.Text)
         Finally
             tile.StopRealPlay()
         End Try
@@ -155,6 +159,34 @@ Public Class ICamTests
             Dim rec As String() = Catalogue(True).Single().Split("|"c)
             Assert.Equal({"REC", pic, pic, "0"}, {rec(0), rec(1), rec(2), rec(5)})
         Finally
+            tile.StopRealPlay()
+        End Try
+        Assert.Empty(m_Dialogs.Boxes)
+    End Sub
+
+    ''' <summary>The camera waits for a trigger that never comes: a timed PicN and a PicH stopped from
+    ''' the menu before any picture free the device, bring the tile's buttons back and write no catalogue.</summary>
+    <Fact>
+    Public Sub PicNAndPicHStoppedBeforeAnyPictureFreeTheDevice()
+        G_Config.ICamPicN = "1,10,0,0,3,0"
+        Dim tile As CtlMonitor = m_Frm.CtlMonitors1.SelectedMonitor
+        m_Frm.CtlMonitors1.ConnectRealPlay(m_Dev, 1, 0)
+        m_Dev.ICam.TriggerMode = 1
+        m_Frm.Enabled = True ' as the first tick of the program leaves it
+        Try
+            tile.TsmiPicN.PerformClick()
+            tile.TsmiPicN.PerformClick()
+            Assert.Equal("picN", tile.LblRecord.Tag)
+            Assert.False(G_PictureSavingDevices.ContainsKey(m_Dev.DeviceID))
+            MainWindowTests.Click(tile.LblPicH)
+            tile.TsmiPicH.PerformClick()
+            tile.TsmiPicH.PerformClick()
+            Assert.Equal("picH", tile.LblRecord.Tag)
+            Assert.True(WaitFor(Function() tile.BtnICamInfoConfirm.Enabled AndAlso Not tile.TmrSavePicture.Enabled))
+            Assert.False(G_PictureSavingDevices.ContainsKey(m_Dev.DeviceID))
+            Assert.Empty(Directory.GetFiles(G_Config.RecordFolder, "*.dat", SearchOption.AllDirectories))
+        Finally
+            m_Dev.ICam.TriggerMode = 0
             tile.StopRealPlay()
         End Try
         Assert.Empty(m_Dialogs.Boxes)

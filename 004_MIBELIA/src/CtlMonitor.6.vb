@@ -129,10 +129,10 @@ Partial Public Class CtlMonitor
                             End If
 
                         Else
-                            ' Otherwise a frame is saved when the captured count is a multiple of
-                            ' PicNEv and, if a stop count is set, the saved count is still below
-                            ' PicNStopVal.
-                            If m_ICamCaptured Mod m_PicNConfig.PicNEv = 0 AndAlso
+                            ' Otherwise a frame is saved every PicNEv frames from the first one
+                            ' (captured count 1) and, if a stop count is set, while the saved count
+                            ' is still below PicNStopVal.
+                            If (m_ICamCaptured - 1) Mod m_PicNConfig.PicNEv = 0 AndAlso
                             (Not m_PicNConfig.PicNStop OrElse m_ICamProcessed < m_PicNConfig.PicNStopVal) Then
                                 ICamSavePicRAW(FrameInfo, PicInfo)
                                 m_PicInfoLst.Add(PicInfo)
@@ -366,7 +366,7 @@ Partial Public Class CtlMonitor
         m_PicInfoLst.Sort(Function(a As ClsPictures.PictureInfoStructure, b As ClsPictures.PictureInfoStructure)
                               Return a.PicID.CompareTo(b.PicID)
                           End Function)
-        ClsPictures.AddPicInfos(IO.Path.GetDirectoryName(m_VideoFolder), IO.Path.GetFileName(m_VideoFolder), m_PicInfoLst.ToArray)
+        If m_PicInfoLst.Count > 0 Then ClsPictures.AddPicInfos(IO.Path.GetDirectoryName(m_VideoFolder), IO.Path.GetFileName(m_VideoFolder), m_PicInfoLst.ToArray)
         LblMsg.Visible = False
         BtnICamInfoConfirm.Enabled = True
     End Sub

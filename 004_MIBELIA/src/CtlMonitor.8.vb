@@ -116,9 +116,11 @@ Partial Public Class CtlMonitor
         ' added in.
         m_PicInfoLst.Sort(Function(a, b) a.PicID.CompareTo(b.PicID))
         ' The catalogue is keyed by the session folder name and stored in its parent device
-        ' folder.
-        ClsPictures.AddPicInfos(Path.GetDirectoryName(m_VideoFolder), Path.GetFileName(m_VideoFolder), m_PicInfoLst.ToArray())
+        ' folder. A session without pictures has none.
+        If m_PicInfoLst.Count > 0 Then ClsPictures.AddPicInfos(Path.GetDirectoryName(m_VideoFolder), Path.GetFileName(m_VideoFolder), m_PicInfoLst.ToArray())
         TmrSavePicture.Stop()
+        ' One last refresh of the counts; saving is over, so the tick only updates the labels.
+        TmrSavePicture_Tick(TmrSavePicture, EventArgs.Empty)
         If CStr(LblRecord.Tag) = "picNStop" Then
             LblRecord.ImageKey = "picN"
             LblRecord.Tag = "picN"
