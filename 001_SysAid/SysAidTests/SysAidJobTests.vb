@@ -229,6 +229,27 @@ Public Class SysAidJobTests
         Assert.Equal(50, F.Status(Function(i) i.LightInfo.ControlMode = 2).LightInfo.TimeBrightness)
     End Sub
 
+    ''' <summary>A UV light (type 4) at 30/35/45 beside a white light at 70/60/50: read into the panel,
+    ''' each of its manual, auto and timed modes shows its own brightness, and Set sends those back.</summary>
+    <Fact>
+    Public Sub Light_UvModes_ShowAndResendTheUvBrightness()
+        F.Aid.UdpSend(MAC, IP, ClsAid.NET_CMD_LEDPARAMETER_SET, New Byte() {1, 0, 70, 60, 0, 0, 50, 0, 0, 0, 0})
+        For Each mode As Byte In {0, 1, 2}
+            F.Aid.UdpSend(MAC, IP, ClsAid.NET_CMD_LEDPARAMETER_SET, New Byte() {4, mode, 30, 35, 0, 0, 45, 0, 0, 0, 0})
+            Dim info = F.Status(Function(i) i.LightInfo.LightMode = 4 AndAlso i.LightInfo.ControlMode = mode)
+            Using ctl = F.NewPanel()
+                ctl.LoadStatus(info)
+                Assert.Equal({30L, 35L, 45L}(mode), ctl.CtlLight1.CSTxtBrightness.Value)
+                F.Reset()
+                Click(ctl.CtlLight1.BtnSetUp)
+            End Using
+            F.Expect("resp|" & MAC & "|NET_CMD_LEDPARAMETER_SET - 0")
+            F.Reset()
+            Dim uv = F.Status(Function(i) True).LightInfo
+            Assert.Equal({30, 35, 45}, {uv.UvManualBrightness, uv.UvAutoBrightness, uv.UvTimeBrightness})
+        Next
+    End Sub
+
     <Fact>
     Public Sub Colour_ModeEffectAndBrightness_ChangeTheBox()
         Using ctl = F.NewPanel()

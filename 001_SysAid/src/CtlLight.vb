@@ -329,12 +329,13 @@ Public Class CtlLight
                     CCboLightMode.Enabled = True
                 End If
 
+                ' A UV light (type 4) shows its own Uv brightness in every mode.
                 If lightInfo.ControlMode = 0 Then
-                    CSTxtBrightness.Value = lightInfo.ManualBrightness
+                    CSTxtBrightness.Value = If(lightInfo.LightMode = "4", lightInfo.UvManualBrightness, lightInfo.ManualBrightness)
                 ElseIf lightInfo.ControlMode = 1 Then
-                    CSTxtBrightness.Value = lightInfo.AutoBrightness
+                    CSTxtBrightness.Value = If(lightInfo.LightMode = "4", lightInfo.UvAutoBrightness, lightInfo.AutoBrightness)
                 ElseIf lightInfo.ControlMode = 2 Then
-                    CSTxtBrightness.Value = lightInfo.TimeBrightness
+                    CSTxtBrightness.Value = If(lightInfo.LightMode = "4", lightInfo.UvTimeBrightness, lightInfo.TimeBrightness)
                 ElseIf lightInfo.ControlMode = 3 Then
                     ' In periodic mode the UV and red/white values are kept separately on the
                     ' device side, so the type decides which set is shown.

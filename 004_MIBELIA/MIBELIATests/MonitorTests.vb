@@ -206,8 +206,8 @@ Public Class MonitorTests
     End Sub
 
     ''' <summary>A GPS position, as the receiver's NMEA text gives it, reaches the previewing CGI camera's
-    ''' OSD texts (the camera has TEXT1 and TEXT2): with latitude set to none ("-1,2,3") only the
-    ''' longitude is written, with "1,2,3" both.</summary>
+    ''' OSD texts: with latitude set to none ("-1,2,3") longitude and altitude are written; "1,1,3"
+    ''' puts latitude and longitude together in TEXT1; "1,2,3" writes all three.</summary>
     <Fact>
     Public Sub GPSPositionReachesTheCGICameraOSD()
         Dim gps As New NorsaLia.ClsGPS
@@ -220,10 +220,12 @@ Public Class MonitorTests
                             Dim worker = CType(GetType(CtlMonitor).GetField("_m_SetGPSOSDBW", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(tile), ComponentModel.BackgroundWorker)
                             Assert.True(Pump(Function() Not worker.IsBusy))
                             Dim osds = New SysCGI.ClsCGI(camera.Host, "admin", "Cam-12345").Param.OSD.OSDs
-                            Return {osds("TEXT1").Cont, osds("TEXT2").Cont}
+                            Return {osds("TEXT1").Cont, osds("TEXT2").Cont, osds("TEXT3").Cont}
                         End Function
-            Assert.Equal({"Gate 1", gps.GPSInfo.LongitudeWGS84}, texts("-1,2,3"))
-            Assert.Equal({gps.GPSInfo.LatitudeWGS84, gps.GPSInfo.LongitudeWGS84}, texts("1,2,3"))
+            Dim lat As String = gps.GPSInfo.LatitudeWGS84, lng As String = gps.GPSInfo.LongitudeWGS84, alt As String = gps.GPSInfo.Altitude
+            Assert.Equal({"Gate 1", lng, alt}, texts("-1,2,3"))
+            Assert.Equal({lat & " " & lng, lng, alt}, texts("1,1,3"))
+            Assert.Equal({lat, lng, alt}, texts("1,2,3"))
         End Using
     End Sub
 

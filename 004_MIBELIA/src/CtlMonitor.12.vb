@@ -81,8 +81,8 @@ Partial Public Class CtlMonitor
             For i = 0 To 2
                 If IsNumeric(GPSOSDs(i)) AndAlso CInt(GPSOSDs(i)) >= 0 Then
                     ' When a field repeats an earlier slot number, its value is appended with a
-                    ' space to that earlier slot's text. For example, "0,0,1" puts latitude and
-                    ' longitude together in TEXT0.
+                    ' space to the first such slot's text, and the field ends there. For example,
+                    ' "0,0,1" puts latitude and longitude together in TEXT0.
                     For k = 0 To i - 1
                         If GPSOSDs(i) = GPSOSDs(k) Then
                             Select Case i
@@ -99,8 +99,10 @@ Partial Public Class CtlMonitor
                                 Case 2
                                     osdConfs(k).Cont += " Alt " & gpsInfo.Altitude
                             End Select
+                            Exit For
                         End If
                     Next
+                    If Array.IndexOf(GPSOSDs, GPSOSDs(i)) < i Then Continue For
 
                     ' Grows the array up to the field's index, so osdConfs(i) exists below; a
                     ' field left out before it stays a default element.

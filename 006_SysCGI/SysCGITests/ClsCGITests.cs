@@ -31,7 +31,7 @@ namespace SysCGITests
             using (var camera = StartCamera())
             {
                 ClsOSD osd = new ClsCGI(camera.Host, User, Password).Param.OSD;
-                Assert.Equal(2, osd.OSDs.Count);
+                Assert.Equal(5, osd.OSDs.Count);
                 Assert.Equal("Gate 1", osd.OSDs["TEXT1"].Cont);
                 Assert.Equal(1, osd.OSDs["TEXT1"].Enable);
                 Assert.Equal(16, osd.OSDs["TEXT1"].Pos.X);
