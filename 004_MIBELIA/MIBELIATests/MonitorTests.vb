@@ -310,8 +310,8 @@ Public Class MonitorTests
     End Sub
 
     ''' <summary>"Device config", then the camera picked in the menu's tree, not logged in yet: its page shows
-    ''' what the camera holds; Apply sends a new name and HTTP port, Refresh reads them back, Exit
-    ''' returns to the live view.</summary>
+    ''' what the camera holds; Apply sends a new name (in Chinese) and HTTP port, Refresh reads them
+    ''' back, Exit returns to the live view.</summary>
     <Fact>
     Public Sub DeviceConfigShowsAndAppliesTheCamerasSettings()
         ClsHCNet.NET_DVR_Logout(m_Dev.LoginID)
@@ -334,7 +334,7 @@ Public Class MonitorTests
                             box(info.TpTemp, "CTxtDevMasterVersion"), box(net, "CTxtDevIPv4Address"), box(net, "CTxtHTTPPort")}))
         Assert.InRange(cfg.CtlDeviceDateTime1.CDtLocalDateTime.Value, Now.AddMinutes(-1), Now.AddMinutes(1))
 
-        box(info.TpDeviceInfo, "CTxtDevName").Text = "Gate East"
+        box(info.TpDeviceInfo, "CTxtDevName").Text = "大门摄像机"
         box(net, "CTxtHTTPPort").Text = "8090"
         Using dialogs As New Dialogs()
             MainWindowTests.Click(cfg.BtnApply)
@@ -343,13 +343,61 @@ Public Class MonitorTests
         Dim doc As New XmlDocument()
         doc.Load(m_Devices)
         Dim dev = CType(doc.SelectSingleNode("//device[@serial='SIMPTZ422520240115AAWR000001']"), XmlElement)
-        Assert.Equal({"Gate East", "8090"}, {dev.GetAttribute("name"), dev.GetAttribute("httpPort")})
-        box(info.TpDeviceInfo, "CTxtDevName").Text = ""
-        MainWindowTests.Click(cfg.BtnRefresh)
-        Assert.Equal({"Gate East"}, shown({box(info.TpDeviceInfo, "CTxtDevName")}))
+        Assert.Equal({"大门摄像机", "8090"}, {dev.GetAttribute("name"), dev.GetAttribute("httpPort")})
+        ' The name read back, and applied again, stays as it was entered.
+        For Each pass In {1, 2}
+            box(info.TpDeviceInfo, "CTxtDevName").Text = ""
+            MainWindowTests.Click(cfg.BtnRefresh)
+            Assert.Equal({"大门摄像机"}, shown({box(info.TpDeviceInfo, "CTxtDevName")}))
+            If pass = 1 Then
+                Using dialogs As New Dialogs()
+                    MainWindowTests.Click(cfg.BtnApply)
+                End Using
+            End If
+        Next
 
         MainWindowTests.Click(cfg.BtnExit)
         Assert.Equal({m_Frm.TpMonitors}, m_Frm.TabMain.TabPages.Cast(Of TabPage)())
+    End Sub
+
+    ''' <summary>The live tree's menu on the logged-in NVR (4 channels): Main stream → channel 3 plays
+    ''' channel 3 on the tile, then Sub stream → channel 2 plays channel 2; the single-channel camera's
+    ''' menu has no channel items.</summary>
+    <Fact>
+    Public Sub NVRChannelsPlayFromTheLiveTreesMenu()
+        Dim yard As New ClsDBPoints.DBPointInfo With {.PointID = G_Points.GetNewPointID(), .PointName = "Yard"}
+        G_Points.Add(yard.PointName, yard)
+        m_Dev.PointID = yard.PointID
+        G_Devices.Add(m_Dev)
+        Dim nvr As New ClsDBDevices.DBDeviceInfo With {.DeviceID = G_Devices.GetNewDeviceID(), .DeviceName = "Yard NVR", .DeviceType = ClsDBDevices.DeviceTypeEnum.IPC,
+            .DeviceIP = "127.0.0.2", .DevicePort = 8000, .UserName = "admin", .Password = "nvr12345", .PointID = yard.PointID, .DisplayBufNum = 1}
+        G_Devices.Add(nvr)
+        Assert.True(HCLoginDevice(nvr) >= 0)
+        m_Frm.CtlMenus1.InitMonitorPoints()
+        Dim points = m_Frm.CtlMenus1.CtlMonitorPoints1
+        ' A right click on the device's node opens the menu; then its stream items' channel lists.
+        Dim channels = Function(name As String)
+                           Dim node = points.TvMonitorPoints.Nodes.Find("Device_" & name, True).Single()
+                           GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).
+                               Invoke(points.TvMonitorPoints, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Right, 1, 0, 0)})
+                           points.CmsMonitorPoints.Close()
+                           Return {points.TsmiRealM, points.TsmiRealS}.Select(Function(s) s.DropDownItems.Cast(Of ToolStripItem)().ToArray()).ToArray()
+                       End Function
+        ' The tile's stream, and the channel of the stand-in's live session that it plays.
+        Dim playing = Function()
+                          Dim tile As CtlMonitor = m_Frm.CtlMonitors1.SelectedMonitor
+                          Dim session = CType(GetType(ClsHCNet).BaseType.GetField("m_Sessions", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), IDictionary)(tile.PlayHandle)
+                          Return (tile.StreamType, CInt(session.GetType().GetField("Channel", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(session)))
+                      End Function
+        Try
+            Assert.Empty(channels("Gate PTZ")(0))
+            channels("Yard NVR")(0)(2).PerformClick()
+            Assert.Equal((0, 3), playing())
+            channels("Yard NVR")(1)(1).PerformClick()
+            Assert.Equal((1, 2), playing())
+        Finally
+            ClsHCNet.NET_DVR_Logout(nvr.LoginID)
+        End Try
     End Sub
 
     ''' <summary>Two-way talk on the SDK's first sessions (stream and talk handle 0, as after a start):

@@ -110,7 +110,7 @@ Public Class CtlDeviceInfo
     ''' field except the name is sent back to the device unchanged.
     ''' </summary>
     Public Sub ApplyDeviceInfo(ByVal loginID As Integer)
-        Dim strUsername As Byte() = System.Text.Encoding.Default.GetBytes(CTxtDevName.Text)
+        Dim strUsername As Byte() = System.Text.Encoding.GetEncoding("GBK").GetBytes(CTxtDevName.Text)
         Dim lastErr As UInteger = 0
 
         ' The name array is cleared first so a shorter new name leaves none of the old name's

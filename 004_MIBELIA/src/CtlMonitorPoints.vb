@@ -717,6 +717,12 @@ Public Class CtlMonitorPoints
                 For Each mi As ToolStripMenuItem In Me.TsmiDelayS.DropDownItems
                     mi.DropDownItems.Clear()
                 Next
+                ' A device with more than one channel offers each channel under both streams.
+                For n As Integer = 1 To If(device.TotalChannel > 1, device.TotalChannel, 0)
+                    For Each mi As ToolStripMenuItem In {TsmiRealM, TsmiRealS}
+                        mi.DropDownItems.Add(New ToolStripMenuItem(m_LangChannelStr & n, Nothing, AddressOf TsmiRealMChannel_Click) With {.Tag = n})
+                    Next
+                Next
 
                 ' Removing before adding keeps exactly one extra subscription however often the
                 ' menu opens. Without the RemoveHandler, each opening would add one more call per
