@@ -269,6 +269,57 @@ Public Class MonitorTests
         Assert.True(Pump(Function() Not worker.IsBusy))
     End Sub
 
+    ''' <summary>Delayed views (1 s) of the camera on two tiles both play, and so does a delayed view
+    ''' opened again on a tile that was closed: the frame its player shows moves on. The camera has its
+    ''' web side, so a tile reads its OSD while the stream's header comes.</summary>
+    <Fact>
+    Public Sub TwoDelayedTilesAndADelayedViewReopenedOnATilePlay()
+        Using camera As CameraServer.ClsCameraServer = StartCGICamera()
+            m_Frm.Show()
+            Dim tiles As CtlMonitor() = {m_Frm.CtlMonitors1.Monitors(0), m_Frm.CtlMonitors1.Monitors(1)}
+            Dim frameOf = Function(tile As CtlMonitor) ClsPlayCtrl.PlayM4_GetCurrentFrameNum(CInt(GetType(CtlMonitor).GetField("m_PlayerPort", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(tile)))
+            Dim delayed = Function(tile As CtlMonitor)
+                              Dim shown As UInteger = frameOf(tile)
+                              Assert.True(tile.DelayPreview(m_Dev, 0, 1))
+                              Return Pump(Function() frameOf(tile) > shown)
+                          End Function
+            Assert.True(delayed(tiles(0)))
+            Assert.True(delayed(tiles(1)))
+            tiles(0).StopRealPlay()
+            Assert.True(delayed(tiles(0)))
+            For Each tile In tiles
+                Dim worker = CType(GetType(CtlMonitor).GetField("_m_BWDelayPreview", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(tile), ComponentModel.BackgroundWorker)
+                tile.StopRealPlay()
+                Assert.True(Pump(Function() Not worker.IsBusy))
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>Record "save as" for all tiles, the camera on tile 1 and Lobby on tile 4: each clip is
+    ''' &lt;chosen&gt;\Monitor_N\Monitor_N.mp4, listed in its own folder's catalogue.</summary>
+    <Fact>
+    Public Sub RecordSaveAsForAllTilesPutsEachClipInItsOwnFolder()
+        Dim lobby As New ClsDBDevices.DBDeviceInfo With {.DeviceID = 2, .DeviceName = "Lobby", .DeviceType = ClsDBDevices.DeviceTypeEnum.IPC, .DeviceIP = "127.0.0.1",
+            .DevicePort = 8001, .UserName = "admin", .Password = "lobby2024", .Channel = 1, .DisplayBufNum = 1}
+        Assert.True(HCLoginDevice(lobby) >= 0)
+        Dim tile As CtlMonitor = OpenTile()
+        m_Frm.CtlMonitors1.SelectedMonitorIndex = 3
+        Assert.True(m_Frm.CtlMonitors1.ConnectRealPlay(lobby, 1, 0) >= 0)
+        WaitForThePTZPad()
+        tile.Size = New Size(704, 576)
+        tile.TsmiRecordSaveAsAll.PerformClick()
+        tile.CTxtRecSaveAs.Text = "yard"
+        MainWindowTests.Click(tile.BtnRecSaveAsOK)
+        Threading.Thread.Sleep(500)
+        tile.TsmiStopRecordAll.PerformClick()
+        For Each clip In {"Monitor_1", "Monitor_4"}
+            Dim folder As String = Path.Combine(G_Config.RecordSaveAs, "yard", clip)
+            Assert.True(File.Exists(Path.Combine(folder, clip & ".mp4")))
+            Assert.All(File.ReadAllLines(Path.Combine(folder, clip & ".dat")), Sub(l) Assert.EndsWith(clip & ".mp4|", l))
+        Next
+        ClsHCNet.NET_DVR_Logout(lobby.LoginID)
+    End Sub
+
     ''' <summary>Record "save as" on a tile: the clip is the name entered (&lt;name&gt;\&lt;name&gt;.mp4, in the
     ''' folder's catalogue), so the same name again asks to overwrite; the catalogue lists clips only.</summary>
     <Fact>

@@ -183,6 +183,9 @@ Public Class MainWindowTests
         G_ICamFeatures = New ClsDBICamFeatures()
         G_Config.AidIP = aidIP
         GrantingLicense.Grant(True)
+        ' As at a start of the program, the player stand-in's ports are all free: each tile takes one.
+        Dim ports = CType(GetType(ClsPlayCtrl).BaseType.GetField("m_Ports", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), Array)
+        Array.Clear(ports, 0, ports.Length)
         Dim frm As New FrmMain()
         frm.Init()
         Return frm

@@ -453,7 +453,6 @@ Partial Public Class CtlMonitor
 
         ConnectRealPlayMain(m_IsMain)
         If (m_PlayHandle >= 0) Then
-            m_DelayPreviewQueue = New ConcurrentQueue(Of RealDataCallBackStructure)
             m_IsDelayPreviewing = True
             LblDelayText.Visible = m_IsDelayPreviewing
             m_CountBackwards = delayTime

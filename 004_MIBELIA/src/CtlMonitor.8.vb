@@ -318,6 +318,7 @@ Partial Public Class CtlMonitor
 
             If m_IsRecordSaveAs Then
                 m_VideoFilePath = m_RecordSaveAsPath
+                m_VideoFolder = Path.GetDirectoryName(m_RecordSaveAsPath)
             Else
                 If m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.ICAM Or m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.CNICAM Then
                     m_VideoFolder = String.Format("{0}\{1}\{2}", G_Config.RecordFolder, Format(m_VideoStartTime, "yyyyMMdd"), m_DevInfo.DeviceSN)

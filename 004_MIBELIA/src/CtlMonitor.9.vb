@@ -147,7 +147,7 @@ Partial Public Class CtlMonitor
                 TmrDelayPreview.Stop()
                 ClsPlayCtrl.PlayM4_StopSound()
                 ClsPlayCtrl.PlayM4_Stop(m_PlayerPort)
-                ClsPlayCtrl.PlayM4_CloseFile(m_PlayerPort)
+                ClsPlayCtrl.PlayM4_CloseStream(m_PlayerPort)
                 LblDelayText.Visible = m_IsDelayPreviewing
             End If
 
@@ -167,7 +167,8 @@ Partial Public Class CtlMonitor
 
             Else
                 Dim bstop As Boolean = ClsHCNet.NET_DVR_StopRealPlay(m_PlayHandle)
-
+                ' The data callback ends with the stream, so the next delayed view sets it again.
+                m_RealData = Nothing
 
                 ' A fresh queue is made for the next session, so delayed-preview items from this
                 ' stream cannot leak into it.
