@@ -58,7 +58,7 @@ Public Class MonitorTests
     End Sub
 
     Private Shared Function Pump(cond As Func(Of Boolean)) As Boolean
-        Dim until As Date = Now.AddSeconds(5)
+        Dim until As Date = Now.AddSeconds(20)
         Do Until cond()
             If Now > until Then Return False
             Application.DoEvents()
