@@ -277,7 +277,8 @@ Public Class MonitorTests
         Using camera As CameraServer.ClsCameraServer = StartCGICamera()
             m_Frm.Show()
             Dim tiles As CtlMonitor() = {m_Frm.CtlMonitors1.Monitors(0), m_Frm.CtlMonitors1.Monitors(1)}
-            Dim frameOf = Function(tile As CtlMonitor) ClsPlayCtrl.PlayM4_GetCurrentFrameNum(CInt(GetType(CtlMonitor).GetField("m_PlayerPort", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(tile)))
+            Dim portOf = Function(tile As CtlMonitor) CInt(GetType(CtlMonitor).GetField("m_PlayerPort", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(tile))
+            Dim frameOf = Function(tile As CtlMonitor) ClsPlayCtrl.PlayM4_GetCurrentFrameNum(portOf(tile))
             Dim delayed = Function(tile As CtlMonitor)
                               Dim shown As UInteger = frameOf(tile)
                               Assert.True(tile.DelayPreview(m_Dev, 0, 1))
@@ -285,8 +286,14 @@ Public Class MonitorTests
                           End Function
             Assert.True(delayed(tiles(0)))
             Assert.True(delayed(tiles(1)))
-            tiles(0).StopRealPlay()
-            Assert.True(delayed(tiles(0)))
+            ' Closed and opened again while the closed view's worker is inside PlayM4_InputData: the
+            ' test holds the tile's player port meanwhile (a frame is 100 ms).
+            SyncLock CType(GetType(ClsPlayCtrl).BaseType.GetField("m_Ports", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Array).GetValue(portOf(tiles(0)))
+                Threading.Thread.Sleep(300)
+                tiles(0).StopRealPlay()
+                Assert.True(tiles(0).DelayPreview(m_Dev, 0, 1))
+            End SyncLock
+            Assert.True(Pump(Function() frameOf(tiles(0)) > 0))
             For Each tile In tiles
                 Dim worker = CType(GetType(CtlMonitor).GetField("_m_BWDelayPreview", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(tile), ComponentModel.BackgroundWorker)
                 tile.StopRealPlay()

@@ -498,18 +498,20 @@ Partial Public Class CtlMonitor
 
     Private Sub m_BWDelayPreview_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles m_BWDelayPreview.DoWork
         Dim isPlaying As Boolean = False
+        Dim queue As ConcurrentQueue(Of RealDataCallBackStructure) = m_DelayPreviewQueue
 
-        ' The loop runs until m_IsDelayPreviewing is cleared. Buffers still in the queue at that
-        ' point are not freed by this loop.
-        Do While m_IsDelayPreviewing
+        ' The loop runs until m_IsDelayPreviewing is cleared, or until the view stops and a new
+        ' queue replaces this view's one (the tile may already show the next view). Buffers still
+        ' in the queue at that point are not freed by this loop.
+        Do While m_IsDelayPreviewing AndAlso queue Is m_DelayPreviewQueue
 
             Try
                 If Not m_IsDelayPreviewing Then
                     Return
                 End If
-                If m_DelayPreviewQueue.Count > 0 Then
+                If queue.Count > 0 Then
                     Dim realData As New RealDataCallBackStructure
-                    If m_DelayPreviewQueue.TryDequeue(realData) Then
+                    If queue.TryDequeue(realData) Then
                         ' The player port is opened once, with the first dequeued packet passed as
                         ' the stream header. Any failure in this setup ends the worker.
                         If isPlaying = False Then
