@@ -29,8 +29,6 @@ Public Class MonitorTests
         UseDevicesFile(m_Devices)
         m_Frm = MainWindowTests.NewMainWindow(superUser:=True)
         m_Frm.TmrMain.Stop()
-        ' The menu clock's too: its worker, started in a test's last pump, would be left for xunit to wait on.
-        m_Frm.CtlMenus1.StopTimer()
         Assert.Equal(1, InitHCNetSDK())
         Assert.True(HCLoginDevice(m_Dev) >= 0)
     End Sub

@@ -188,6 +188,8 @@ Public Class MainWindowTests
         Array.Clear(ports, 0, ports.Length)
         Dim frm As New FrmMain()
         frm.Init()
+        ' The menu clock stops: its worker, started in a test's last pump, would be left for xunit to wait on.
+        frm.CtlMenus1.StopTimer()
         ' A test's window is disposed without the sign-out that closes its aid sockets; each socket's
         ' receive worker would keep a pool thread, and later workers would wait for the pool to grow.
         AddHandler frm.Disposed, Sub() CType(GetType(FrmMain).GetField("_m_Aid", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), SysAid.ClsAid)?.Close()
