@@ -60,6 +60,11 @@ namespace SysCGITests
                 Assert.Equal(1, osd.OSDs["TEXT2"].Enable);
                 Assert.Equal(100, osd.OSDs["TEXT2"].Pos.X);
                 Assert.Equal("Gate 1", osd.OSDs["TEXT1"].Cont);
+
+                text.Cont = "Temp=25";
+                Assert.True(osd.SetOSD(text));
+                osd.GetOSDs();
+                Assert.Equal("Temp=25", osd.OSDs["TEXT2"].Cont);
             }
         }
 

@@ -142,8 +142,8 @@ namespace SysCGI.Param
 
         /// <summary>
         /// Parses lines of "root.GROUP.key=value" separated by CRLF. Key matching ignores case, and
-        /// only the OSD and TEMPOSD prefixes are recognised. Lines with no "=" or with more than
-        /// one give default values, and a non-numeric value throws out of the whole parse.
+        /// only the OSD and TEMPOSD prefixes are recognised. Lines with no "=", or option lines with
+        /// more than one, give default values, and a non-numeric value throws out of the whole parse.
         /// </summary>
         private void AnalysisOSDs(string data, out OSDOptionsStructure OSDOptions, out Dictionary<string, OSDStructure> OSDs)
         {
@@ -221,7 +221,7 @@ namespace SysCGI.Param
                 }
                 else if (token.ToUpper().StartsWith("root.OSD.TEXT".ToUpper()) || token.ToUpper().StartsWith("root.TEMPOSD.TEXT".ToUpper()))
                 {
-                    tokens2 = token.Split(new string[] { "=" }, StringSplitOptions.None);
+                    tokens2 = token.Split(new string[] { "=" }, 2, StringSplitOptions.None);
                     if (tokens2.Length == 2)
                     {
                         tokens3 = tokens2[0].Split(new string[] { "." }, StringSplitOptions.None);
