@@ -34,6 +34,7 @@ namespace GSXmlTests
             Assert.NotNull(regDesc);
             Assert.Equal("M1", regDesc.GetAttribute("ModelName"));
             Assert.Equal("", regDesc.GetAttribute("Missing"));
+            Assert.Equal("M1", doc.DocumentElement.GetAttribute("ModelName"));
 
             ClsXmlNodeList integers = regDesc.SelectNodes("Integer");
             Assert.Equal(1, integers.Count);

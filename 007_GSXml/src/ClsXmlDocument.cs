@@ -42,9 +42,8 @@ namespace GSXml
                 foreach (XmlAttribute att in m_Doc.Attributes)
                     m_Attributes.Add(att.Name, att.Value);
             }            
-            // The document element wrapper is built over the whole document, not the root element,
-            // so its ChildNodes match this object's ChildNodes.
-            m_XmlElement = new ClsXmlElement(m_Doc);
+            // The document element wrapper is built over the root element of the document.
+            m_XmlElement = new ClsXmlElement(m_Doc.DocumentElement);
         }
 
         //

@@ -7,12 +7,12 @@ namespace GSXml
 {
 
     /// <summary>
-    /// Wraps an XmlDocument and snapshots its top-level nodes and attributes when constructed;
+    /// Wraps an XML element and snapshots its child nodes and attributes when constructed;
     /// later edits to the document are not reflected in ChildNodes or Attributes.
     /// </summary>
     public class ClsXmlElement
     {
-        private XmlDocument m_Doc;
+        private XmlNode m_Doc;
         private ClsXmlNodeList m_ChildNodes;
         private Dictionary<string, string> m_Attributes;
 
@@ -26,17 +26,15 @@ namespace GSXml
             get { return m_Attributes; }
         }
 
-        public ClsXmlElement(XmlDocument xmlDoc)
+        public ClsXmlElement(XmlNode xmlDoc)
         {
             if (ModXml.G_License is null) ModXml.G_License = new ClsLicense("");
             if (!ModXml.G_License.get_IsAuthorization("nvK8+q/aYKB003NuygSAEg==")) throw new Exception("Unauthorized!");
             m_Doc = xmlDoc;
-            // Copies every node of the document into ClsXmlNode wrappers, which in turn wrap their
+            // Copies every child node into ClsXmlNode wrappers, which in turn wrap their
             // own children, so the whole tree is built here.
             m_ChildNodes = new ClsXmlNodeList(m_Doc.ChildNodes);
             m_Attributes = new Dictionary<string, string>();
-            // XmlDocument.Attributes is null for a document node, so this dictionary normally
-            // stays empty.
             if (m_Doc.Attributes != null)
             {
                 foreach (XmlAttribute att in m_Doc.Attributes)
