@@ -314,7 +314,6 @@ Public Class CtlPTZ
             Dim msg As String = G_LangWK.GetUnit("msgs").GetUnit("00026").GetText()
             SysMsgBox(msg, MsgBoxStyle.Information, G_MSG_TITLE)
         Else
-            '#15709
             If SelectedMonitorDelayTime > 0 Then
                 Dim MsgUnit As GSLang.ClsLangUnit = G_LangWK.GetUnit("controls").GetUnit("CtlPTZ")
                 Dim msg As String = MsgUnit.GetUnit("msgs").GetUnit("000").GetText()
@@ -336,7 +335,6 @@ Public Class CtlPTZ
             Dim msg As String = G_LangWK.GetUnit("msgs").GetUnit("00026").GetText()
             MsgBox(msg, MsgBoxStyle.Information, G_MSG_TITLE)
         Else
-            '#15709
             If SelectedMonitorDelayTime > 0 Then
                 Dim MsgUnit As GSLang.ClsLangUnit = G_LangWK.GetUnit("controls").GetUnit("CtlPTZ")
                 Dim msg As String = MsgUnit.GetUnit("msgs").GetUnit("000").GetText()
@@ -365,7 +363,6 @@ Public Class CtlPTZ
             Dim msg As String = G_LangWK.GetUnit("msgs").GetUnit("00026").GetText()
             SysMsgBox(msg, MsgBoxStyle.Information, G_MSG_TITLE)
         Else
-            '#15709
             If SelectedMonitorDelayTime > 0 Then
                 Dim MsgUnit As GSLang.ClsLangUnit = G_LangWK.GetUnit("controls").GetUnit("CtlPTZ")
                 Dim msg As String = MsgUnit.GetUnit("msgs").GetUnit("000").GetText()
