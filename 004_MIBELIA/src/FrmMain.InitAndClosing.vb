@@ -346,9 +346,7 @@ Partial Public Class FrmMain
                     If devInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.IPC AndAlso devInfo.LoginID >= 0 Then
                         ClsHCNet.NET_DVR_Logout(devInfo.LoginID)
                     ElseIf (devInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.ICAM OrElse devInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.CNICAM) AndAlso devInfo.LoginID >= 0 Then
-                        Dim ICamCtrl As ClsICamCtrl
-                        ICamCtrl = devInfo.ICam
-                        ICamCtrl.CloseICam()
+                        devInfo.ICam.CloseICam()
                     End If
                 Next
             End SyncLock
@@ -536,9 +534,7 @@ Partial Public Class FrmMain
         ' For ICAM and CNICAM the ICam object is closed on every monitor close, even when other
         ' views of that device are still counted.
         If devInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.ICAM OrElse devInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.CNICAM Then
-            Dim ICamCtrl As ClsICamCtrl
-            ICamCtrl = devInfo.ICam
-            ICamCtrl.CloseICam()
+            devInfo.ICam.CloseICam()
             CtlMenus1.CloseMonitor(index, devInfo)
 
         End If

@@ -405,7 +405,7 @@ Partial Public Class FrmMain
                             (cur_plan_date_info.PlanDateStatus = 101 OrElse cur_plan_date_info.PlanDateStatus = 111) AndAlso
                             (CLng(cur_plan_date_info.PlanDate) = 0 OrElse CLng(cur_plan_date_info.PlanDate) = Weekday(Now, FirstDayOfWeek.Monday) _
                              OrElse cur_plan_date_info.PlanDate = NorneTia.ClsUtility.Date2yyyyMMdd(Now)) AndAlso
-                            CLng(cru_plan_action.ActionStartTime) <= cur_time AndAlso Not CLng(cru_plan_action.ActionEndTime) < CLng(cur_time) Then
+                            CLng(cru_plan_action.ActionStartTime) <= cur_time AndAlso Not CLng(cru_plan_action.ActionEndTime) < cur_time Then
                 ' ActionLastTime still at MinValue means recording has not been started for
                 ' this action. After starting, it is set to today's end time so SaveRecord is
                 ' called only once.

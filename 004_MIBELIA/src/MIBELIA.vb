@@ -14,7 +14,7 @@ Public Class ClsSTDXMLConfig
         Dim lpRequestLen As UInteger = CType(requeestUrl.Length, UInteger)
 
         NET_DVR_XML_CONFIG_INPUT.lpRequestUrl = System.Runtime.InteropServices.Marshal.StringToHGlobalAnsi(requeestUrl)
-        NET_DVR_XML_CONFIG_INPUT.dwRequestUrlLen = CUInt(lpRequestLen)
+        NET_DVR_XML_CONFIG_INPUT.dwRequestUrlLen = lpRequestLen
 
         NET_DVR_XML_CONFIG_INPUT.lpInBuffer = System.Runtime.InteropServices.Marshal.StringToHGlobalAnsi(inputXml)
         NET_DVR_XML_CONFIG_INPUT.dwInBufferSize = CUInt(inputXml.Length)
@@ -33,8 +33,7 @@ Public Class ClsSTDXMLConfig
             Return False
         End If
 
-        Dim resoutputXml = System.Runtime.InteropServices.Marshal.PtrToStringAnsi(NET_DVR_XML_CONFIG_OUTPUT.lpOutBuffer)
-        outputXml = System.Text.Encoding.ASCII.GetString(System.Text.Encoding.ASCII.GetBytes(resoutputXml))
+        outputXml = System.Text.Encoding.ASCII.GetString(System.Text.Encoding.ASCII.GetBytes(System.Runtime.InteropServices.Marshal.PtrToStringAnsi(NET_DVR_XML_CONFIG_OUTPUT.lpOutBuffer)))
 
         statusXml = System.Runtime.InteropServices.Marshal.PtrToStringAnsi(NET_DVR_XML_CONFIG_OUTPUT.lpStatusBuffer)
 
