@@ -369,8 +369,8 @@ Partial Public Class CtlICamFeatures
         For Each panel As Panel In m_TreePanels("Pl" & node.Name).Controls
             If panel.Controls.Count > 0 Then
                 Dim ctl As CtlBase = TryCast(panel.Controls(0), CtlBase)
-                Dim xml As ClsICamCtrl.FeatureNode = ctl.Tag
-                Dim sFeatureName As String = xml.FeatureName
+                Dim feature As ClsICamCtrl.FeatureNode = ctl.Tag
+                Dim sFeatureName As String = feature.FeatureName
                 If Not m_LangFeature.ContainsKey(sFeatureName) Then
                     If lang.ContainsUnitName(sFeatureName) Then
                         m_LangFeature.Add(sFeatureName, lang.GetUnit(sFeatureName).GetText())
@@ -380,7 +380,7 @@ Partial Public Class CtlICamFeatures
                     TryCast(ctl, CtlBaseWithCaption).CaptionL = m_LangFeature(sFeatureName)
                 End If
 
-                If xml.FeatureType = ClsICamCtrl.FeatureTypeEnum.IEnumeration Then
+                If feature.FeatureType = ClsICamCtrl.FeatureTypeEnum.IEnumeration Then
                     With TryCast(ctl, CtlComboBox)
                         For n As Integer = 0 To .Items.Count() - 1
                             Dim item As System.Web.UI.WebControls.ListItem = TryCast(.Items(n), System.Web.UI.WebControls.ListItem)
@@ -399,15 +399,15 @@ Partial Public Class CtlICamFeatures
                             End If
                         Next
                     End With
-                ElseIf xml.FeatureType = ClsICamCtrl.FeatureTypeEnum.IString Then
-                ElseIf xml.FeatureType = ClsICamCtrl.FeatureTypeEnum.IFloat Then
-                ElseIf xml.FeatureType = ClsICamCtrl.FeatureTypeEnum.IInteger Then
-                    Select Case xml.FeatureIntValueType
+                ElseIf feature.FeatureType = ClsICamCtrl.FeatureTypeEnum.IString Then
+                ElseIf feature.FeatureType = ClsICamCtrl.FeatureTypeEnum.IFloat Then
+                ElseIf feature.FeatureType = ClsICamCtrl.FeatureTypeEnum.IInteger Then
+                    Select Case feature.FeatureIntValueType
                         Case ClsICamCtrl.FeatureIntValueTypeEnum.Int
                         Case ClsICamCtrl.FeatureIntValueTypeEnum.Text, ClsICamCtrl.FeatureIntValueTypeEnum.Hex, ClsICamCtrl.FeatureIntValueTypeEnum.Ip, ClsICamCtrl.FeatureIntValueTypeEnum.Mac
                     End Select
-                ElseIf xml.FeatureType = ClsICamCtrl.FeatureTypeEnum.IBoolean Then
-                ElseIf xml.FeatureType = ClsICamCtrl.FeatureTypeEnum.ICommand Then
+                ElseIf feature.FeatureType = ClsICamCtrl.FeatureTypeEnum.IBoolean Then
+                ElseIf feature.FeatureType = ClsICamCtrl.FeatureTypeEnum.ICommand Then
                     ' Every command button shows the common "execute" caption instead of a
                     ' feature-specific one.
                     Dim langCommons As ClsLangUnit = G_LangWK.GetUnit("commons")
