@@ -122,8 +122,6 @@ Public Class ClsDeviceManagement
     ''' </summary>
     Public Sub GetSystemDateAndTime()
 
-        Dim req As New XmlDocument()
-
         Dim request As String = "<?xml version=""1.0"" encoding=""utf-8""?>"
         request += "<s:Envelope xmlns:s=""http://www.w3.org/2003/05/soap-envelope"" xmlns:tds=""http://www.onvif.org/ver10/device/wsdl"" xmlns:tt=""http://www.onvif.org/ver10/schema"">"
         request += "<s:Body>"
@@ -272,8 +270,6 @@ Public Class ClsDeviceManagement
     ''' stays Nothing.
     ''' </summary>
     Public Sub GetDeviceInformation()
-        Dim req As New XmlDocument()
-
         Dim request As String = "<?xml version=""1.0"" encoding=""utf-8""?>"
         request += "<s:Envelope xmlns:s=""http://www.w3.org/2003/05/soap-envelope"" xmlns:tds=""http://www.onvif.org/ver10/device/wsdl"" xmlns:tt=""http://www.onvif.org/ver10/schema"">"
         ' This header is built from the login entry that Init updated with the device clock just

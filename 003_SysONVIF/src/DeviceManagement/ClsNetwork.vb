@@ -82,7 +82,6 @@ Namespace DeviceManagement
         ''' their earlier values, because nothing is reset before parsing.
         ''' </summary>
         Public Sub GetDNS()
-            Dim XmlDoc As Xml.XmlDocument = New Xml.XmlDocument
             Dim strSoap As String
 
             strSoap = "<?xml version=""1.0"" encoding=""utf-8""?>"
@@ -167,7 +166,6 @@ Namespace DeviceManagement
         ''' same rules for matching, booleans and failures, as GetDNS.
         ''' </summary>
         Public Sub GetHostname()
-            Dim XmlDoc As Xml.XmlDocument = New Xml.XmlDocument
             Dim strSoap As String
 
             strSoap = "<?xml version=""1.0"" encoding=""utf-8""?>"
@@ -227,7 +225,6 @@ Namespace DeviceManagement
         ''' </summary>
         Public Sub GetNetworkDefaultGateway()
 
-            Dim XmlDoc As Xml.XmlDocument = New Xml.XmlDocument
             Dim strSoap As String
 
             strSoap = "<?xml version=""1.0"" encoding=""utf-8""?>"
@@ -283,7 +280,6 @@ Namespace DeviceManagement
         ''' </summary>
         Public Sub GetNetworkInterfaces()
 
-            Dim XmlDoc As Xml.XmlDocument = New Xml.XmlDocument
             Dim strSoap As String
 
             strSoap = "<?xml version=""1.0"" encoding=""utf-8""?>"
@@ -492,7 +488,6 @@ Namespace DeviceManagement
         End Sub
 
         Public Sub GetNetworkProtocols()
-            Dim XmlDoc As Xml.XmlDocument = New Xml.XmlDocument
             Dim strSoap As String
 
             strSoap = "<?xml version=""1.0"" encoding=""utf-8""?>"

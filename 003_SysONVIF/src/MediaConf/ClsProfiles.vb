@@ -74,7 +74,6 @@ Public Class ClsProfiles
   End Sub
 
   Public Sub GetProfiles()
-    Dim xmlDoc As New XmlDocument
     Dim soapMsg As String
     Dim strRet As String
 
