@@ -95,7 +95,7 @@ Public Class CtlAid
         ' A restore-defaults command carries no payload. Afterwards the capture, colour, light and
         ' wiper panels start their reload timers, as their Set buttons do, so they show the
         ' restored values rather than a report from before the restore.
-        RaiseEvent AidSetUpEvent(MAC, IP, &H30, Nothing)
+        RaiseEvent AidSetUpEvent(MAC, IP, ClsAid.NET_CMD_RECOVER_DEFAULT, Nothing)
 
         CtlCapture1.TmrCapture.Start()
         CtlColor1.TmrColor.Start()
@@ -106,7 +106,7 @@ Public Class CtlAid
     '保存设置
     Private Sub CtlStatus1_AidSaveParameterEvent() Handles CtlStatus1.AidSaveParameterEvent
         ' A save-parameters command also carries no payload.
-        RaiseEvent AidSetUpEvent(MAC, IP, &H31, Nothing)
+        RaiseEvent AidSetUpEvent(MAC, IP, ClsAid.NET_CMD_SET_SYSTEM, Nothing)
     End Sub
 
     '升级完成

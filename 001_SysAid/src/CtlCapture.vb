@@ -151,7 +151,7 @@ Public Class CtlCapture
         ElseIf CCboCapTimeUnit.SelectedIndex = 1 Then
             data(0) = 1
         End If
-        RaiseEvent CaptureSetUpEvent(&HD1&, data)
+        RaiseEvent CaptureSetUpEvent(ClsAid.NET_CMD_CAPTURE_TIME_UNIT, data)
 
         Dim length As UInt32
 
@@ -197,7 +197,7 @@ Public Class CtlCapture
             End If
 
             ' Time control is command 80, loop control 81 and manual capture 82.
-            RaiseEvent CaptureSetUpEvent(&H80&, data)
+            RaiseEvent CaptureSetUpEvent(ClsAid.NET_CMD_CAPTURE_TIME, data)
 
         ElseIf CCboControlMode.SelectedIndex = 1 Then
             ReDim data(7)
@@ -234,7 +234,7 @@ Public Class CtlCapture
             End If
             data(7) = length >> 0
 
-            RaiseEvent CaptureSetUpEvent(&H81&, data)
+            RaiseEvent CaptureSetUpEvent(ClsAid.NET_CMD_CAPTURE_LOOP, data)
         ElseIf CCboControlMode.SelectedIndex = 2 Then
             ReDim data(3)
 
@@ -253,7 +253,7 @@ Public Class CtlCapture
             End If
             data(3) = length >> 0
 
-            RaiseEvent CaptureSetUpEvent(&H82&, data)
+            RaiseEvent CaptureSetUpEvent(ClsAid.NET_CMD_CAPTURE_PROMPTLY, data)
         End If
     End Sub
     Private Sub BtnSetUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSetUp.Click
@@ -309,7 +309,7 @@ Public Class CtlCapture
     Private Sub BtnStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnStop.Click
         ' Stop sends command 83 with no payload, so handlers of CaptureSetUpEvent must accept
         ' Nothing for data.
-        RaiseEvent CaptureSetUpEvent(&H83&, Nothing)
+        RaiseEvent CaptureSetUpEvent(ClsAid.NET_CMD_CAPTURE_STOP, Nothing)
     End Sub
 
     Private Sub TmrCapture_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TmrCapture.Tick

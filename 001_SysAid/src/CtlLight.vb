@@ -115,7 +115,7 @@ Public Class CtlLight
         m_LightInfo.TimeHighM = CSTxtTimeHighM.Value
         ' Command &H37 carries the full settings payload. In mode 3 it is followed by the separate
         ' &HD7 payload.
-        RaiseEvent LightSetUpEvent(&H37, arrLightData)
+        RaiseEvent LightSetUpEvent(ClsAid.NET_CMD_LEDPARAMETER_SET, arrLightData)
         '周期性灯光控制
         If CCboLightMode.SelectedValue = "3" Then
             ' The periodic parameters go out only after the main settings command.
@@ -140,7 +140,7 @@ Public Class CtlLight
         arrByte(2) = periodicOnTime And &HFF
         arrByte(3) = (periodicOffTime >> 8) And &HFF
         arrByte(4) = periodicOffTime And &HFF
-        RaiseEvent LightSetUpEvent(&HD7, arrByte)
+        RaiseEvent LightSetUpEvent(ClsAid.NET_CMD_PERIODIC_LED_SET, arrByte)
     End Sub
 
     Private Sub BtnSetUp_Click(sender As Object, e As EventArgs) Handles BtnSetUp.Click

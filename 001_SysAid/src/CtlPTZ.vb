@@ -30,14 +30,14 @@ Public Class CtlPTZ
         ' The slider range is 0 to 100, so this byte conversion cannot overflow; a Maximum above
         ' 255 would.
         data(1) = CByte(TbPTZSpeed.Value)
-        RaiseEvent PTZSetUpEvent(193, data)
+        RaiseEvent PTZSetUpEvent(ClsAid.NET_CMD_CLOUD_MOVE, data)
     End Sub
 
     Private Sub BtnPTZUp_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles _
         BtnPTZUp.MouseUp, BtnPTZDown.MouseUp, _
         BtnPTZLeft.MouseUp, BtnPTZRight.MouseUp
         ' All four buttons share this stop, sent with no payload.
-        RaiseEvent PTZSetUpEvent(192, Nothing)
+        RaiseEvent PTZSetUpEvent(ClsAid.NET_CMD_CLOUD_STOP, Nothing)
     End Sub
 
     Private Sub BtnPTZReset_Click(sender As Object, e As EventArgs) Handles BtnPTZReset.Click
@@ -45,7 +45,7 @@ Public Class CtlPTZ
     End Sub
 
     Private Sub BtnStepDown_Click(sender As Object, e As EventArgs) Handles BtnStepDown.Click
-        RaiseEvent PTZSetUpEvent(208, Nothing)
+        RaiseEvent PTZSetUpEvent(ClsAid.NET_CMD_STEP_DOWN, Nothing)
     End Sub
 
     Private Sub TbPTZSpeed_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TbPTZSpeed.ValueChanged

@@ -27,13 +27,13 @@ Public Class CtlShot
 
         ' Each button's Tag holds its press command byte, which the MouseDown and MouseUp handlers
         ' read. Reset uses &HA4, so the zoom codes start at &HA5.
-        Me.BtnApertureAdd.Tag = CByte(&HA0)
-        Me.BtnApertureSub.Tag = CByte(&HA1)
-        Me.BtnFocusAdd.Tag = CByte(&HA2)
-        Me.BtnFocusSub.Tag = CByte(&HA3)
-        Me.BtnZoomAdd.Tag = CByte(&HA5)
-        Me.BtnZoomSub.Tag = CByte(&HA6)
-        Me.BtnShotReset.Tag = CByte(&HA4)
+        Me.BtnApertureAdd.Tag = ClsAid.NET_CMD_APERTURE_ADD
+        Me.BtnApertureSub.Tag = ClsAid.NET_CMD_APERTURE_SUB
+        Me.BtnFocusAdd.Tag = ClsAid.NET_CMD_FOCUS_ADD
+        Me.BtnFocusSub.Tag = ClsAid.NET_CMD_FOCUS_SUB
+        Me.BtnZoomAdd.Tag = ClsAid.NET_CMD_ZOOM_ADD
+        Me.BtnZoomSub.Tag = ClsAid.NET_CMD_ZOOM_SUB
+        Me.BtnShotReset.Tag = ClsAid.NET_CMD_SHOT_RESET
 
         SetLang()
     End Sub
@@ -56,7 +56,7 @@ Public Class CtlShot
         Dim dataBuf(0 To 0) As Byte
         ' The value is the step level 1 to 5 set in Init, converted to a byte.
         dataBuf(0) = CCboShotGrade.SelectedValue
-        RaiseEvent ShotSetUpEvent(&HA8, dataBuf)
+        RaiseEvent ShotSetUpEvent(ClsAid.NET_CMD_GRADE_SET, dataBuf)
     End Sub
 
     ''' <summary>

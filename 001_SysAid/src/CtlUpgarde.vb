@@ -85,13 +85,13 @@ Public Class CtlUpgarde
                 ' The control stays disabled until UpgradeCompleted enables it again.
                 Me.Enabled = False
 
-                RaiseEvent UpgradeDataEvent(&H59, m_FileBuffer)
+                RaiseEvent UpgradeDataEvent(ClsAid.NET_CMD_UPGRADE_RESET, m_FileBuffer)
             End If
         End If
     End Sub
 
     Public Sub BootUpgardeAffirm()
-        Dim DataBuffer(127) As Byte
+        Dim DataBuffer(UNIT_PKG_SIZE - 1) As Byte
 
         ' The header goes out once per loaded file. The flag then stays True until
         ' UpgradeCompleted or another browse clears it.
@@ -101,7 +101,7 @@ Public Class CtlUpgarde
 
             System.Buffer.BlockCopy(m_FileBuffer, 0, DataBuffer, 0, UNIT_PKG_SIZE)
 
-            RaiseEvent UpgradeDataEvent(&H61, DataBuffer)
+            RaiseEvent UpgradeDataEvent(ClsAid.NET_CMD_UPGRADE_CHECK, DataBuffer)
         End If
     End Sub
 
@@ -245,7 +245,7 @@ Public Class CtlUpgarde
             End If
 
 
-            RaiseEvent UpgradeDataEvent(&H62, DataBuffer)
+            RaiseEvent UpgradeDataEvent(ClsAid.NET_CMD_UPGRADE_DATA, DataBuffer)
 
         Catch ex As Exception
             Throw ex

@@ -75,13 +75,13 @@ Public Class CtlWiper
 
     Private Sub WiperSetUp()
         If CCboWiperMode.SelectedIndex = 0 Then '单次控制
-            RaiseEvent WiperSetUpEvent(&H92, Nothing)
+            RaiseEvent WiperSetUpEvent(ClsAid.NET_CMD_WIPER_PROMPTLY, Nothing)
         ElseIf CCboWiperMode.SelectedIndex = 1 Then '连续控制
             Dim paras(0) As Byte
 
             paras(0) = 1
 
-            RaiseEvent WiperSetUpEvent(&H90, paras)
+            RaiseEvent WiperSetUpEvent(ClsAid.NET_CMD_WIPER_CONSET, paras)
         ElseIf CCboWiperMode.SelectedIndex = 2 Then '时间控制
             Dim paras(4) As Byte
 
@@ -93,7 +93,7 @@ Public Class CtlWiper
             ' Holds the repeat count, taken from the item values "1" to "5".
             paras(4) = CCboWiperTimes.SelectedValue
 
-            RaiseEvent WiperSetUpEvent(&H91, paras)
+            RaiseEvent WiperSetUpEvent(ClsAid.NET_CMD_WIPER_TIME, paras)
         End If
     End Sub
 
@@ -102,7 +102,7 @@ Public Class CtlWiper
 
         paras(0) = 0
 
-        RaiseEvent WiperSetUpEvent(&H90, paras)
+        RaiseEvent WiperSetUpEvent(ClsAid.NET_CMD_WIPER_CONSET, paras)
     End Sub
 
     Public Sub SetLang()
