@@ -155,10 +155,9 @@ Partial Public Class CtlMonitor
                 If pCtl Is m_CChkOSDDate Then
                 ElseIf pCtl Is m_CChkOSDTime Then
                 Else
-                    ' 704 and 576 must match CGI_MAX_WIDTH and CGI_MAX_HEIGHT. Pos.X 352 on a
-                    ' width of 800 gives 400 - CaptionLWidth.
-                    pCtl.Left = CInt((pOSD.Pos.X / 704) * Me.Width) - pCtl.CaptionLWidth
-                    pCtl.Top = (pOSD.Pos.Y / 576) * Me.Height
+                    ' Pos.X 352 on a width of 800 gives 400 - CaptionLWidth.
+                    pCtl.Left = CInt((pOSD.Pos.X / CGI_MAX_WIDTH) * Me.Width) - pCtl.CaptionLWidth
+                    pCtl.Top = (pOSD.Pos.Y / CGI_MAX_HEIGHT) * Me.Height
                 End If 'Date OSD
             End If
         End If
@@ -502,8 +501,8 @@ Partial Public Class CtlMonitor
                         pCtl.Left = CInt((1 + pOSD.Position.Pos.X) / 2 * Me.Width) - pCtl.CaptionLWidth
                         pCtl.Top = (1 - pOSD.Position.Pos.Y) / 2 * Me.Height
                     ElseIf nType = 1 Then
-                        pCtl.Left = CInt((pCGIOSD.Pos.X / 704) * Me.Width) - pCtl.CaptionLWidth
-                        pCtl.Top = (pCGIOSD.Pos.Y / 576) * Me.Height
+                        pCtl.Left = CInt((pCGIOSD.Pos.X / CGI_MAX_WIDTH) * Me.Width) - pCtl.CaptionLWidth
+                        pCtl.Top = (pCGIOSD.Pos.Y / CGI_MAX_HEIGHT) * Me.Height
                     End If
                 End If
             Next
