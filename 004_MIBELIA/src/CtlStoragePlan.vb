@@ -609,7 +609,7 @@ Public Class CtlStoragePlan
     Private Sub PlPlanButton_SizeChanged(sender As Object, e As EventArgs) Handles PlPlanButton.SizeChanged
         BtnPlanAdd.Width = PlPlanButton.Width / 2
     End Sub
-    Private Sub PlOther_Resize(sender As Object, e As EventArgs) Handles PlPlanDateButton.Resize
+    Private Sub PlPlanDateButton_Resize(sender As Object, e As EventArgs) Handles PlPlanDateButton.Resize
         BtnPlanDateAdd.Width = (PlPlanDateButton.Width - ChkPlanDatesSelectAll.Width) / 2
     End Sub
     Private Sub PlActionButton0_Resize(sender As Object, e As EventArgs) Handles PlActionButton0.Resize
@@ -981,7 +981,7 @@ Public Class CtlStoragePlan
     ''' <summary>
     ''' A selected device loads its plans and enables the plan side.
     ''' </summary>
-    Private Sub CtlMonitorPoints1_RealPreviewEvent(devInfo As ClsDBDevices.DBDeviceInfo) Handles CtlMonitorPoints1.DeviceSelectedEvent
+    Private Sub CtlMonitorPoints1_DeviceSelectedEvent(devInfo As ClsDBDevices.DBDeviceInfo) Handles CtlMonitorPoints1.DeviceSelectedEvent
         LoadPlans(devInfo.DeviceID)
         ScMonitorPoints.Panel2.Enabled = True
     End Sub

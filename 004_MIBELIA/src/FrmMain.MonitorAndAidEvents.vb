@@ -198,8 +198,8 @@ Partial Public Class FrmMain
 
         ' Each grid column's header is looked up by its Name, so every column needs an entry
         ' under CDgvMain.
-        For Each dgvCould As DataGridViewColumn In Me.CDgvMain.Columns
-            dgvCould.HeaderText = lsUnitCols.GetUnit(dgvCould.Name).GetText()
+        For Each dgvColumn As DataGridViewColumn In Me.CDgvMain.Columns
+            dgvColumn.HeaderText = lsUnitCols.GetUnit(dgvColumn.Name).GetText()
         Next
 
         CtlMenus1.SetLang()
@@ -251,7 +251,7 @@ Partial Public Class FrmMain
     Private Sub m_BwStoPlan_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles m_BwStoPlan.DoWork
         Dim cur_plan As ClsPlans.PlanInfo = Nothing
         Dim cur_plan_date_info As ClsPlanDates.PlanDateInfo
-        Dim cur_plan_actions As System.Collections.ObjectModel.Collection(Of ClsPlanDates.PlanDateInfo)
+        Dim cur_plan_dates As System.Collections.ObjectModel.Collection(Of ClsPlanDates.PlanDateInfo)
         Dim cru_plan_action As ClsPlanActions.PlanActionInfo
         ' Format$ gives the time as text and it is converted to a number, so 14:05:09 becomes
         ' 140509. ActionStartTime and ActionEndTime are compared in the same HHmmss form.
@@ -293,9 +293,9 @@ Partial Public Class FrmMain
             If Not cur_plan Is Nothing Then
                 ' The default indexer returns the list of plan dates for the plan's own
                 ' PlanType.
-                cur_plan_actions = cur_plan(cur_plan.PlanType)
+                cur_plan_dates = cur_plan(cur_plan.PlanType)
 
-                For Each cur_plan_date_info In cur_plan_actions
+                For Each cur_plan_date_info In cur_plan_dates
                     If CLng(cur_plan_date_info.PlanDate) = 0 OrElse
                             CLng(cur_plan_date_info.PlanDate) = Weekday(Now, FirstDayOfWeek.Monday) _
                                      OrElse cur_plan_date_info.PlanDate = NorneTia.ClsUtility.Date2yyyyMMdd(Now) Then
