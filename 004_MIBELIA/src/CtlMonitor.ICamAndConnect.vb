@@ -598,9 +598,9 @@ Partial Public Class CtlMonitor
 
 
         ' AndAlso binds tighter than OrElse. The configured stream over TCP is used when this is
-        ' the main view, when quality is 1, or when quality is 2 and the CPU is not busy.
+        ' the main view, when quality is HD, or when quality is Automatic and the CPU is not busy.
         ' Otherwise it falls back to stream type 1 over link mode 4.
-        If Not (Not isMain AndAlso ModMain.G_Config.PreViewQuality <> 1) OrElse ModMain.G_Config.PreViewQuality = 2 AndAlso Not CPUBusy Then
+        If Not (Not isMain AndAlso ModMain.G_Config.PreViewQuality <> PreviewQualityEnum.HD) OrElse ModMain.G_Config.PreViewQuality = PreviewQualityEnum.Automatic AndAlso Not CPUBusy Then
             '開啟串流類型為 1 表示主串流，2=子串流
             ClientInfo.dwStreamType = m_StreamType
             ClientInfo.dwLinkMode = 0 '连接方式：0-TCP 方式，1-UDP 方式，2-多播方式，3-RTP 方式，4-RTP/RTSP，5-RSTP/HTTP ，6- HRUDP（可靠传输）

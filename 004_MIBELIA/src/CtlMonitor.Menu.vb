@@ -28,8 +28,8 @@ Partial Public Class CtlMonitor
         ' m_RecordTime counts timer ticks, and RecordDuration is compared in the same unit.
         m_RecordTime += 1
 
-        ' RecordMode 0 is loop recording, and only IPC devices start the after-record worker.
-        If G_Config.RecordMode = 0 Then
+        ' Size mode is loop recording, and only IPC devices start the after-record worker.
+        If G_Config.RecordMode = RecordModeEnum.Size Then
             '循环录制            
 
             If m_DevInfo.DeviceType = DeviceTypeEnum.IPC Then

@@ -190,8 +190,8 @@ Partial Public Class CtlMonitor
             Me.m_CChkOSD(i).Text = osd.Cont
             Me.m_CChkOSD(i).Checked = CBool(IIf(osd.Enable = 1, True, False))
             '由于LayoutEdit为true,设置为top最左上角处
-            Me.m_CChkOSD(i).Left = CInt(osd.Pos.X / 704 * Me.Width) - Me.m_CChkOSD(i).CaptionLWidth
-            Me.m_CChkOSD(i).Top = CInt(osd.Pos.Y / 576 * Me.Height)
+            Me.m_CChkOSD(i).Left = CInt(osd.Pos.X / CGI_MAX_WIDTH * Me.Width) - Me.m_CChkOSD(i).CaptionLWidth
+            Me.m_CChkOSD(i).Top = CInt(osd.Pos.Y / CGI_MAX_HEIGHT * Me.Height)
             Me.m_CChkOSD(i).Tag = osd
             i += 1
         End If
@@ -478,8 +478,8 @@ Partial Public Class CtlMonitor
 
                     result = ClsPlayCtrl.PlayM4_GetJPEG(m_PlayerPort, captureBuffer, captureSize, captureSize2)
                 Else
-                    ' The BMP quality flag is 1 only when PictureQuality is 0.
-                    ClsPlayCtrl.PlayM4_SetPicQuality(m_PlayerPort, CInt(IIf(G_Config.PictureQuality = 0, 1, 0)))
+                    ' The BMP quality flag is 1 only when PictureQuality is Best.
+                    ClsPlayCtrl.PlayM4_SetPicQuality(m_PlayerPort, CInt(IIf(G_Config.PictureQuality = PictureQualityEnum.Best, 1, 0)))
                     result = ClsPlayCtrl.PlayM4_GetBMP(m_PlayerPort, captureBuffer, captureSize, captureSize2)
                 End If
                 If result Then

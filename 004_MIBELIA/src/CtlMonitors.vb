@@ -321,9 +321,9 @@ Public Class CtlMonitors
         ' Without the "commons" language unit the quality list stays empty, and no quality is
         ' selected.
         If Not lu_commons Is Nothing Then
-            CCboPreViewQuality.AddItem(lu_commons.GetUnit("Smooth").GetText(), CStr(0), -1)
-            CCboPreViewQuality.AddItem(lu_commons.GetUnit("HD").GetText(), CStr(1), -1)
-            CCboPreViewQuality.AddItem(lu_commons.GetUnit("Automatic").GetText(), CStr(2), -1)
+            CCboPreViewQuality.AddItem(lu_commons.GetUnit("Smooth").GetText(), CStr(PreviewQualityEnum.Smooth), -1)
+            CCboPreViewQuality.AddItem(lu_commons.GetUnit("HD").GetText(), CStr(PreviewQualityEnum.HD), -1)
+            CCboPreViewQuality.AddItem(lu_commons.GetUnit("Automatic").GetText(), CStr(PreviewQualityEnum.Automatic), -1)
         End If
         If CCboPreViewQuality.Items.Count > 0 Then
             CCboPreViewQuality.SelectedValue = CStr(G_Config.PreViewQuality)
@@ -809,9 +809,9 @@ Public Class CtlMonitors
         Next
 
         For i As Integer = 0 To m_MonitorCount - 1
-            ' Quality 0 gives every visible window SetIsMain(False), and any other value gives
+            ' Smooth quality gives every visible window SetIsMain(False), and any other value gives
             ' True. The single-window case below always uses True.
-            If G_Config.PreViewQuality = 0 Then
+            If G_Config.PreViewQuality = PreviewQualityEnum.Smooth Then
                 m_Monitors(i).SetIsMain(False)
             Else
                 m_Monitors(i).SetIsMain(True)
@@ -1009,7 +1009,7 @@ Public Class CtlMonitors
                 G_Config.PreViewQuality = CInt(CCboPreViewQuality.SelectedValue)
                 For i As Integer = 0 To m_MonitorCount - 1
                     If MaxinumMonitorMode = False AndAlso m_MonitorCount <> 1 Then
-                        If G_Config.PreViewQuality = 0 Then
+                        If G_Config.PreViewQuality = PreviewQualityEnum.Smooth Then
                             m_Monitors(i).SetIsMain(False)
                         Else
                             m_Monitors(i).SetIsMain(True)
