@@ -52,7 +52,7 @@ Partial Public Class CtlICamFeatures
         End If
         With TryCast(sender, CtlSwitch)
             Dim f As ClsICamCtrl.FeatureNode = .Tag
-            Dim nRet As Integer = m_DeviceInfo.ICam.SetBoolValue(f.FeatureName, CType(.Checked, Boolean))
+            Dim nRet As Integer = m_DeviceInfo.ICam.SetBoolValue(f.FeatureName, .Checked)
             If nRet = 0 Then
                 G_Log.WriteLog(System.Reflection.MethodInfo.GetCurrentMethod.Name & " success,SetBoolValue-key=" & f.FeatureName & ",nRet=" & Hex(nRet))
             Else
@@ -70,27 +70,27 @@ Partial Public Class CtlICamFeatures
             Dim f As ClsICamCtrl.FeatureNode = .Tag
             Select Case f.FeatureName
                 Case ClsICamCtrl.ImageFormatControlEnum.ReverseX.ToString
-                    m_DeviceInfo.ICam.ReverseX = CType(IIf(CType(.Checked, Boolean), 1, 0), Integer)
+                    m_DeviceInfo.ICam.ReverseX = CType(IIf(.Checked, 1, 0), Integer)
                 Case ClsICamCtrl.ImageFormatControlEnum.ReverseY.ToString
-                    m_DeviceInfo.ICam.ReverseY = CType(IIf(CType(.Checked, Boolean), 1, 0), Integer)
+                    m_DeviceInfo.ICam.ReverseY = CType(IIf(.Checked, 1, 0), Integer)
                 Case ClsICamCtrl.ImageFormatControlEnum.MonochromeMode.ToString
-                    m_DeviceInfo.ICam.MonochromeMode = CType(IIf(CType(.Checked, Boolean), 1, 0), Integer)
+                    m_DeviceInfo.ICam.MonochromeMode = CType(IIf(.Checked, 1, 0), Integer)
                 Case ClsICamCtrl.ImageFormatControlEnum.NegativesMode.ToString
-                    m_DeviceInfo.ICam.NegativesMode = CType(IIf(CType(.Checked, Boolean), 1, 0), Integer)
+                    m_DeviceInfo.ICam.NegativesMode = CType(IIf(.Checked, 1, 0), Integer)
                 Case ClsICamCtrl.ExposureControlEnum.AntiFlick.ToString()
-                    m_DeviceInfo.ICam.AntiFlick = CType(IIf(CType(.Checked, Boolean), 1, 0), Integer)
+                    m_DeviceInfo.ICam.AntiFlick = CType(IIf(.Checked, 1, 0), Integer)
                 Case ClsICamCtrl.AnalogControlEnum.Denoise2D.ToString
-                    m_DeviceInfo.ICam.Denoise2D = CType(IIf(CType(.Checked, Boolean), 1, 0), Integer)
+                    m_DeviceInfo.ICam.Denoise2D = CType(IIf(.Checked, 1, 0), Integer)
                 Case ClsICamCtrl.AnalogControlEnum.ISPNR2Enable.ToString
-                    m_DeviceInfo.ICam.IspNr2Enable = CType(IIf(CType(.Checked, Boolean), 1, 0), Integer)
+                    m_DeviceInfo.ICam.IspNr2Enable = CType(IIf(.Checked, 1, 0), Integer)
                 Case ClsICamCtrl.TransportLayerControlEnum.GevGVCPHeartbeatDisable.ToString
-                    m_DeviceInfo.ICam.GevGVCPHeartbeatDisable = CType(IIf(CType(.Checked, Boolean), 1, 0), Integer)
+                    m_DeviceInfo.ICam.GevGVCPHeartbeatDisable = CType(IIf(.Checked, 1, 0), Integer)
                 Case ClsICamCtrl.ShadowCorrectionEnum.LensDistortionCorrectionEnable.ToString
-                    m_DeviceInfo.ICam.LensDistortionCorrectionEnable = CType(IIf(CType(.Checked, Boolean), 1, 0), Integer)
+                    m_DeviceInfo.ICam.LensDistortionCorrectionEnable = CType(IIf(.Checked, 1, 0), Integer)
                 Case ClsICamCtrl.ShadowCorrectionEnum.DeadPixelCorrectionEnable.ToString
-                    m_DeviceInfo.ICam.DeadPixelCorrectionEnable = CType(IIf(CType(.Checked, Boolean), 1, 0), Integer)
+                    m_DeviceInfo.ICam.DeadPixelCorrectionEnable = CType(IIf(.Checked, 1, 0), Integer)
                 Case ClsICamCtrl.ShadowCorrectionEnum.FlatFieldCorrectionEnable.ToString
-                    m_DeviceInfo.ICam.FlatFieldCorrectionEnable = CType(IIf(CType(.Checked, Boolean), 1, 0), Integer)
+                    m_DeviceInfo.ICam.FlatFieldCorrectionEnable = CType(IIf(.Checked, 1, 0), Integer)
             End Select
         End With
     End Sub
