@@ -120,11 +120,11 @@ Namespace DeviceManagement
                     If UCase(xmlNodeEnvelope.LocalName) = UCase("Envelope") Then
                         For Each xmlNodeBody As Xml.XmlNode In xmlNodeEnvelope.ChildNodes
                             If UCase(xmlNodeBody.LocalName) = UCase("Body") Then
-                                For Each xmlNodeGetNetworkInformationResponse As Xml.XmlNode In xmlNodeBody.ChildNodes
-                                    If UCase(xmlNodeGetNetworkInformationResponse.LocalName) = UCase("GetDNSResponse") Then
-                                        For Each xmlNodeCapabilities As Xml.XmlNode In xmlNodeGetNetworkInformationResponse.ChildNodes
-                                            If UCase(xmlNodeCapabilities.LocalName) = UCase("DNSInformation") Then
-                                                For Each xmlNode As Xml.XmlNode In xmlNodeCapabilities.ChildNodes
+                                For Each xmlNodeGetDNSResponse As Xml.XmlNode In xmlNodeBody.ChildNodes
+                                    If UCase(xmlNodeGetDNSResponse.LocalName) = UCase("GetDNSResponse") Then
+                                        For Each xmlNodeDNSInformation As Xml.XmlNode In xmlNodeGetDNSResponse.ChildNodes
+                                            If UCase(xmlNodeDNSInformation.LocalName) = UCase("DNSInformation") Then
+                                                For Each xmlNode As Xml.XmlNode In xmlNodeDNSInformation.ChildNodes
                                                     If UCase(xmlNode.LocalName) = UCase("FromDHCP") Then
                                                         ' Only text equal to "true" in any letter case gives
                                                         ' True. Any other text, including "1", empty text or
@@ -139,11 +139,11 @@ Namespace DeviceManagement
                                                         ' one overwrites the same two fields. Only the last
                                                         ' Type and the last IPv4Address remain, and they can
                                                         ' come from different entries.
-                                                        For Each xmlNodeAnalyticsSupportsConfig As Xml.XmlNode In xmlNode.ChildNodes
-                                                            If UCase(xmlNodeAnalyticsSupportsConfig.LocalName) = UCase("Type") Then
-                                                                m_DNSInformation.DNSManual.Type = xmlNodeAnalyticsSupportsConfig.InnerText
-                                                            ElseIf UCase(xmlNodeAnalyticsSupportsConfig.LocalName) = UCase("IPv4Address") Then
-                                                                m_DNSInformation.DNSManual.IPv4Address = xmlNodeAnalyticsSupportsConfig.InnerText
+                                                        For Each xmlNodeDNSManual As Xml.XmlNode In xmlNode.ChildNodes
+                                                            If UCase(xmlNodeDNSManual.LocalName) = UCase("Type") Then
+                                                                m_DNSInformation.DNSManual.Type = xmlNodeDNSManual.InnerText
+                                                            ElseIf UCase(xmlNodeDNSManual.LocalName) = UCase("IPv4Address") Then
+                                                                m_DNSInformation.DNSManual.IPv4Address = xmlNodeDNSManual.InnerText
                                                             End If
                                                         Next
                                                     End If
@@ -193,9 +193,9 @@ Namespace DeviceManagement
                             If UCase(xmlNodeBody.LocalName) = UCase("Body") Then
                                 For Each xmlNodeGetHostnameResponse As Xml.XmlNode In xmlNodeBody.ChildNodes
                                     If UCase(xmlNodeGetHostnameResponse.LocalName) = UCase("GetHostnameResponse") Then
-                                        For Each xmlNodeCapabilities As Xml.XmlNode In xmlNodeGetHostnameResponse.ChildNodes
-                                            If UCase(xmlNodeCapabilities.LocalName) = UCase("HostnameInformation") Then
-                                                For Each xmlNode As Xml.XmlNode In xmlNodeCapabilities.ChildNodes
+                                        For Each xmlNodeHostnameInformation As Xml.XmlNode In xmlNodeGetHostnameResponse.ChildNodes
+                                            If UCase(xmlNodeHostnameInformation.LocalName) = UCase("HostnameInformation") Then
+                                                For Each xmlNode As Xml.XmlNode In xmlNodeHostnameInformation.ChildNodes
                                                     If UCase(xmlNode.LocalName) = UCase("FromDHCP") Then
                                                         If UCase(xmlNode.InnerText) = UCase("true") Then
                                                             m_HostnameInformation.FromDHCP = True
@@ -252,13 +252,13 @@ Namespace DeviceManagement
                             If UCase(xmlNodeBody.LocalName) = UCase("Body") Then
                                 For Each xmlNodeGetNetworkDefaultGatewayResponse As Xml.XmlNode In xmlNodeBody.ChildNodes
                                     If UCase(xmlNodeGetNetworkDefaultGatewayResponse.LocalName) = UCase("GetNetworkDefaultGatewayResponse") Then
-                                        For Each xmlNodeGetNetworkGateway As Xml.XmlNode In xmlNodeGetNetworkDefaultGatewayResponse.ChildNodes
-                                            If UCase(xmlNodeGetNetworkGateway.LocalName) = UCase("NetworkGateway") Then
-                                                For Each xmlNodeNetworkGateway As Xml.XmlNode In xmlNodeGetNetworkGateway.ChildNodes
-                                                    If UCase(xmlNodeNetworkGateway.LocalName) = UCase("IPv4Address") Then
-                                                        m_NetworkGateway.IPv4Address = xmlNodeNetworkGateway.InnerText
-                                                    ElseIf UCase(xmlNodeNetworkGateway.LocalName) = UCase("IPv6Address") Then
-                                                        m_NetworkGateway.IPv6Address = xmlNodeNetworkGateway.InnerText
+                                        For Each xmlNodeNetworkGateway As Xml.XmlNode In xmlNodeGetNetworkDefaultGatewayResponse.ChildNodes
+                                            If UCase(xmlNodeNetworkGateway.LocalName) = UCase("NetworkGateway") Then
+                                                For Each xmlNodeAddress As Xml.XmlNode In xmlNodeNetworkGateway.ChildNodes
+                                                    If UCase(xmlNodeAddress.LocalName) = UCase("IPv4Address") Then
+                                                        m_NetworkGateway.IPv4Address = xmlNodeAddress.InnerText
+                                                    ElseIf UCase(xmlNodeAddress.LocalName) = UCase("IPv6Address") Then
+                                                        m_NetworkGateway.IPv6Address = xmlNodeAddress.InnerText
                                                     End If
                                                 Next
                                             End If
@@ -330,12 +330,12 @@ Namespace DeviceManagement
                                                             m_NetworkInterfaces.Enabled = False
                                                         End If
                                                     ElseIf UCase(xmlNode.LocalName) = UCase("Info") Then
-                                                        For Each xmlNodeAnalyticsSupportsConfig As Xml.XmlNode In xmlNode.ChildNodes
-                                                            If UCase(xmlNodeAnalyticsSupportsConfig.LocalName) = UCase("Name") Then
-                                                                m_NetworkInterfaces.Info.Name = xmlNodeAnalyticsSupportsConfig.InnerText
-                                                            ElseIf UCase(xmlNodeAnalyticsSupportsConfig.LocalName) = UCase("HwAddress") Then
-                                                                m_NetworkInterfaces.Info.HwAddress = xmlNodeAnalyticsSupportsConfig.InnerText
-                                                            ElseIf UCase(xmlNodeAnalyticsSupportsConfig.LocalName) = UCase("MTU") Then
+                                                        For Each xmlNodeInfo As Xml.XmlNode In xmlNode.ChildNodes
+                                                            If UCase(xmlNodeInfo.LocalName) = UCase("Name") Then
+                                                                m_NetworkInterfaces.Info.Name = xmlNodeInfo.InnerText
+                                                            ElseIf UCase(xmlNodeInfo.LocalName) = UCase("HwAddress") Then
+                                                                m_NetworkInterfaces.Info.HwAddress = xmlNodeInfo.InnerText
+                                                            ElseIf UCase(xmlNodeInfo.LocalName) = UCase("MTU") Then
                                                                 ' IsNumeric accepts more than whole numbers, and
                                                                 ' CInt rounds half to even. For example, "1500.5" is
                                                                 ' stored as 1500 and "2.5" as 2. A number outside
@@ -343,15 +343,15 @@ Namespace DeviceManagement
                                                                 ' throws, which ends the parse in the Catch.
                                                                 ' Non-numeric text leaves the earlier value in
                                                                 ' place.
-                                                                If IsNumeric(xmlNodeAnalyticsSupportsConfig.InnerText) = True Then
-                                                                    m_NetworkInterfaces.Info.MTU = CInt(xmlNodeAnalyticsSupportsConfig.InnerText)
+                                                                If IsNumeric(xmlNodeInfo.InnerText) = True Then
+                                                                    m_NetworkInterfaces.Info.MTU = CInt(xmlNodeInfo.InnerText)
                                                                 End If
                                                             End If
                                                         Next
                                                     ElseIf UCase(xmlNode.LocalName) = UCase("Link") Then
-                                                        For Each xmlNodeAnalyticsSupportsConfig As Xml.XmlNode In xmlNode.ChildNodes
-                                                            If UCase(xmlNodeAnalyticsSupportsConfig.LocalName) = UCase("AdminSettings") Then
-                                                                For Each xmlNodeLink As Xml.XmlNode In xmlNodeAnalyticsSupportsConfig.ChildNodes
+                                                        For Each xmlNodeLinkSettings As Xml.XmlNode In xmlNode.ChildNodes
+                                                            If UCase(xmlNodeLinkSettings.LocalName) = UCase("AdminSettings") Then
+                                                                For Each xmlNodeLink As Xml.XmlNode In xmlNodeLinkSettings.ChildNodes
                                                                     If UCase(xmlNodeLink.LocalName) = UCase("AutoNegotiation") Then
                                                                         If UCase(xmlNodeLink.InnerText) = UCase("true") Then
                                                                             m_NetworkInterfaces.Link.AdminSettings.AutoNegotiation = True
@@ -368,8 +368,8 @@ Namespace DeviceManagement
                                                                         m_NetworkInterfaces.Link.AdminSettings.Duplex = xmlNodeLink.InnerText
                                                                     End If
                                                                 Next
-                                                            ElseIf UCase(xmlNodeAnalyticsSupportsConfig.LocalName) = UCase("OperSettings") Then
-                                                                For Each xmlNodeLink As Xml.XmlNode In xmlNodeAnalyticsSupportsConfig.ChildNodes
+                                                            ElseIf UCase(xmlNodeLinkSettings.LocalName) = UCase("OperSettings") Then
+                                                                For Each xmlNodeLink As Xml.XmlNode In xmlNodeLinkSettings.ChildNodes
                                                                     If UCase(xmlNodeLink.LocalName) = UCase("AutoNegotiation") Then
                                                                         If UCase(xmlNodeLink.InnerText) = UCase("true") Then
                                                                             m_NetworkInterfaces.Link.OperSettings.AutoNegotiation = True
@@ -387,15 +387,15 @@ Namespace DeviceManagement
                                                             End If
                                                         Next
                                                     ElseIf UCase(xmlNode.LocalName) = UCase("IPv4") Then
-                                                        For Each xmlNodeAnalyticsSupportsConfig As Xml.XmlNode In xmlNode.ChildNodes
-                                                            If UCase(xmlNodeAnalyticsSupportsConfig.LocalName) = UCase("Enabled") Then
-                                                                If UCase(xmlNodeAnalyticsSupportsConfig.InnerText) = UCase("true") Then
+                                                        For Each xmlNodeIPv4 As Xml.XmlNode In xmlNode.ChildNodes
+                                                            If UCase(xmlNodeIPv4.LocalName) = UCase("Enabled") Then
+                                                                If UCase(xmlNodeIPv4.InnerText) = UCase("true") Then
                                                                     m_NetworkInterfaces.IPv4.Enabled = True
                                                                 Else
                                                                     m_NetworkInterfaces.IPv4.Enabled = False
                                                                 End If
-                                                            ElseIf UCase(xmlNodeAnalyticsSupportsConfig.LocalName) = UCase("Config") Then
-                                                                For Each xmlNodeConfig As Xml.XmlNode In xmlNodeAnalyticsSupportsConfig.ChildNodes
+                                                            ElseIf UCase(xmlNodeIPv4.LocalName) = UCase("Config") Then
+                                                                For Each xmlNodeConfig As Xml.XmlNode In xmlNodeIPv4.ChildNodes
                                                                     ' If there are several Manual entries, the last
                                                                     ' Address and the last PrefixLength win, and they
                                                                     ' may come from different entries.
@@ -423,15 +423,15 @@ Namespace DeviceManagement
                                                             End If
                                                         Next
                                                     ElseIf UCase(xmlNode.LocalName) = UCase("IPv6") Then
-                                                        For Each xmlNodeAnalyticsSupportsConfig As Xml.XmlNode In xmlNode.ChildNodes
-                                                            If UCase(xmlNodeAnalyticsSupportsConfig.LocalName) = UCase("Enabled") Then
-                                                                If UCase(xmlNodeAnalyticsSupportsConfig.InnerText) = UCase("true") Then
+                                                        For Each xmlNodeIPv6 As Xml.XmlNode In xmlNode.ChildNodes
+                                                            If UCase(xmlNodeIPv6.LocalName) = UCase("Enabled") Then
+                                                                If UCase(xmlNodeIPv6.InnerText) = UCase("true") Then
                                                                     m_NetworkInterfaces.IPv6.Enabled = True
                                                                 Else
                                                                     m_NetworkInterfaces.IPv6.Enabled = False
                                                                 End If
-                                                            ElseIf UCase(xmlNodeAnalyticsSupportsConfig.LocalName) = UCase("Config") Then
-                                                                For Each xmlNodeConfig As Xml.XmlNode In xmlNodeAnalyticsSupportsConfig.ChildNodes
+                                                            ElseIf UCase(xmlNodeIPv6.LocalName) = UCase("Config") Then
+                                                                For Each xmlNodeConfig As Xml.XmlNode In xmlNodeIPv6.ChildNodes
                                                                     If UCase(xmlNodeConfig.LocalName) = UCase("AcceptRouterAdvert") Then
                                                                         ' Unlike the other flags, this uses CBool. "true"
                                                                         ' and "false" in any case, and numeric text such as

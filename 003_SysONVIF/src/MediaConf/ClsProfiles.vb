@@ -96,49 +96,49 @@ Public Class ClsProfiles
       strRet = m_Http.Read()
 
       ' Parse responsed string
-      Dim doc2 As XmlDocument = New XmlDocument()
-      doc2.LoadXml(strRet)
+      Dim xmlDoc As XmlDocument = New XmlDocument()
+      xmlDoc.LoadXml(strRet)
 
       ' Elements are matched by local name without regard to case, so any namespace prefix in the
       ' reply is accepted.
-      For Each rLvl1 As XmlNode In doc2.ChildNodes
-        If UCase(rLvl1.LocalName) = UCase("Envelope") Then
-          For Each rLvl2 As XmlNode In rLvl1.ChildNodes
-            If UCase(rLvl2.LocalName) = UCase("Body") Then
-              For Each rLvl3 As XmlNode In rLvl2.ChildNodes
-                If UCase(rLvl3.LocalName) = UCase("GetProfilesResponse") Then
-                  For Each rLvl4 As XmlNode In rLvl3.ChildNodes
-                    If UCase(rLvl4.LocalName) = UCase("Profiles") Then
+      For Each xnlEnvelope As XmlNode In xmlDoc.ChildNodes
+        If UCase(xnlEnvelope.LocalName) = UCase("Envelope") Then
+          For Each xnlBody As XmlNode In xnlEnvelope.ChildNodes
+            If UCase(xnlBody.LocalName) = UCase("Body") Then
+              For Each xnlResponse As XmlNode In xnlBody.ChildNodes
+                If UCase(xnlResponse.LocalName) = UCase("GetProfilesResponse") Then
+                  For Each xnlProfile As XmlNode In xnlResponse.ChildNodes
+                    If UCase(xnlProfile.LocalName) = UCase("Profiles") Then
                       Dim profile As ProfileStructure = New ProfileStructure
 
                       ' A missing token attribute throws, and the catch below then ends parsing,
                       ' dropping this profile and every later one.
-                      profile.Token = rLvl4.Attributes("token").Value
-                      For Each rLvl5 As XmlNode In rLvl4.ChildNodes
-                        If UCase(rLvl5.LocalName) = UCase("Name") Then
-                          profile.Name = rLvl5.InnerText
-                        ElseIf UCase(rLvl5.LocalName) = UCase("VideoSourceConfiguration") Then
-                          profile.VideoSourceConfiguration.Token = rLvl5.Attributes("token").Value
+                      profile.Token = xnlProfile.Attributes("token").Value
+                      For Each xnlProfileChild As XmlNode In xnlProfile.ChildNodes
+                        If UCase(xnlProfileChild.LocalName) = UCase("Name") Then
+                          profile.Name = xnlProfileChild.InnerText
+                        ElseIf UCase(xnlProfileChild.LocalName) = UCase("VideoSourceConfiguration") Then
+                          profile.VideoSourceConfiguration.Token = xnlProfileChild.Attributes("token").Value
 
                           ' Only the first token seen is kept. Once it is set, later calls of
                           ' GetProfiles do not change it.
                           If String.IsNullOrEmpty(VideoSourceConfigurationToken) Then VideoSourceConfigurationToken = profile.VideoSourceConfiguration.Token
 
-                          For Each rLvl6 As XmlNode In rLvl5.ChildNodes
-                            If UCase(rLvl6.LocalName) = UCase("Name") Then
-                              profile.VideoSourceConfiguration.Name = rLvl6.InnerText
-                            ElseIf UCase(rLvl6.LocalName) = UCase("UseCount") Then
+                          For Each xnlConfigChild As XmlNode In xnlProfileChild.ChildNodes
+                            If UCase(xnlConfigChild.LocalName) = UCase("Name") Then
+                              profile.VideoSourceConfiguration.Name = xnlConfigChild.InnerText
+                            ElseIf UCase(xnlConfigChild.LocalName) = UCase("UseCount") Then
                               ' The text is converted implicitly; a non-numeric value throws and
                               ' ends parsing, as a missing attribute does.
-                              profile.VideoSourceConfiguration.UseCount = rLvl6.InnerText
-                            ElseIf UCase(rLvl6.LocalName) = UCase("SourceToken") Then
-                              profile.VideoSourceConfiguration.SourceToken = rLvl6.InnerText
-                            ElseIf UCase(rLvl6.LocalName) = UCase("Bounds") Then
-                              profile.VideoSourceConfiguration.Bounds.x = rLvl6.Attributes("x").Value
-                              profile.VideoSourceConfiguration.Bounds.y = rLvl6.Attributes("y").Value
-                              profile.VideoSourceConfiguration.Bounds.width = rLvl6.Attributes("width").Value
-                              profile.VideoSourceConfiguration.Bounds.height = rLvl6.Attributes("height").Value
-                            ElseIf UCase(rLvl6.LocalName) = UCase("Extension") Then
+                              profile.VideoSourceConfiguration.UseCount = xnlConfigChild.InnerText
+                            ElseIf UCase(xnlConfigChild.LocalName) = UCase("SourceToken") Then
+                              profile.VideoSourceConfiguration.SourceToken = xnlConfigChild.InnerText
+                            ElseIf UCase(xnlConfigChild.LocalName) = UCase("Bounds") Then
+                              profile.VideoSourceConfiguration.Bounds.x = xnlConfigChild.Attributes("x").Value
+                              profile.VideoSourceConfiguration.Bounds.y = xnlConfigChild.Attributes("y").Value
+                              profile.VideoSourceConfiguration.Bounds.width = xnlConfigChild.Attributes("width").Value
+                              profile.VideoSourceConfiguration.Bounds.height = xnlConfigChild.Attributes("height").Value
+                            ElseIf UCase(xnlConfigChild.LocalName) = UCase("Extension") Then
                             End If
                           Next
                         End If
