@@ -127,7 +127,7 @@ Public Class ClsDBOSDs
             ' are left out.
             Dim drs() As DataRow = m_OSDsDT.Select(String.Format("device_id={0}", deviceid))
             For Each R As DataRow In drs
-                Dim del As Integer = CType(R(OSDDataColumnsEnum.device_id.ToString), Integer)
+                Dim rowDeviceID As Integer = CType(R(OSDDataColumnsEnum.device_id.ToString), Integer)
                 Dim token As String = ClsUtility.DBStr2Disp(R(OSDDataColumnsEnum.osd_token.ToString))
                 Dim type As String = ClsUtility.DBStr2Disp(R(OSDDataColumnsEnum.osd_type.ToString))
                 Dim postype As String = ClsUtility.DBStr2Disp(R(OSDDataColumnsEnum.osd_pos_type.ToString))
@@ -184,7 +184,7 @@ Public Class ClsDBOSDs
             ' The filter covers the whole primary key, so at most one row can match.
             If drs.Length > 0 Then
                 Dim R As DataRow = drs(0)
-                Dim del As Integer = CType(R(OSDDataColumnsEnum.device_id.ToString), Integer)
+                Dim rowDeviceID As Integer = CType(R(OSDDataColumnsEnum.device_id.ToString), Integer)
                 Dim token As String = ClsUtility.DBStr2Disp(R(OSDDataColumnsEnum.osd_token.ToString))
                 Dim type As String = ClsUtility.DBStr2Disp(R(OSDDataColumnsEnum.osd_type.ToString))
                 Dim postype As String = ClsUtility.DBStr2Disp(R(OSDDataColumnsEnum.osd_pos_type.ToString))

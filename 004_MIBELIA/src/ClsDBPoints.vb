@@ -99,8 +99,7 @@ Public Class ClsDBPoints
         Get
             Dim rows() As DataRow = m_PointsDT.Select("point_id=" & pointid)
             If rows.Count > 0 Then
-                Dim pointidstr As String = rows(0)(PointDataColumnsEnum.point_name.ToString())
-                Return pointidstr
+                Return rows(0)(PointDataColumnsEnum.point_name.ToString())
             End If
             Return String.Empty
         End Get

@@ -24,14 +24,14 @@ Public Class ClsDBPresets
     End Sub
 
     Private Sub LoadPresets()
-        Dim KeysTBC(0) As DataColumn
+        Dim keyColumns(0) As DataColumn
         ' Rows are loaded sorted by preset_order, so the Presets collection follows that order.
         m_PresetsDT = G_DBWorker.GetDataSet("select * from dt_presets order by preset_order asc").Tables(0)
         m_PresetsDT.TableName = "dt_Presets"
-        KeysTBC(0) = m_PresetsDT.Columns(PresetDataColumnsEnum.preset_id.ToString)
+        keyColumns(0) = m_PresetsDT.Columns(PresetDataColumnsEnum.preset_id.ToString)
         ' preset_id is the primary key, so adding a row whose id is already present throws a
         ' ConstraintException.
-        m_PresetsDT.PrimaryKey = KeysTBC
+        m_PresetsDT.PrimaryKey = keyColumns
 
         m_PresetsDTDelete = m_PresetsDT.Clone
     End Sub

@@ -72,7 +72,7 @@ Public Class ClsPlanDates
     Public ReadOnly Property PlanDates() As Collection(Of PlanDateInfo)
         Get
             Dim pdl As New Collection(Of PlanDateInfo)
-            Dim planaction As PlanDateInfo
+            Dim pd As PlanDateInfo
             Dim plan_id As Integer
             Dim plan_date As String
             Dim plan_date_id As Integer
@@ -86,13 +86,13 @@ Public Class ClsPlanDates
                 plan_date_id = dr.Item(PDDataColumnsEnum.plan_date_id.ToString)
                 plan_date_status = dr.Item(PDDataColumnsEnum.plan_date_status.ToString)
 
-                planaction = New PlanDateInfo
-                planaction.PlanID = plan_id
-                planaction.PlanDate = plan_date
-                planaction.PlanDateID = plan_date_id
-                planaction.PlanDateStatus = plan_date_status
+                pd = New PlanDateInfo
+                pd.PlanID = plan_id
+                pd.PlanDate = plan_date
+                pd.PlanDateID = plan_date_id
+                pd.PlanDateStatus = plan_date_status
 
-                pdl.Add(planaction)
+                pdl.Add(pd)
             Next
 
             Return pdl
@@ -102,7 +102,7 @@ Public Class ClsPlanDates
         Get
             Dim rows() As DataRow = m_PlanDatesDT.Select("plan_id=" & planid, "plan_date asc")
             Dim pdl As New Collection(Of PlanDateInfo)
-            Dim planaction As PlanDateInfo
+            Dim pd As PlanDateInfo
             Dim plan_date As String
             Dim plan_date_id As Integer
             Dim plan_date_status As Integer
@@ -113,13 +113,13 @@ Public Class ClsPlanDates
                 plan_date_id = dr.Item(PDDataColumnsEnum.plan_date_id.ToString)
                 plan_date_status = dr.Item(PDDataColumnsEnum.plan_date_status.ToString)
 
-                planaction = New PlanDateInfo
-                planaction.PlanDateID = plan_date_id
-                planaction.PlanID = planid
-                planaction.PlanDate = plan_date
-                planaction.PlanDateStatus = plan_date_status
+                pd = New PlanDateInfo
+                pd.PlanDateID = plan_date_id
+                pd.PlanID = planid
+                pd.PlanDate = plan_date
+                pd.PlanDateStatus = plan_date_status
 
-                pdl.Add(planaction)
+                pdl.Add(pd)
             Next
 
             Return pdl
