@@ -432,24 +432,24 @@ Partial Public Class ClsICamCtrl
 
 
         End With
-        Dim w1 As New IO.BinaryWriter(stream)
+        Dim writer As New IO.BinaryWriter(stream)
         Dim data As Byte() = New Byte(13) {}
         ' One 54-byte block serves both headers in turn. Each is marshalled into it and copied out
         ' at its own size.
         Dim header As IntPtr = Marshal.AllocHGlobal(14 + 40)
         Marshal.StructureToPtr(stFileHead, header, False)
         Marshal.Copy(header, data, 0, data.Length)
-        w1.Write(data)
+        writer.Write(data)
         data = New Byte(39) {}
         Marshal.StructureToPtr(stHead, header, False)
         Marshal.Copy(header, data, 0, data.Length)
-        w1.Write(data)
+        writer.Write(data)
 
         ' Reads width * height * 3 bytes from m_pFrameBuffer, so the buffer must hold at least
         ' that many.
         data = New Byte(((frameHead.iWidth * frameHead.iHeight) * 3) - 1) {}
         Marshal.Copy(m_pFrameBuffer, data, 0, data.Length)
-        w1.Write(data)
+        writer.Write(data)
         Marshal.FreeHGlobal(header)
         Return Image.FromStream(stream)
     End Function
@@ -495,12 +495,12 @@ Partial Public Class ClsICamCtrl
     ''' frame ID. Always returns 0.
     ''' </summary>
     Private Function CNICamFrameCallback(ByVal Grabber As IntPtr, ByVal Phase As Integer, ByVal pFrameBuffer As IntPtr, ByRef pFrameHead As ClsChinaVision.tSdkFrameHead, ByVal Context As IntPtr) As Integer
-        If (swTest Is Nothing) Then
-            swTest = New Stopwatch()
-            swTest.Start()
+        If (m_FrameRateWatch Is Nothing) Then
+            m_FrameRateWatch = New Stopwatch()
+            m_FrameRateWatch.Start()
         End If
         Dim item As New ICamFrameInfoStructure
-        Dim FrameID1 As UInteger
+        Dim frameID As UInteger
         Dim ret As Integer
 
         Dim sw1 As New Stopwatch()
@@ -515,16 +515,16 @@ Partial Public Class ClsICamCtrl
         ' buffer.
         item.FrameRawBuf = Marshal.AllocHGlobal(pFrameHead.uBytes)
         ClsUtility.IntPtrToIntPtr(pFrameBuffer, item.FrameRawBuf, pFrameHead.uBytes, 4)
-        ret = ClsChinaVision.CameraGetFrameID(CNICamHandle, FrameID1)
-        item.FrameID = FrameID1
+        ret = ClsChinaVision.CameraGetFrameID(CNICamHandle, frameID)
+        item.FrameID = frameID
         ' Holding m_GetImageBufferObj makes the count check, the drop and the enqueue one step for
         ' code that locks the same object.
         SyncLock m_GetImageBufferObj
             ' When the queue already holds more than ICamGetBuff frames, the oldest is dropped and
             ' counted. With ICamGetBuff = 5, up to 6 frames remain after the enqueue.
             If (m_FrameInfoCQ.Count > ModMain.G_Config.ICamGetBuff) Then
-                Dim itm2 As New ICamFrameInfoStructure
-                If (m_FrameInfoCQ.TryDequeue(itm2)) Then
+                Dim discardedFrame As New ICamFrameInfoStructure
+                If (m_FrameInfoCQ.TryDequeue(discardedFrame)) Then
                     m_ICamDiscarded += 1
                 End If
             End If
@@ -532,14 +532,14 @@ Partial Public Class ClsICamCtrl
         End SyncLock
         sw1.Stop()
 
-        ' getBuffCount counts frames in the current window of about one second and is reset when
-        ' swTest passes 1000 ms.
-        getBuffCount += 1
+        ' m_FrameRateCount counts frames in the current window of about one second and is reset when
+        ' m_FrameRateWatch passes 1000 ms.
+        m_FrameRateCount += 1
 
-        If swTest.ElapsedMilliseconds > 1000 Then
-            swTest.Restart()
-            Dim T As String = CStr(getBuffCount)
-            getBuffCount = 0
+        If m_FrameRateWatch.ElapsedMilliseconds > 1000 Then
+            m_FrameRateWatch.Restart()
+            Dim framesPerSecondText As String = CStr(m_FrameRateCount)
+            m_FrameRateCount = 0
         End If
 
         Return 0

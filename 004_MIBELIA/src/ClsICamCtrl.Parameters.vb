@@ -755,11 +755,10 @@ Partial Public Class ClsICamCtrl
     Public Property ExposureTime() As Double
         Get
             If m_DeviceInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.CNICAM Then
-                Dim dMin As Double
+                Dim dExposureTime As Double
 
-                ' Despite the variable name, this is the current exposure time, not a range bound.
-                ClsChinaVision.CameraGetExposureTime(CNICamHandle, dMin)
-                Return dMin
+                ClsChinaVision.CameraGetExposureTime(CNICamHandle, dExposureTime)
+                Return dExposureTime
             Else
                 Return -1
             End If
@@ -1292,12 +1291,12 @@ Partial Public Class ClsICamCtrl
             End If
         ElseIf DeviceType = ClsDBDevices.DeviceTypeEnum.CNICAM Then
             ' Filled by CameraGetEnumInfo from the current handle before the opened check.
-            Dim iNiCamInfo As New ClsChinaVision.tSdkCameraDevInfo
+            Dim stCamDevInfo As New ClsChinaVision.tSdkCameraDevInfo
             Dim bOpened As Boolean
-            ClsChinaVision.CameraGetEnumInfo(CNICamHandle, iNiCamInfo)
+            ClsChinaVision.CameraGetEnumInfo(CNICamHandle, stCamDevInfo)
             ' For CNICAM the answer is whether the SDK reports the camera as opened, looked up
             ' from the enumeration info of the current handle.
-            ClsChinaVision.CameraIsOpened(iNiCamInfo, bOpened)
+            ClsChinaVision.CameraIsOpened(stCamDevInfo, bOpened)
             Return bOpened
         End If
 

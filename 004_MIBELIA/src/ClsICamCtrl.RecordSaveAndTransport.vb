@@ -208,7 +208,7 @@ Partial Public Class ClsICamCtrl
 
             Dim strImageFileName As String = ""
 
-            Dim stSaveFileParam As ClsChinaVision.tSdkFrameHead = imgInfo.FrameInfo
+            Dim stFrameHead As ClsChinaVision.tSdkFrameHead = imgInfo.FrameInfo
             ' iImageType and iQuality start at 0 and are set only for the listed types and levels.
             Dim iImageType As UInteger
             Dim pFrameBuffer As IntPtr
@@ -240,12 +240,12 @@ Partial Public Class ClsICamCtrl
             ' Each save allocates a scratch buffer of width × height × 4 bytes, aligned to 16, for
             ' the processed image. For 1920 × 1080 that is 8,294,400 bytes. It is freed right
             ' after CameraSaveImage, so it must stay allocated until that call returns.
-            pFrameBuffer = ClsChinaVision.CameraAlignMalloc(stSaveFileParam.iWidth * stSaveFileParam.iHeight * 4, 16)
-            ClsChinaVision.CameraImageProcess(CNICamHandle, imgInfo.ImgBufAddr, pFrameBuffer, stSaveFileParam)
+            pFrameBuffer = ClsChinaVision.CameraAlignMalloc(stFrameHead.iWidth * stFrameHead.iHeight * 4, 16)
+            ClsChinaVision.CameraImageProcess(CNICamHandle, imgInfo.ImgBufAddr, pFrameBuffer, stFrameHead)
 
             ' The path array is passed by its first element, with a zero terminator as in
             ' StartRecord. An empty ImgPath throws at the assignment above.
-            nRet = ClsChinaVision.CameraSaveImage(CNICamHandle, pImagePath(0), pFrameBuffer, stSaveFileParam, iImageType, iQuality)
+            nRet = ClsChinaVision.CameraSaveImage(CNICamHandle, pImagePath(0), pFrameBuffer, stFrameHead, iImageType, iQuality)
             ' The buffer is freed whatever CameraSaveImage returned.
             ClsChinaVision.CameraAlignFree(pFrameBuffer)
 

@@ -53,8 +53,8 @@ Partial Public Class ClsICamCtrl
     Private m_ICamSharpnessRange As ICamSharpnessRangeStructure
     Private m_ICamISPCapacity As ICamISPCapacityStructure
 
-    Private swTest As Stopwatch
-    Private getBuffCount As Long = 0
+    Private m_FrameRateWatch As Stopwatch
+    Private m_FrameRateCount As Long = 0
 
 #End Region
 
