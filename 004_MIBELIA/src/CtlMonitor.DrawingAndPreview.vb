@@ -604,21 +604,21 @@ Partial Public Class CtlMonitor
     Public Sub PTZPreset(presetvalue As Integer, presetAction As CtlPTZ.PresetActionEnum)
         ' The outcome is always reported through PTZPresetEvent, with the SDK error message on
         ' failure and an empty string on success.
-        Dim result As Boolean = ClsHCNet.NET_DVR_PTZPreset_Other(Device.LoginID, Device.Channel, Choose(presetAction + 1, ClsHCNet.SET_PRESET, ClsHCNet.CLE_PRESET, ClsHCNet.GOTO_PRESET), Convert.ToUInt32(Math.Truncate(presetvalue)))
+        Dim result As Boolean = ClsHCNet.NET_DVR_PTZPreset_Other(Device.LoginID, Device.Channel, Choose(presetAction + 1, ClsHCNet.SET_PRESET, ClsHCNet.CLE_PRESET, ClsHCNet.GOTO_PRESET), Convert.ToUInt32(presetvalue))
         If Not result Then
-            RaiseEvent PTZPresetEvent(MonitorIndex, Device, Convert.ToInt32(Math.Truncate(presetvalue)), presetAction, False, ClsHCNet.NET_DVR_GetLastErrorMsg())
+            RaiseEvent PTZPresetEvent(MonitorIndex, Device, presetvalue, presetAction, False, ClsHCNet.NET_DVR_GetLastErrorMsg())
         Else
-            RaiseEvent PTZPresetEvent(MonitorIndex, Device, Convert.ToInt32(Math.Truncate(presetvalue)), presetAction, True, String.Empty)
+            RaiseEvent PTZPresetEvent(MonitorIndex, Device, presetvalue, presetAction, True, String.Empty)
         End If
     End Sub
 
     Public Sub PTZCustomPreset(presetvalue As Integer)
         ' This call always targets channel 1, not Device.Channel.
-        Dim vResult As Boolean = ClsHCNet.NET_DVR_PTZPreset_Other(Device.LoginID, 1, ClsHCNet.GOTO_PRESET, Convert.ToUInt32(Math.Truncate(presetvalue)))
+        Dim vResult As Boolean = ClsHCNet.NET_DVR_PTZPreset_Other(Device.LoginID, 1, ClsHCNet.GOTO_PRESET, Convert.ToUInt32(presetvalue))
         If Not vResult Then
-            RaiseEvent PTZPresetEvent(MonitorIndex, Device, Convert.ToInt32(Math.Truncate(presetvalue)), CtlPTZ.PresetActionEnum.GOTO_PRESET, False, ClsHCNet.NET_DVR_GetLastErrorMsg())
+            RaiseEvent PTZPresetEvent(MonitorIndex, Device, presetvalue, CtlPTZ.PresetActionEnum.GOTO_PRESET, False, ClsHCNet.NET_DVR_GetLastErrorMsg())
         Else
-            RaiseEvent PTZPresetEvent(MonitorIndex, Device, Convert.ToInt32(Math.Truncate(presetvalue)), CtlPTZ.PresetActionEnum.GOTO_PRESET, True, String.Empty)
+            RaiseEvent PTZPresetEvent(MonitorIndex, Device, presetvalue, CtlPTZ.PresetActionEnum.GOTO_PRESET, True, String.Empty)
         End If
     End Sub
 

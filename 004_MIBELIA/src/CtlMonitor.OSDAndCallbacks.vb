@@ -188,7 +188,7 @@ Partial Public Class CtlMonitor
     Private Sub LoadCGIOSDInfoToControl(ByRef i As Integer, osd As SysCGI.Param.ClsOSD.OSDStructure, isChecked As Boolean)
         If UCase(osd.Token).StartsWith(UCase("TEXT")) Then
             Me.m_CChkOSD(i).Text = osd.Cont
-            Me.m_CChkOSD(i).Checked = CBool(IIf(osd.Enable = 1, True, False))
+            Me.m_CChkOSD(i).Checked = osd.Enable = 1
             '由于LayoutEdit为true,设置为top最左上角处
             Me.m_CChkOSD(i).Left = CInt(osd.Pos.X / CGI_MAX_WIDTH * Me.Width) - Me.m_CChkOSD(i).CaptionLWidth
             Me.m_CChkOSD(i).Top = CInt(osd.Pos.Y / CGI_MAX_HEIGHT * Me.Height)
