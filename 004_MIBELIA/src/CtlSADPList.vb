@@ -952,7 +952,7 @@ Public Class CtlSADPList
 
             ' The port cell of camera rows is an empty string and would not convert to Integer.
             ' Those rows get 0, as do any other type values.
-            If type = 0 OrElse type = ClsDBDevices.DeviceTypeEnum.AID Then
+            If type = ClsDBDevices.DeviceTypeEnum.IPC OrElse type = ClsDBDevices.DeviceTypeEnum.AID Then
                 port = row.Cells(SADPInfoColumnEnum.port.ToString).Value
             ElseIf type = ClsDBDevices.DeviceTypeEnum.ICAM OrElse type = ClsDBDevices.DeviceTypeEnum.CNICAM Then
                 port = 0
@@ -1144,7 +1144,7 @@ Public Class CtlSADPList
                     Dim icaminfo As ClsICamCtrl.ICamInfoStructure = CType(row.Tag, ClsICamCtrl.ICamInfoStructure)
                     Dim result As Integer = ClsChinaVision.CameraGigeSetIp(icaminfo.sdkCameraDevInfo, ip, mask, gateway, True)
                     '成功或IP相同
-                    modifyFlag = (result = 0 OrElse result = -2)
+                    modifyFlag = (result = ClsChinaVision.CAMERA_STATUS_SUCCESS OrElse result = -2)
                     EnumDevices()
 
             End Select
@@ -1205,7 +1205,7 @@ Public Class CtlSADPList
         ' 0 means the camera accepted the new address. Any other value is shown as a message.
         Dim ret As Int32 = icam.GIGE_ForceIpEx(ipaddress, subnetmaskaddress, gatewayaddress)
 
-        If ret = 0 Then
+        If ret = ClsMvCamCtrl.MV_OK Then
             Return True
         Else
             ' Hex of a negative Int32 gives its eight-digit two's-complement form, so the language

@@ -555,9 +555,9 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub CtlMonitors1_PreViewQualityChangedEvent(ByVal quality As Integer) Handles CtlMonitors1.PreViewQualityChangedEvent
-        ' Choosing quality 2 sets the CPU threshold back to 0.8. Other qualities keep the current
-        ' value.
-        If quality = 2 Then
+        ' Choosing Automatic quality sets the CPU threshold back to 0.8. Other qualities keep the
+        ' current value.
+        If quality = PreviewQualityEnum.Automatic Then
             m_CPUBusyThreshold = 0.8
         End If
         ' This keeps the configuration control in step with the quality chosen on the monitors.
@@ -697,11 +697,11 @@ Partial Public Class FrmMain
 
     Private Sub CtlMenus1_CPUUsageChanged(rate As Single) Handles CtlMenus1.CPUUsageChanged
 
-        ' The threshold drops by 0.2 only when a rate above it arrives under quality 2 while the
+        ' The threshold drops by 0.2 only when a rate above it arrives under Automatic quality while the
         ' monitors were not yet marked busy. For example, it goes 0.8 → 0.6 → 0.4 over successive
         ' busy transitions, which makes the busy state easier to reach.
         If rate > m_CPUBusyThreshold Then
-            If G_Config.PreViewQuality = 2 AndAlso Not CtlMonitors1.CPUBusy Then
+            If G_Config.PreViewQuality = PreviewQualityEnum.Automatic AndAlso Not CtlMonitors1.CPUBusy Then
                 If m_CPUBusyThreshold > 0 Then
                     m_CPUBusyThreshold -= 0.2
                 End If

@@ -540,9 +540,9 @@ Public Module ModMain
 				Dim dwSize As Integer = Marshal.SizeOf(GetType(ClsHCNet.NET_DVR_LOCAL_GENERAL_CFG))
 				Dim strLocalCfgInfo As New ClsHCNet.NET_DVR_LOCAL_GENERAL_CFG
 				Dim ptrLocalCfgInfo As IntPtr = Marshal.AllocHGlobal(dwSize)
-				' RecordMode 0 uses RecordDuration as the split size. Any other mode splits at 100
+				' RecordMode Size uses RecordDuration as the split size. Any other mode splits at 100
 				' * 1024 * 1024 = 104857600 bytes.
-				If G_Config.RecordMode = 0 Then
+				If G_Config.RecordMode = RecordModeEnum.Size Then
 					SetRecordFileSize(CULng(G_Config.RecordDuration))
 				Else
 					SetRecordFileSize(100 * 1024 * 1024)

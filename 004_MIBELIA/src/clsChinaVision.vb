@@ -1784,7 +1784,7 @@ Public Class ClsChinaVision
         Status = _CameraEnumerateDevice(ptrCameraList, dim_len)
         ' Only a zero status with a positive count fills the list. Any other result leaves the
         ' empty array from above.
-        If (Status = 0 And dim_len > 0) Then
+        If (Status = CAMERA_STATUS_SUCCESS And dim_len > 0) Then
             ReDim CameraList(dim_len - 1)
             For i As Integer = 0 To dim_len - 1
                 ' ToInt64 keeps the address arithmetic 64-bit so the offset is not truncated on
