@@ -98,9 +98,7 @@ Module ModONVIF
     ' Compute HashValue
     hashValue = sha1st.ComputeHash(tokenData)
     ' SHA-1 gives 20 bytes, which always encode to 28 Base64 characters.
-    Dim digest As String = System.Convert.ToBase64String(hashValue)
-
-    Return digest
+    Return System.Convert.ToBase64String(hashValue)
   End Function
 
   ''' <summary>
@@ -131,11 +129,8 @@ Module ModONVIF
   Public Function GetCurrentUTCDateTime(ByVal origLocalDateTime As DateTime, ByVal origUTCDateTime As DateTime) As DateTime
     Try
 
-      Dim currentLocalDateTime As DateTime = DateTime.Now
-
-      ' interval between origLocal and currentLocal is added to origUTC
-      Dim interval As Long = currentLocalDateTime.Ticks() - origLocalDateTime.Ticks()
-      Dim ts As TimeSpan = New TimeSpan(interval)
+      ' interval between origLocal and the current local time is added to origUTC
+      Dim interval As Long = DateTime.Now.Ticks() - origLocalDateTime.Ticks()
 
       ' Adds the local time elapsed since the reference pair to the UTC reference. Local 10:00:00
       ' then, UTC 01:00:00 then and local 10:05:00 now give 01:05:00, so the result follows the
