@@ -58,8 +58,7 @@ Public Class ClsAid
 
 
     ''' <summary>
-    ''' Status byte 14 of an UPGRADE_CHECK reply; ParseAidResponseData matches the same numbers as
-    ''' literals.
+    ''' Status byte 14 of an UPGRADE_CHECK reply.
     ''' </summary>
     Public Const UPGRADE_CHECK_OK As Byte = &H0
 
@@ -748,7 +747,7 @@ Public Class ClsAid
                 Try
                     ip = GetIPFormat(receivedBytes, 2)
                     mac = GetMacFormat(receivedBytes, 6)
-                    If receivedBytes(14) = &H0 Then
+                    If receivedBytes(14) = UPGRADE_CHECK_OK Then
                         UpgardeCheck(mac, ip)
                     End If
                 Catch ex As Exception
@@ -759,7 +758,7 @@ Public Class ClsAid
             Case NET_CMD_UPGRADE_DATA
 
                 Try
-                    If receivedBytes(14) = &H0 Then
+                    If receivedBytes(14) = UPGRADE_DATA_OK Then
 
                         ' The package number is big-endian at bytes 15–16: 01 2C gives 300.
                         Dim package As Integer = receivedBytes(15) * 256 + Int(receivedBytes(16))
@@ -1011,10 +1010,9 @@ Public Class ClsAid
 
         Dim pos As Integer = 0
 
-        ' These literals must equal CMD_HEAD1 and CMD_HEAD2, which the receive handler checks.
-        tem(pos) = &HAA
+        tem(pos) = CMD_HEAD1
         pos += 1
-        tem(pos) = &H55
+        tem(pos) = CMD_HEAD2
 
         For Each item As Byte In goalIp
             pos += 1
@@ -2363,23 +2361,23 @@ Public Class ClsAid
 
                     Select Case receivedBytes(14)
 
-                        Case &H0
+                        Case UPGRADE_CHECK_OK
 
                             msg = langUnit.GetUnit("NET_CMD_UPGRADE_CHECK").GetUnit("0").GetText()
 
-                        Case &H1
+                        Case UPGRADE_CHECK_ERROR_HANDWARE
 
                             msg = langUnit.GetUnit("NET_CMD_UPGRADE_CHECK").GetUnit("1").GetText()
 
-                        Case &H2
+                        Case UPGRADE_CHECK_ERROR_LEN
 
                             msg = langUnit.GetUnit("NET_CMD_UPGRADE_CHECK").GetUnit("2").GetText()
 
-                        Case &H3
+                        Case UPGRADE_CHECK_ERROR_CRC
 
                             msg = langUnit.GetUnit("NET_CMD_UPGRADE_CHECK").GetUnit("3").GetText()
 
-                        Case &H4
+                        Case UPGRADE_CHECK_ERROR_HEADSTR
 
                             msg = langUnit.GetUnit("NET_CMD_UPGRADE_CHECK").GetUnit("4").GetText()
 
@@ -2394,15 +2392,15 @@ Public Class ClsAid
 
                     Select Case receivedBytes(14)
 
-                        Case &H0
+                        Case UPGRADE_DATA_OK
 
                             msg = langUnit.GetUnit("NET_CMD_UPGRADE_DATA").GetUnit("0").GetText()
 
-                        Case &H1
+                        Case UPGRADE_DATA_ERROR_PACKAGE
 
                             msg = langUnit.GetUnit("NET_CMD_UPGRADE_DATA").GetUnit("1").GetText()
 
-                        Case &H2
+                        Case UPGRADE_DATA_ERROR_OVERTIME
 
                             msg = langUnit.GetUnit("NET_CMD_UPGRADE_DATA").GetUnit("2").GetText()
 
@@ -2417,23 +2415,23 @@ Public Class ClsAid
 
                     Select Case receivedBytes(14)
 
-                        Case &H0
+                        Case UPGRADE_RESULT_OK
 
                             msg = langUnit.GetUnit("NET_CMD_UPGRADE_RESULT").GetUnit("0").GetText()
 
-                        Case &H1
+                        Case UPGRADE_RESULT_ERROR_CHECK
 
                             msg = langUnit.GetUnit("NET_CMD_UPGRADE_RESULT").GetUnit("1").GetText()
 
-                        Case &H2
+                        Case UPGRADE_RESULT_ERROR_PACKAGE
 
                             msg = langUnit.GetUnit("NET_CMD_UPGRADE_RESULT").GetUnit("2").GetText()
 
-                        Case &H3
+                        Case UPGRADE_RESULT_ERROR_LEN
 
                             msg = langUnit.GetUnit("NET_CMD_UPGRADE_RESULT").GetUnit("3").GetText()
 
-                        Case &H4
+                        Case UPGRADE_RESULT_ERROR_OVERTIME
 
                             msg = langUnit.GetUnit("NET_CMD_UPGRADE_RESULT").GetUnit("4").GetText()
 
