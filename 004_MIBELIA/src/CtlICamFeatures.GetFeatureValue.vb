@@ -381,8 +381,8 @@ Partial Public Class CtlICamFeatures
                             G_Log.WriteLog(System.Reflection.MethodBase.GetCurrentMethod().Name & " fail," & m_DeviceInfo.DeviceSN & " GetStringValue-key=" & tmpK & ",nRet=" & Hex(nRet))
                         End If
                     Else
-                        Dim cbo = TryCast(ctlP, CtlTextBox)
-                        cbo.Text = v.chCurValue
+                        Dim ctxt = TryCast(ctlP, CtlTextBox)
+                        ctxt.Text = v.chCurValue
                     End If
                 ElseIf tmpFNode.FeatureType = ClsICamCtrl.FeatureTypeEnum.IFloat Then
                     Dim nRet As Integer
@@ -394,8 +394,8 @@ Partial Public Class CtlICamFeatures
                             G_Log.WriteLog(System.Reflection.MethodBase.GetCurrentMethod().Name & " fail," & m_DeviceInfo.DeviceSN & " GetFloatValue-key=" & tmpK & ",nRet=" & Hex(nRet))
                         End If
                     Else
-                        Dim cbo = TryCast(ctlP, CtlTextBox)
-                        cbo.Text = v.fCurValue
+                        Dim ctxt = TryCast(ctlP, CtlTextBox)
+                        ctxt.Text = v.fCurValue
                     End If
                 ElseIf tmpFNode.FeatureType = ClsICamCtrl.FeatureTypeEnum.IInteger Then
                     Dim nRet As Integer
@@ -411,35 +411,35 @@ Partial Public Class CtlICamFeatures
                         ' decimal, hex, dotted IP or dashed MAC.
                         Select Case tmpFNode.FeatureIntValueType
                             Case ClsICamCtrl.FeatureIntValueTypeEnum.Int
-                                Dim cbo = TryCast(ctlP, CtlScrollTextBox)
+                                Dim cstxt = TryCast(ctlP, CtlScrollTextBox)
                                 ' The same detach and reattach as the combo box, so loading the
                                 ' range and value does not raise ValueChanged.
-                                RemoveHandler cbo.ValueChanged, AddressOf CSTxt_ValueChanged
+                                RemoveHandler cstxt.ValueChanged, AddressOf CSTxt_ValueChanged
                                 ' The range comes from the camera before the value is set, so the
                                 ' current value is applied against the camera's own limits.
-                                cbo.Maximum = v.nMax
-                                cbo.Minimum = v.nMin
-                                cbo.Value = v.nCurValue
-                                AddHandler cbo.ValueChanged, AddressOf CSTxt_ValueChanged
+                                cstxt.Maximum = v.nMax
+                                cstxt.Minimum = v.nMin
+                                cstxt.Value = v.nCurValue
+                                AddHandler cstxt.ValueChanged, AddressOf CSTxt_ValueChanged
                             Case ClsICamCtrl.FeatureIntValueTypeEnum.Text
-                                Dim cbo = TryCast(ctlP, CtlTextBox)
-                                cbo.Text = v.nCurValue
+                                Dim ctxt = TryCast(ctlP, CtlTextBox)
+                                ctxt.Text = v.nCurValue
                             Case ClsICamCtrl.FeatureIntValueTypeEnum.Hex
-                                Dim cbo = TryCast(ctlP, CtlTextBox)
+                                Dim ctxt = TryCast(ctlP, CtlTextBox)
                                 ' Hex gives upper case with no leading zeros, so 255 shows as
                                 ' "0xFF" and 10 as "0xA".
-                                cbo.Text = "0x" & Hex(v.nCurValue)
+                                ctxt.Text = "0x" & Hex(v.nCurValue)
                             Case ClsICamCtrl.FeatureIntValueTypeEnum.Ip
-                                Dim cbo = TryCast(ctlP, CtlTextBox)
+                                Dim ctxt = TryCast(ctlP, CtlTextBox)
                                 ' Each of the four low bytes becomes one decimal field, highest
                                 ' byte first; a value whose top byte is &H0A starts with "10.".
-                                cbo.Text = ((v.nCurValue And &HFF000000) >> 24) & "." & ((v.nCurValue And &HFF0000) >> 16) & "." & ((v.nCurValue And &HFF00) >> 8) & "." & (v.nCurValue And &HFF)
+                                ctxt.Text = ((v.nCurValue And &HFF000000) >> 24) & "." & ((v.nCurValue And &HFF0000) >> 16) & "." & ((v.nCurValue And &HFF00) >> 8) & "." & (v.nCurValue And &HFF)
                             Case ClsICamCtrl.FeatureIntValueTypeEnum.Mac
-                                Dim cbo = TryCast(ctlP, CtlTextBox)
+                                Dim ctxt = TryCast(ctlP, CtlTextBox)
                                 ' Six low bytes, highest first, each printed as two upper-case hex
                                 ' digits joined by "-"; PadLeft keeps a byte of &H0A as "0A"
                                 ' rather than "A".
-                                cbo.Text = Hex((v.nCurValue And &HFF0000000000) >> 40).PadLeft(2, "0"c) & "-" & Hex((v.nCurValue And &HFF00000000) >> 32).PadLeft(2, "0"c) & "-" & Hex((v.nCurValue And &HFF000000L) >> 24).PadLeft(2, "0"c) & "-" & Hex((v.nCurValue And &HFF0000) >> 16).PadLeft(2, "0"c) & "-" & Hex((v.nCurValue And &HFF00) >> 8).PadLeft(2, "0"c) & "-" & Hex(v.nCurValue And &HFF).PadLeft(2, "0"c)
+                                ctxt.Text = Hex((v.nCurValue And &HFF0000000000) >> 40).PadLeft(2, "0"c) & "-" & Hex((v.nCurValue And &HFF00000000) >> 32).PadLeft(2, "0"c) & "-" & Hex((v.nCurValue And &HFF000000L) >> 24).PadLeft(2, "0"c) & "-" & Hex((v.nCurValue And &HFF0000) >> 16).PadLeft(2, "0"c) & "-" & Hex((v.nCurValue And &HFF00) >> 8).PadLeft(2, "0"c) & "-" & Hex(v.nCurValue And &HFF).PadLeft(2, "0"c)
                         End Select
                     End If
                 ElseIf tmpFNode.FeatureType = ClsICamCtrl.FeatureTypeEnum.IBoolean Then
@@ -452,10 +452,10 @@ Partial Public Class CtlICamFeatures
                             G_Log.WriteLog(System.Reflection.MethodBase.GetCurrentMethod().Name & " fail," & m_DeviceInfo.DeviceSN & " GetBoolValue-key=" & tmpK & ",nRet=" & Hex(nRet))
                         End If
                     Else
-                        Dim cbo = TryCast(ctlP, CtlSwitch)
-                        RemoveHandler cbo.CheckedChanged, AddressOf CSw_CheckedChanged
-                        cbo.Checked = v
-                        AddHandler cbo.CheckedChanged, AddressOf CSw_CheckedChanged
+                        Dim csw = TryCast(ctlP, CtlSwitch)
+                        RemoveHandler csw.CheckedChanged, AddressOf CSw_CheckedChanged
+                        csw.Checked = v
+                        AddHandler csw.CheckedChanged, AddressOf CSw_CheckedChanged
                     End If
                 End If
             End If
