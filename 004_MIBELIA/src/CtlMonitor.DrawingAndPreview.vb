@@ -308,9 +308,7 @@ Partial Public Class CtlMonitor
             m_RealPlayQueue = New Queue(Of String)
         End If
         If ExistsDirectory(tmpFolder) Then
-            Dim files As String()
-            files = Directory.GetFiles(tmpFolder)
-            For Each fileName As String In files
+            For Each fileName As String In Directory.GetFiles(tmpFolder)
                 If Not m_RealPlayQueue.Contains(fileName) Then
                     m_RealPlayQueue.Enqueue(fileName)
                 End If

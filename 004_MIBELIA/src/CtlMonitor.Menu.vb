@@ -249,8 +249,7 @@ Partial Public Class CtlMonitor
         ' sound state after a failure.
         If TsmiSound.Checked Then
             Try
-                Dim iRet As Boolean = ClsHCNet.NET_DVR_CloseSound()
-                If iRet Then
+                If ClsHCNet.NET_DVR_CloseSound() Then
                     TsmiSound.Checked = False
                 End If
             Catch ex As Exception
@@ -259,8 +258,7 @@ Partial Public Class CtlMonitor
 
         Else
             Try
-                Dim iRet As Boolean = ClsHCNet.NET_DVR_OpenSound(m_PlayHandle)
-                If iRet Then
+                If ClsHCNet.NET_DVR_OpenSound(m_PlayHandle) Then
                     TsmiSound.Checked = True
                 End If
             Catch ex As Exception

@@ -423,14 +423,11 @@ Partial Public Class CtlMonitor
         Dim captureSize As UInt32
         Dim captureBuffer As IntPtr
         Dim captureSize2 As UInt32 = 0
-        Dim format2 As String
-        Dim message2 As String
         Dim fileStream As IO.FileStream
         Dim bytes() As Byte
         Dim jpegIndex As String
         Dim jpegResult As Integer
         Dim para As ClsHCNet.NET_DVR_JPEGPARA
-        Dim message3 As String
 
         strRule = G_Config.PictureNameRule
         ' PictureNameRule must be "prefix,number" or the indexing and CInt fail. 1 leaves a #x#
@@ -459,8 +456,7 @@ Partial Public Class CtlMonitor
         End If
         If Not ExistsDirectory(strPath) Then CreateDirectory(strPath)
         If m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.ICAM OrElse m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.CNICAM Then
-            format2 = Replace(G_LangWK.GetUnit("controls").GetUnit("ctlmonitor").GetUnit("msgs").GetUnit("002").GetText(), "#x1#", G_Config.ICamPicFormat)
-            message = Replace(format2, "#x2#", strFile)
+            message = Replace(Replace(G_LangWK.GetUnit("controls").GetUnit("ctlmonitor").GetUnit("msgs").GetUnit("002").GetText(), "#x1#", G_Config.ICamPicFormat), "#x2#", strFile)
             m_RequestPicturePath = strFile
             m_RequestPicture = True
         Else
@@ -483,8 +479,7 @@ Partial Public Class CtlMonitor
                     result = ClsPlayCtrl.PlayM4_GetBMP(m_PlayerPort, captureBuffer, captureSize, captureSize2)
                 End If
                 If result Then
-                    message2 = Replace(G_LangWK.GetUnit("controls").GetUnit("ctlmonitor").GetUnit("msgs").GetUnit("002").GetText(), "#x1#", G_Config.PictureFormat)
-                    message = Replace(message2, "#x2#", strFile)
+                    message = Replace(Replace(G_LangWK.GetUnit("controls").GetUnit("ctlmonitor").GetUnit("msgs").GetUnit("002").GetText(), "#x1#", G_Config.PictureFormat), "#x2#", strFile)
                 Else
                     message = ClsPlayCtrl.PlayM4_GetLastErrorMsg(m_PlayerPort)
                 End If
@@ -514,8 +509,7 @@ Partial Public Class CtlMonitor
                 If Not ClsHCNet.NET_DVR_CapturePicture(m_PlayHandle, strFile) Then
                     Return
                 End If
-                message3 = Replace(G_LangWK.GetUnit("controls").GetUnit("ctlmonitor").GetUnit("msgs").GetUnit("002").GetText(), "#x1#", G_Config.PictureFormat)
-                message = Replace(message3, "#x2#", strFile)
+                message = Replace(Replace(G_LangWK.GetUnit("controls").GetUnit("ctlmonitor").GetUnit("msgs").GetUnit("002").GetText(), "#x1#", G_Config.PictureFormat), "#x2#", strFile)
             End If
             Dim strPicInfo As ClsPictures.PictureInfoStructure
             strPicInfo = New ClsPictures.PictureInfoStructure

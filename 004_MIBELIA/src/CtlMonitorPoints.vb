@@ -105,13 +105,10 @@ Public Class CtlMonitorPoints
             End If
         End Set
         Get
-            Dim devInfo As ClsDBDevices.DBDeviceInfo
-
             Dim node = Me.SelectedDeviceNode
             If node IsNot Nothing Then
                 If node.Name.StartsWith(TreeNodeTypeEnum.Device.ToString) Then
-                    devInfo = DirectCast(node.Tag, ClsDBDevices.DBDeviceInfo)
-                    Return devInfo
+                    Return DirectCast(node.Tag, ClsDBDevices.DBDeviceInfo)
                 End If
             End If
 

@@ -993,8 +993,7 @@ Public Class CtlMonitors
     Private Sub PicMonitor1_Click(sender As Object, e As EventArgs) Handles PicMonitor64.Click, PicMonitor36.Click, PicMonitor25.Click, PicMonitor16.Click, PicMonitor13.Click, PicMonitor9.Click, PicMonitor8.Click, PicMonitor6.Click, PicMonitor4.Click, PicMonitor1.Click
         ' The window count is parsed from the button name, so "PicMonitor36" gives 36. Renaming a
         ' button changes or breaks its count.
-        Dim v As Integer = CInt(Replace(TryCast(sender, CtlPicButton).Name, "PicMonitor", "", 1))
-        MonitorCount = v
+        MonitorCount = CInt(Replace(TryCast(sender, CtlPicButton).Name, "PicMonitor", "", 1))
     End Sub
 
     ''' <summary>
