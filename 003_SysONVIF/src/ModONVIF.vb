@@ -152,17 +152,17 @@ Module ModONVIF
     ' and Z is always appended, so the caller must pass a UTC time.
     Dim sb As StringBuilder = New StringBuilder()
 
-    Dim localDateTime As DateTime = baseDateTime
+    Dim utcDateTime As DateTime = baseDateTime
 
     ' The year is not padded, so years below 1000 give fewer than four digits.
-    sb.Append(localDateTime.Year.ToString() & "-")
-    sb.Append(localDateTime.Month.ToString("D2") & "-")
-    sb.Append(localDateTime.Day.ToString("D2") & "T")
-    sb.Append(localDateTime.Hour.ToString("D2") & ":")
-    sb.Append(localDateTime.Minute.ToString("D2") & ":")
-    sb.Append(localDateTime.Second.ToString("D2") & ".")
+    sb.Append(utcDateTime.Year.ToString() & "-")
+    sb.Append(utcDateTime.Month.ToString("D2") & "-")
+    sb.Append(utcDateTime.Day.ToString("D2") & "T")
+    sb.Append(utcDateTime.Hour.ToString("D2") & ":")
+    sb.Append(utcDateTime.Minute.ToString("D2") & ":")
+    sb.Append(utcDateTime.Second.ToString("D2") & ".")
     ' Milliseconds are padded to three digits, so 7 becomes "007".
-    sb.Append(localDateTime.Millisecond.ToString("D3") & "Z")
+    sb.Append(utcDateTime.Millisecond.ToString("D3") & "Z")
 
     Return sb.ToString()
   End Function
