@@ -113,7 +113,7 @@ Public Class CtlColor
                colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Indigo)) OrElse
             colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Purple)) Then
                 If Not CCboColorMode.Focused Then
-                    CCboColorMode.SelectedValue = "1"
+                    CCboColorMode.SelectedValue = ClsAid.g_ColorMode_AloneColor
                 End If
 
                 If colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Red)) Then
@@ -140,14 +140,14 @@ Public Class CtlColor
                colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_RGBEect_Left_Full_Color_Scroll)) OrElse
             colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_RGBEect_Right_Full_Color_Scroll)) Then
                 If Not CCboColorMode.Focused Then
-                    CCboColorMode.SelectedValue = "2"
+                    CCboColorMode.SelectedValue = ClsAid.g_ColorMode_RGBEffect
                 End If
                 ' Effect items are matched by the device's mode code converted to a string.
                 CCboRGBEffect.SelectedValue = CStr(colorInfo.ColorMode)
             Else
                 '自定义
                 If Not CCboColorMode.Focused Then
-                    CCboColorMode.SelectedValue = "3"
+                    CCboColorMode.SelectedValue = ClsAid.g_ColorMode_Custom
                 End If
             End If
 
