@@ -373,14 +373,14 @@ Public Class ClsDBConfig
     Public Property RecordDuration() As Long
         Get
             If String.IsNullOrEmpty(GetConfigValue(ConfigNameEnum.RecordDuration.ToString)) Then
-                If RecordMode = 0 Then
+                If RecordMode = RecordModeEnum.Size Then
                     SetConfigValue(ConfigNameEnum.RecordDuration.ToString, Str(800 * 1024 * 1024))
                 Else
                     SetConfigValue(ConfigNameEnum.RecordDuration.ToString, Str(300))
                 End If
             Else
                 Dim nRecordDuration As Long = GetConfigValue(ConfigNameEnum.RecordDuration.ToString)
-                If RecordMode = 0 Then
+                If RecordMode = RecordModeEnum.Size Then
                     If nRecordDuration < 10 * 1024 * 1024 Then
                         SetConfigValue(ConfigNameEnum.RecordDuration.ToString, Str(200 * 1024 * 1024))
                     End If

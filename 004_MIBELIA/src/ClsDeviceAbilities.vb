@@ -63,7 +63,7 @@ Public Class ClsDeviceAbilities
             ' The request is plain ASCII, so its character count equals its ANSI byte count.
             Dim pBufLen As Integer = reqXml.Length
 
-            NET_DVR_GetDeviceAbility(loginID, 17UI, pBuf, CUInt(pBufLen), pOutBuf, CUInt(pOutBufLen))
+            NET_DVR_GetDeviceAbility(loginID, DEVICE_ABILITY_INFO, pBuf, CUInt(pBufLen), pOutBuf, CUInt(pOutBufLen))
 
             'convert output buf into string
             Dim xml As String = Marshal.PtrToStringAnsi(pOutBuf)
