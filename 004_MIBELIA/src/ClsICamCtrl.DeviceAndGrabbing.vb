@@ -62,7 +62,7 @@ Partial Public Class ClsICamCtrl
                         ret = CreateDevice(device)
                         m_ICamInfo.stDevInfo = device
                     End If
-                    If (ret = 0) Then
+                    If (ret = ClsMvCamCtrl.MV_OK) Then
                         ret = OpenDevice()
                     End If
                     ' Features are loaded even when create or open failed. The returned code
@@ -94,12 +94,12 @@ Partial Public Class ClsICamCtrl
                         ' grabber calls. The camera handle obtained from it goes into
                         ' m_CNICamHandle.
                         ret = ClsChinaVision.CameraGrabber_Create(m_ICamHandle, device)
-                        If (ret = 0) Then
+                        If (ret = CAMERA_STATUS_SUCCESS) Then
                             ret = ClsChinaVision.CameraGrabber_GetCameraHandle(m_ICamHandle, m_CNICamHandle)
                             m_ICamInfo.sdkCameraDevInfo = device
                         End If
                     End If
-                    If ret = 0 Then
+                    If ret = CAMERA_STATUS_SUCCESS Then
                         LoadICAMFeatures()
                         AnalyzeCapability()
                     End If
@@ -151,7 +151,7 @@ Partial Public Class ClsICamCtrl
         End If
 
         ' This is the same as calling OpenDevice(1, 0).
-        Return ClsMvCamCtrl.MV_CC_OpenDevice(m_ICamHandle, 1, 0)
+        Return ClsMvCamCtrl.MV_CC_OpenDevice(m_ICamHandle, ClsMvCamCtrl.MV_ACCESS_Exclusive, 0)
     End Function
     Private Function OpenDevice(ByVal nAccessMode As Integer, ByVal nSwitchoverKey As Short) As Integer
         If (IntPtr.Zero = m_ICamHandle) Then
@@ -219,7 +219,7 @@ Partial Public Class ClsICamCtrl
         m_pFrameBuffer = ClsChinaVision.CameraAlignMalloc(stCapability.sResolutionRange.iWidthMax * stCapability.sResolutionRange.iHeightMax * 4, 16)
         If stCapability.sIspCapacity.bMonoSensor Then
             ' Mono sensors get a different ISP output format before any frame is processed.
-            CameraSetIspOutFormat(17301505)
+            CameraSetIspOutFormat(ClsChinaVision.CAMERA_MEDIA_TYPE_MONO8)
         End If
         'GETTrigger
         Dim nSizeOneStruct As Integer = Marshal.SizeOf(GetType(ClsChinaVision.tSdkTrigger))

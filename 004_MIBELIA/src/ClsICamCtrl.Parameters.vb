@@ -1279,13 +1279,13 @@ Partial Public Class ClsICamCtrl
                     ' in letter case count as the same camera.
                     If sn = ClsMvCamCtrl.ICamInfoList()(i).sn Then
                         ' An entry whose type is 1 is reported as accessible without asking the
-                        ' SDK. Other entries are checked with access mode 1.
+                        ' SDK. Other entries are checked for exclusive access.
                         If ClsMvCamCtrl.ICamInfoList()(i).type = 1 Then
                             Return True
                         End If
 
                         Dim stDevInfo As ClsMvCamCtrl.MV_CC_DEVICE_INFO = ClsMvCamCtrl.ICamInfoList()(i).stDevInfo
-                        Return IsDeviceAccessible(stDevInfo, 1)
+                        Return IsDeviceAccessible(stDevInfo, ClsMvCamCtrl.MV_ACCESS_Exclusive)
                     End If
                 Next
             End If

@@ -165,20 +165,20 @@ Partial Public Class ClsICamCtrl
             If ICamImageFileTypeEnum.Jpeg = imgInfo.ImgType Then
                 stSaveFileParam.enImageType = ClsMvCamCtrl.MV_SAVE_IAMGE_TYPE.MV_Image_Jpeg
                 ' Levels outside 0 to 2 leave nQuality at the zero of the new structure.
-                If imgInfo.ImgQuality = 0 Then
+                If imgInfo.ImgQuality = PictureQualityEnum.Best Then
                     stSaveFileParam.nQuality = 99       '0:高 质量(低压缩比)
-                ElseIf imgInfo.ImgQuality = 1 Then
+                ElseIf imgInfo.ImgQuality = PictureQualityEnum.Preferably Then
                     stSaveFileParam.nQuality = 75       '1:一般 质量(一般压缩比)
-                ElseIf imgInfo.ImgQuality = 2 Then
+                ElseIf imgInfo.ImgQuality = PictureQualityEnum.Normal Then
                     stSaveFileParam.nQuality = 51       '2:低 质量(高压缩比)
                 End If
             ElseIf ICamImageFileTypeEnum.Png = imgInfo.ImgType Then
                 stSaveFileParam.enImageType = ClsMvCamCtrl.MV_SAVE_IAMGE_TYPE.MV_Image_Png
-                If imgInfo.ImgQuality = 0 Then
+                If imgInfo.ImgQuality = PictureQualityEnum.Best Then
                     stSaveFileParam.nQuality = 9        '0:高 质量(低压缩比)
-                ElseIf imgInfo.ImgQuality = 1 Then
+                ElseIf imgInfo.ImgQuality = PictureQualityEnum.Preferably Then
                     stSaveFileParam.nQuality = 5        '1:一般 质量(一般压缩比)
-                ElseIf imgInfo.ImgQuality = 2 Then
+                ElseIf imgInfo.ImgQuality = PictureQualityEnum.Normal Then
                     stSaveFileParam.nQuality = 1        '2:低 质量(高压缩比)
                 End If
             Else
@@ -226,11 +226,11 @@ Partial Public Class ClsICamCtrl
 
             ' Quality levels 0, 1 and 2 map to 100, 66 and 33 for every file type on this branch.
             ' Any other level leaves iQuality at 0.
-            If imgInfo.ImgQuality = 0 Then
+            If imgInfo.ImgQuality = PictureQualityEnum.Best Then
                 iQuality = 100
-            ElseIf imgInfo.ImgQuality = 1 Then
+            ElseIf imgInfo.ImgQuality = PictureQualityEnum.Preferably Then
                 iQuality = 66
-            ElseIf imgInfo.ImgQuality = 2 Then
+            ElseIf imgInfo.ImgQuality = PictureQualityEnum.Normal Then
                 iQuality = 33
             End If
 

@@ -330,7 +330,7 @@ Partial Public Class ClsICamCtrl
                     ' info. Any non-zero return code gives an empty string.
                     rtnCode = m_DeviceInfo.ICam.GetStringValue("DeviceSerialNumber", sName)
 
-                    If rtnCode <> 0 Then Return ("")
+                    If rtnCode <> ClsMvCamCtrl.MV_OK Then Return ("")
 
                     Return (sName.chCurValue)
 
@@ -342,7 +342,7 @@ Partial Public Class ClsICamCtrl
                     ' character, including any in the middle, not just trailing ones.
                     rtnCode = ClsChinaVision.CameraReadSN(CNICamHandle, Value(0), 0)
 
-                    If rtnCode <> 0 Then Return ("")
+                    If rtnCode <> CAMERA_STATUS_SUCCESS Then Return ("")
 
                     Return Replace(System.Text.ASCIIEncoding.ASCII.GetString(Value), vbNullChar, "")
 
@@ -555,17 +555,13 @@ Partial Public Class ClsICamCtrl
 
 #Region "ImageFormat 相机功能定义"
 
-    ''' <summary>
-    ''' Mirror direction index 0 is used for ReverseX and 1 for ReverseY in both the get and the set
-    ''' calls.
-    ''' </summary>
     Public Property ReverseX As Integer
         Get
             Select Case m_DeviceInfo.DeviceType
                 Case ClsDBDevices.DeviceTypeEnum.CNICAM
 
                     Dim bEnable As Integer
-                    ClsChinaVision.CameraGetMirror(CNICamHandle, 0, bEnable)
+                    ClsChinaVision.CameraGetMirror(CNICamHandle, ClsChinaVision.MIRROR_DIRECTION_HORIZONTAL, bEnable)
                     Return bEnable
 
                 Case Else
@@ -579,7 +575,7 @@ Partial Public Class ClsICamCtrl
                 Case ClsDBDevices.DeviceTypeEnum.CNICAM
 
                     If ReverseX = value Then Exit Property
-                    ClsChinaVision.CameraSetMirror(CNICamHandle, 0, value)
+                    ClsChinaVision.CameraSetMirror(CNICamHandle, ClsChinaVision.MIRROR_DIRECTION_HORIZONTAL, value)
             End Select
         End Set
     End Property
@@ -590,7 +586,7 @@ Partial Public Class ClsICamCtrl
                 Case ClsDBDevices.DeviceTypeEnum.CNICAM
 
                     Dim bEnable As Integer
-                    ClsChinaVision.CameraGetMirror(CNICamHandle, 1, bEnable)
+                    ClsChinaVision.CameraGetMirror(CNICamHandle, ClsChinaVision.MIRROR_DIRECTION_VERTICAL, bEnable)
                     Return bEnable
 
                 Case Else
@@ -602,7 +598,7 @@ Partial Public Class ClsICamCtrl
                 Case ClsDBDevices.DeviceTypeEnum.CNICAM
 
                     If ReverseY = value Then Exit Property
-                    ClsChinaVision.CameraSetMirror(CNICamHandle, 1, value)
+                    ClsChinaVision.CameraSetMirror(CNICamHandle, ClsChinaVision.MIRROR_DIRECTION_VERTICAL, value)
             End Select
         End Set
     End Property
@@ -702,7 +698,7 @@ Partial Public Class ClsICamCtrl
 
                     ' A failed ICAM read returns -1. The setter then sees a difference and writes
                     ' anyway.
-                    If rtnCode <> 0 Then Return (-1)
+                    If rtnCode <> ClsMvCamCtrl.MV_OK Then Return (-1)
 
                     Return CInt(sName.nCurValue)
                 Case ClsDBDevices.DeviceTypeEnum.CNICAM
