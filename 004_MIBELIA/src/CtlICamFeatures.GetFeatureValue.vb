@@ -298,7 +298,7 @@ Partial Public Class CtlICamFeatures
                 End If
             End If
         ElseIf (tmpFNode.FeatureName = ClsICamCtrl.UserSetControlEnum.UserSetSelector.ToString()) Then
-            For i = 0 To CType(m_DeviceInfo.ICam.SetupParameterCount, Integer) - 1
+            For i = 0 To m_DeviceInfo.ICam.SetupParameterCount - 1
                 ' Sets are named by letter from index: 0 is "A", 1 is "B"; the item value stays
                 ' the numeric index.
                 Dim tmpV = CType(Chr(i + 65), String)
