@@ -12,7 +12,7 @@ namespace GSXml
     /// </summary>
     public class ClsXmlElement
     {
-        private XmlNode m_Doc;
+        private XmlNode m_Node;
         private ClsXmlNodeList m_ChildNodes;
         private Dictionary<string, string> m_Attributes;
 
@@ -26,18 +26,18 @@ namespace GSXml
             get { return m_Attributes; }
         }
 
-        public ClsXmlElement(XmlNode xmlDoc)
+        public ClsXmlElement(XmlNode node)
         {
             if (ModXml.G_License is null) ModXml.G_License = new ClsLicense("");
             if (!ModXml.G_License.get_IsAuthorization("nvK8+q/aYKB003NuygSAEg==")) throw new Exception("Unauthorized!");
-            m_Doc = xmlDoc;
+            m_Node = node;
             // Copies every child node into ClsXmlNode wrappers, which in turn wrap their
             // own children, so the whole tree is built here.
-            m_ChildNodes = new ClsXmlNodeList(m_Doc.ChildNodes);
+            m_ChildNodes = new ClsXmlNodeList(m_Node.ChildNodes);
             m_Attributes = new Dictionary<string, string>();
-            if (m_Doc.Attributes != null)
+            if (m_Node.Attributes != null)
             {
-                foreach (XmlAttribute att in m_Doc.Attributes)
+                foreach (XmlAttribute att in m_Node.Attributes)
                     m_Attributes.Add(att.Name, att.Value);
             }
         }       
@@ -46,12 +46,12 @@ namespace GSXml
         {
             // Builds a fresh wrapper tree on each call rather than using m_ChildNodes, so results
             // reflect the document's current state.
-            return ModXml.SelectNodes(new ClsXmlNodeList(m_Doc.ChildNodes), nodeName);
+            return ModXml.SelectNodes(new ClsXmlNodeList(m_Node.ChildNodes), nodeName);
         }
 
         public ClsXmlNode SelectSingleNode(string nodeName)
         {
-            return ModXml.SelectSingleNode(new ClsXmlNodeList(m_Doc.ChildNodes), nodeName);
+            return ModXml.SelectSingleNode(new ClsXmlNodeList(m_Node.ChildNodes), nodeName);
         }
 
         public string GetAttribute(string name)
