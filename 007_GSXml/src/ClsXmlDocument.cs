@@ -33,8 +33,7 @@ namespace GSXml
             m_ChildNodes = new ClsXmlNodeList();
             foreach (XmlNode item in m_Doc.ChildNodes)
             {
-                ClsXmlNode cNode = new ClsXmlNode(item);
-                m_ChildNodes.AddNode(cNode);
+                m_ChildNodes.AddNode(new ClsXmlNode(item));
             }
             m_Attributes = new Dictionary<string, string>();
             if(m_Doc.Attributes != null)
@@ -83,8 +82,7 @@ namespace GSXml
         {
             get
             {
-                ClsXmlNameTable clsXmlNameTable = new ClsXmlNameTable(m_Doc.NameTable);
-                return clsXmlNameTable;
+                return new ClsXmlNameTable(m_Doc.NameTable);
             }
         }
 

@@ -26,8 +26,7 @@ namespace GSXml
         {
             foreach (XmlNode item in nodeLst)
             {
-                ClsXmlNode cNode = new ClsXmlNode(item);
-                AddNode(cNode);
+                AddNode(new ClsXmlNode(item));
             }
         }
 
