@@ -99,7 +99,7 @@ Public Class ClsDBAids
             Dim drs(foundDrs.Length - 1) As DataRow
             If foundDrs.Count > 0 Then
                 foundDrs.CopyTo(drs, 0)
-                Dim dr As DataRow = CType(drs(0), DataRow)
+                Dim dr As DataRow = drs(0)
                 dr.Item(AidDataColumnsEnum.aid_name.ToString) = value.AidName
                 dr.Item(AidDataColumnsEnum.device_id.ToString) = value.DeviceID
                 dr.Item(AidDataColumnsEnum.aid_ip.ToString) = value.AidIP

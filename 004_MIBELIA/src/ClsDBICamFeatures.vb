@@ -37,8 +37,7 @@ Public Class ClsDBICamFeatures
     ''' removed but not yet saved are left out.
     ''' </summary>
     Public Function ICamFavorites(ByVal userID As Integer, ByVal deviceID As Integer) As DataRow()
-        Dim drs() As DataRow = m_ICamFavoritesDT.Select(String.Format("user_id={0} and device_id={1}", userID, deviceID))
-        Return drs
+        Return m_ICamFavoritesDT.Select(String.Format("user_id={0} and device_id={1}", userID, deviceID))
     End Function
 
     Public Function ContainsICamFavorite(ByVal featureName As String, ByVal userID As Integer, ByVal deviceID As Integer) As Boolean

@@ -182,8 +182,7 @@ Public Class ClsPlanActions
             strfilter &= " and act_start_time='" & act_start_time & "'"
         End If
 
-        Dim dra() As DataRow = Me.m_PlanActionsDT.Select(strfilter, strsort)
-        Return dra
+        Return Me.m_PlanActionsDT.Select(strfilter, strsort)
     End Function
 
     Public Function AddAction(ByVal act As PlanActionInfo) As Boolean

@@ -117,8 +117,7 @@ Public Class ClsPlans
             Dim type As PlanTypeEnum = CType(drArr(0)(PlanDataColumnEnum.plan_type.ToString()), PlanTypeEnum)
             Dim enabled As Integer = drArr(0)(PlanDataColumnEnum.plan_enabled.ToString())
             Dim deviceid As Integer = drArr(0)(PlanDataColumnEnum.device_id.ToString())
-            Dim pi As New PlanInfo() With {.PlanID = planid, .PlanName = name, .PlanType = type, .PlanEnabled = enabled, .DeviceID = deviceid}
-            Return pi
+            Return New PlanInfo() With {.PlanID = planid, .PlanName = name, .PlanType = type, .PlanEnabled = enabled, .DeviceID = deviceid}
         Else
             Return Nothing
         End If
@@ -132,8 +131,7 @@ Public Class ClsPlans
             Dim planname As String = drArr(0)(PlanDataColumnEnum.plan_name.ToString())
             Dim plantype As PlanTypeEnum = CType(drArr(0)(PlanDataColumnEnum.plan_type.ToString()), PlanTypeEnum)
             Dim planenabled As Integer = drArr(0)(PlanDataColumnEnum.plan_enabled.ToString())
-            Dim pi As New PlanInfo() With {.PlanID = planid, .PlanName = planname, .PlanType = plantype, .PlanEnabled = planenabled, .DeviceID = deviceid}
-            Return pi
+            Return New PlanInfo() With {.PlanID = planid, .PlanName = planname, .PlanType = plantype, .PlanEnabled = planenabled, .DeviceID = deviceid}
         Else
             Return Nothing
         End If
