@@ -695,8 +695,7 @@ Partial Public Class ClsICamCtrl
     ''' NotImplemented access. It exists only to group child features for AddFeature.
     ''' </summary>
     Private Function GenerateCategory(ByVal featureName As String) As FeatureNode
-        Dim category As FeatureNode = GenerateFeature(featureName, FeatureTypeEnum.ICategory, FeatureIntValueTypeEnum.NotInt, FeatureVisibilityEnum.Beginner, FeatureAccessModeEnum.NotImplemented)
-        Return category
+        Return GenerateFeature(featureName, FeatureTypeEnum.ICategory, FeatureIntValueTypeEnum.NotInt, FeatureVisibilityEnum.Beginner, FeatureAccessModeEnum.NotImplemented)
     End Function
     ''' <summary>
     ''' Only copies the given values onto a new FeatureNode. Features, the children array, is left

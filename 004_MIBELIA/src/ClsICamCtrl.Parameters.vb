@@ -1223,8 +1223,7 @@ Partial Public Class ClsICamCtrl
                 ClsChinaVision.CameraCommonCallEx(CNICamHandle, "enum_isp_nr2_alg()", sIsp)
                 ' VB Split on an empty reply returns a one-element array holding "", not an empty
                 ' array.
-                Dim sAlgs() As String = Split(sIsp, ",")
-                Return sAlgs
+                Return Split(sIsp, ",")
             Else
                 Return Nothing
             End If
@@ -1242,8 +1241,7 @@ Partial Public Class ClsICamCtrl
                 ' The parameter list depends on the algorithm currently read from the camera, so
                 ' it changes after ISPNR2Alg is set.
                 ClsChinaVision.CameraCommonCallEx(CNICamHandle, "enum_isp_nr2_alg_param(" & ISPNR2Alg & ")", sIsp)
-                Dim sAlgs() As String = Split(sIsp, ",")
-                Return sAlgs
+                Return Split(sIsp, ",")
             Else
                 Return Nothing
             End If

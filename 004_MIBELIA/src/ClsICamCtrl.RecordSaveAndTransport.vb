@@ -314,9 +314,7 @@ Partial Public Class ClsICamCtrl
             ' The MV_FRAME_OUT wrapper gets only stFrameInfo from the stored string.
             frameInfo.FrameInfo = New ClsMvCamCtrl.MV_FRAME_OUT With {.stFrameInfo = ClsMvCamCtrl.GenerateFrameInfo(picInfo.PicFrameInfo)}
         ElseIf m_DeviceInfo.DeviceType = DeviceTypeEnum.CNICAM Then
-            Dim pFrameInfo As New ClsChinaVision.tSdkFrameHead
-            pFrameInfo = ClsChinaVision.GenerateFrameInfo(picInfo.PicFrameInfo)
-            frameInfo.FrameInfo = pFrameInfo
+            frameInfo.FrameInfo = ClsChinaVision.GenerateFrameInfo(picInfo.PicFrameInfo)
         End If
 
         frameInfo.FrameValid = True
