@@ -87,9 +87,9 @@ Partial Public Class CtlMonitor
     ''' </summary>
     Private Sub DrawTextOnMonitor(text As String, font As Font, foreColor As Color, x As Integer, y As Integer)
         '遠桶還溫邵恁掛逋
-        Dim vImgCountBackwards As Bitmap = New Bitmap(PicMonitor.Width, PicMonitor.Height)
+        Dim vImgText As Bitmap = New Bitmap(PicMonitor.Width, PicMonitor.Height)
         Dim vNextPoint As Point = New Point(x \ 2, y \ 2)
-        Using vGDBuffer As Graphics = Graphics.FromImage(vImgCountBackwards)
+        Using vGDBuffer As Graphics = Graphics.FromImage(vImgText)
             vGDBuffer.Clear(Color.Transparent)
             vGDBuffer.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
             Dim vSolidBrush As SolidBrush = New SolidBrush(foreColor)
@@ -99,8 +99,8 @@ Partial Public Class CtlMonitor
         '遠桶還彆赶蛌遠掛逋
         Dim vGDMonitor As Graphics = PicMonitor.CreateGraphics()
         vGDMonitor.Clear(Color.Transparent)
-        vGDMonitor.DrawImage(vImgCountBackwards, vNextPoint.X, vNextPoint.Y, vImgCountBackwards.Width, vImgCountBackwards.Height)
-        vImgCountBackwards.Dispose()
+        vGDMonitor.DrawImage(vImgText, vNextPoint.X, vNextPoint.Y, vImgText.Width, vImgText.Height)
+        vImgText.Dispose()
         vGDMonitor.Dispose()
     End Sub
 

@@ -416,9 +416,9 @@ Partial Public Class CtlMonitor
         Dim strFormat As String
         Dim strFile As String
         Dim strRule As String
-        Dim strNumber() As String
-        Dim strTail As String
-        Dim num As Integer
+        Dim strRuleItems() As String
+        Dim strPrefix As String
+        Dim ruleType As Integer
         Dim result As Boolean
         Dim captureSize As UInt32
         Dim captureBuffer As IntPtr
@@ -433,9 +433,9 @@ Partial Public Class CtlMonitor
         ' PictureNameRule must be "prefix,number" or the indexing and CInt fail. 1 leaves a #x#
         ' placeholder, 2 uses a 16-digit padded Unix timestamp, and any other number uses
         ' yyyyMMddHHmmssfff.
-        strNumber = Split(strRule, ",")
-        strTail = strNumber(0)
-        num = CInt(strNumber(1))
+        strRuleItems = Split(strRule, ",")
+        strPrefix = strRuleItems(0)
+        ruleType = CInt(strRuleItems(1))
 
         ' ICAM and CNICAM pictures are stored by serial number as RAW. They are only requested
         ' here, through m_RequestPicture, and get no picture index entry. Their path keeps the #x#
@@ -447,12 +447,12 @@ Partial Public Class CtlMonitor
             strFormat = G_Config.PictureFormat
             strPath = String.Format("{0}\{1}\{2}_{3}_{4}", G_Config.PictureFolder, Format(nowTime, "yyyyMMdd"), m_DevInfo.DeviceIP, m_DevInfo.DevicePort, m_DevInfo.Channel)
         End If
-        If num = 1 Then
-            strFile = String.Format("{0}\{1}.{2}", strPath, strTail & "#x#", strFormat)
-        ElseIf num = 2 Then
-            strFile = String.Format("{0}\{1}.{2}", strPath, strTail & CStr(DateTimeToUnixTimestamp(Now)).PadLeft(16, "0"), strFormat)
+        If ruleType = 1 Then
+            strFile = String.Format("{0}\{1}.{2}", strPath, strPrefix & "#x#", strFormat)
+        ElseIf ruleType = 2 Then
+            strFile = String.Format("{0}\{1}.{2}", strPath, strPrefix & CStr(DateTimeToUnixTimestamp(Now)).PadLeft(16, "0"), strFormat)
         Else
-            strFile = String.Format("{0}\{1}.{2}", strPath, strTail & Format(nowTime, "yyyyMMddHHmmssfff"), strFormat)
+            strFile = String.Format("{0}\{1}.{2}", strPath, strPrefix & Format(nowTime, "yyyyMMddHHmmssfff"), strFormat)
         End If
         If Not ExistsDirectory(strPath) Then CreateDirectory(strPath)
         If m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.ICAM OrElse m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.CNICAM Then
@@ -511,24 +511,24 @@ Partial Public Class CtlMonitor
                 End If
                 message = Replace(Replace(G_LangWK.GetUnit("controls").GetUnit("ctlmonitor").GetUnit("msgs").GetUnit("002").GetText(), "#x1#", G_Config.PictureFormat), "#x2#", strFile)
             End If
-            Dim strPicInfo As ClsPictures.PictureInfoStructure
-            strPicInfo = New ClsPictures.PictureInfoStructure
-            strPicInfo.PicID = 0
-            strPicInfo.PicName = IO.Path.GetFileNameWithoutExtension(strFile)
+            Dim picInfo As ClsPictures.PictureInfoStructure
+            picInfo = New ClsPictures.PictureInfoStructure
+            picInfo.PicID = 0
+            picInfo.PicName = IO.Path.GetFileNameWithoutExtension(strFile)
             ' PicTime comes from a fresh Now with four fractional digits, so it can differ from
             ' the time in the file name.
-            strPicInfo.PicTime = Format(Now, "yyyyMMddHHmmssffff")
-            strPicInfo.PicWidth = 0
-            strPicInfo.PicHeight = 0
-            strPicInfo.PicPixelType = 0
-            strPicInfo.PicFileType = UCase(strFormat)
-            strPicInfo.PicFileSize = 0
-            strPicInfo.PicFileName = IO.Path.GetFileName(strFile)
-            strPicInfo.PicFilePath = strFile
-            strPicInfo.PicFrameInfo = ""
+            picInfo.PicTime = Format(Now, "yyyyMMddHHmmssffff")
+            picInfo.PicWidth = 0
+            picInfo.PicHeight = 0
+            picInfo.PicPixelType = 0
+            picInfo.PicFileType = UCase(strFormat)
+            picInfo.PicFileSize = 0
+            picInfo.PicFileName = IO.Path.GetFileName(strFile)
+            picInfo.PicFilePath = strFile
+            picInfo.PicFrameInfo = ""
             ' The index entry is stored under the picture's folder. Size and dimension fields are
             ' left at 0.
-            ClsPictures.AddPicInfo(IO.Path.GetDirectoryName(strFile), strPicInfo)
+            ClsPictures.AddPicInfo(IO.Path.GetDirectoryName(strFile), picInfo)
         End If
         ' The event carries the folder, not the file. The file path is only inside message.
         RaiseEvent MonitorPictureCapturedEvent(strPath, message)

@@ -183,14 +183,14 @@ Partial Public Class CtlMonitor
                             ' "D__UWVMSDATA.lnk".
                             Dim strLink As String = m_VideoFolder & "\" & String.Format("{0}_UWVMSDATA.lnk", dr).Replace("\", "_").Replace(":", "_").Replace("__", "_")
                             Dim wShell As IWshRuntimeLibrary.WshShell
-                            Dim DlgLink As IWshRuntimeLibrary.IWshShortcut
+                            Dim lnkShortcut As IWshRuntimeLibrary.IWshShortcut
                             wShell = New IWshRuntimeLibrary.WshShell
-                            DlgLink = CType(wShell.CreateShortcut(strLink), IWshRuntimeLibrary.IWshShortcut)
-                            DlgLink.TargetPath = m_Drivers(m_Drivers.Length - 1)
-                            DlgLink.Description = m_Drivers(m_Drivers.Length - 1)
-                            DlgLink.IconLocation = "shell32.dll,3"
-                            DlgLink.WorkingDirectory = m_Drivers(m_Drivers.Length - 1)
-                            DlgLink.Save()
+                            lnkShortcut = CType(wShell.CreateShortcut(strLink), IWshRuntimeLibrary.IWshShortcut)
+                            lnkShortcut.TargetPath = m_Drivers(m_Drivers.Length - 1)
+                            lnkShortcut.Description = m_Drivers(m_Drivers.Length - 1)
+                            lnkShortcut.IconLocation = "shell32.dll,3"
+                            lnkShortcut.WorkingDirectory = m_Drivers(m_Drivers.Length - 1)
+                            lnkShortcut.Save()
                         End If
                     End If
                 Next
