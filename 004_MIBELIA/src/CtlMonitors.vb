@@ -567,8 +567,8 @@ Public Class CtlMonitors
                 If Not G_RecordingDevices.ContainsKey(mon.Device.DeviceID) Then
                     ' & binds looser than +, so window index 0 becomes "Monitor_1". The recording
                     ' file is then path\Monitor_1\Monitor_1.mp4.
-                    Dim m_RecordDir = "Monitor_" & mon.MonitorIndex + 1
-                    mon.SaveRecordAs(path & "\" & m_RecordDir & "\" & m_RecordDir & ".mp4")
+                    Dim recordDir = "Monitor_" & mon.MonitorIndex + 1
+                    mon.SaveRecordAs(path & "\" & recordDir & "\" & recordDir & ".mp4")
                     Application.DoEvents()
                 End If
             End If
@@ -625,8 +625,8 @@ Public Class CtlMonitors
         For Each mon As CtlMonitor In m_Monitors
             If mon.Checked AndAlso mon.PlayHandle >= 0 Then
                 If Not G_RecordingDevices.ContainsKey(mon.Device.DeviceID) Then
-                    Dim m_RecordDir = "Monitor_" & mon.MonitorIndex + 1
-                    mon.SaveRecordAs(path & "\" & m_RecordDir & "\" & m_RecordDir & ".mp4")
+                    Dim recordDir = "Monitor_" & mon.MonitorIndex + 1
+                    mon.SaveRecordAs(path & "\" & recordDir & "\" & recordDir & ".mp4")
                     Application.DoEvents()
                 End If
             End If
@@ -653,16 +653,16 @@ Public Class CtlMonitors
     ''' AutoPreview is on. If nothing was previewing, the string stored is empty.
     ''' </summary>
     Public Sub AllMonitorsClose()
-        Dim arrdevlist As String = ""
+        Dim lastPreview As String = ""
         For Each mon As CtlMonitor In m_Monitors
             If mon.PlayHandle >= 0 Then
-                arrdevlist &= mon.MonitorIndex & "," & mon.Device.DeviceID & "," & mon.StreamType & "," & mon.Device.DisplayBufNum & "," & mon.DelayTime & ";"
+                lastPreview &= mon.MonitorIndex & "," & mon.Device.DeviceID & "," & mon.StreamType & "," & mon.Device.DisplayBufNum & "," & mon.DelayTime & ";"
                 mon.StopRealPlay()
                 Application.DoEvents()
             End If
         Next
         If G_Config.AutoPreview Then
-            G_Config.LastPreview = arrdevlist
+            G_Config.LastPreview = lastPreview
         End If
     End Sub
 
@@ -734,8 +734,8 @@ Public Class CtlMonitors
     Private Sub CtlMonitor_SetFullScreenEvent(ByVal index As Integer, ByVal isFullScreen As Boolean)
         Me.m_IsFullScreen = isFullScreen
         '设置全屏状态
-        For Each o In m_Monitors
-            o.SetMenuFullScreenStatus(isFullScreen)
+        For Each mon In m_Monitors
+            mon.SetMenuFullScreenStatus(isFullScreen)
         Next
 
         BtnHideSplitMonitorsButton.Visible = Not isFullScreen
@@ -949,8 +949,8 @@ Public Class CtlMonitors
         Dim lu_commons As GSLang.ClsLangUnit = G_LangWK.GetUnit("commons")
         CCboPreViewQuality.CaptionL = lu_config.GetUnit("GrpPreView").GetUnit("CCboPreViewQuality").GetText
         ChkICamFeatures.Text = lu_main.GetUnit("ChkICamFeatures").GetText()
-        For Each z In m_Monitors
-            z.SetLang()
+        For Each mon In m_Monitors
+            mon.SetLang()
         Next
 
         CCboPreViewQuality.SetItemText("0", lu_commons.GetUnit("Smooth").GetText())
@@ -962,11 +962,11 @@ Public Class CtlMonitors
     ''' Each device gets the GPS update once, on the first previewing window that shows it.
     ''' </summary>
     Public Sub UpdateGPSInfo(gpsInfo As NorsaLia.ClsGPS.GPSInfoStructure)
-        Dim nWndIndexs As New List(Of Integer)
+        Dim deviceIDs As New List(Of Integer)
         For Each it As CtlMonitor In m_Monitors
             If it.PlayHandle >= 0 Then
-                If Not nWndIndexs.Contains(it.Device.DeviceID) Then
-                    nWndIndexs.Add(it.Device.DeviceID)
+                If Not deviceIDs.Contains(it.Device.DeviceID) Then
+                    deviceIDs.Add(it.Device.DeviceID)
                     it.UpdateGPSInfo(gpsInfo)
                 End If
             End If
