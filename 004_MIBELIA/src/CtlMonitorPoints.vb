@@ -762,7 +762,7 @@ Public Class CtlMonitorPoints
     Private Sub AddPoint()
         Dim rootNode = TvMonitorPoints.TopNode
         Dim node = TvMonitorPoints.SelectedNode
-        Dim pointInfo2 As ClsDBPoints.DBPointInfo
+        Dim parentPointInfo As ClsDBPoints.DBPointInfo
         Dim pointInfo = New ClsDBPoints.DBPointInfo
         Dim n As TreeNode
 
@@ -774,8 +774,8 @@ Public Class CtlMonitorPoints
         If node.Level = 0 Then
             pointInfo.ParentPointID = 0
         Else
-            pointInfo2 = CType(node.Tag, ClsDBPoints.DBPointInfo)
-            pointInfo.ParentPointID = pointInfo2.PointID
+            parentPointInfo = CType(node.Tag, ClsDBPoints.DBPointInfo)
+            pointInfo.ParentPointID = parentPointInfo.PointID
         End If
 
         pointInfo.PointID = G_Points.GetNewPointID()
@@ -1532,7 +1532,7 @@ Public Class CtlMonitorPoints
 
     Public Sub SetDeviceNodesLang()
         Dim unit = G_LangWK.GetUnit("controls").GetUnit("CtlMonitorPoints").GetUnit("CmsMonitorPoints")
-        Dim alias_s() As String
+        Dim nameParts() As String
 
         If m_DeviceNodes Is Nothing Then Return
 
@@ -1542,9 +1542,9 @@ Public Class CtlMonitorPoints
                     ' Stream and config node names have the form "<Type>_<menu item name>", so the
                     ' second part is the language key. For example, "DelayS_TsmiDelayS" gives key
                     ' "TsmiDelayS". Aid names carry an ID there instead, so they are skipped.
-                    alias_s = Split(devCaptionNode.Name, "_")
-                    devCaptionNode.Text = unit.GetUnit(alias_s(1)).GetText
-                    devCaptionNode.ToolTipText = unit.GetUnit(alias_s(1)).GetUnit("ToolTip").GetText
+                    nameParts = Split(devCaptionNode.Name, "_")
+                    devCaptionNode.Text = unit.GetUnit(nameParts(1)).GetText
+                    devCaptionNode.ToolTipText = unit.GetUnit(nameParts(1)).GetUnit("ToolTip").GetText
                 End If
             Next
         Next
