@@ -46,9 +46,9 @@ Public Class CtlLocalPlayBackList
     Private Sub LoadVideos()
         CDgvVideos.Rows.Clear()
         If Not ExistsDirectory(m_VideoPath) Then Exit Sub
-        Dim lngDay As Date = CDtStartDate.Value
-        Do While lngDay <= CDtEndDate.Value
-            Dim strVideoDate As String = Date2yyyyMMdd(lngDay)
+        Dim scanDay As Date = CDtStartDate.Value
+        Do While scanDay <= CDtEndDate.Value
+            Dim strVideoDate As String = Date2yyyyMMdd(scanDay)
             Dim datePath As String = m_VideoPath & "\" & strVideoDate
             If ExistsDirectory(datePath) Then
                 For Each dir As String In System.IO.Directory.GetDirectories(datePath)
@@ -96,7 +96,7 @@ Public Class CtlLocalPlayBackList
                         End If
                         Dim index As Integer = CDgvVideos.Rows.Add
                         Dim row As DataGridViewRow = CDgvVideos.Rows(index)
-                        row.Cells(colVideoDate.Name).Value = Format(lngDay, "yyyy/MM/dd")
+                        row.Cells(colVideoDate.Name).Value = Format(scanDay, "yyyy/MM/dd")
                         row.Cells(colVideoStartTime.Name).Value = Format(yyyyMMddHHmmss2Date(rec.RecStartTime), "HH:mm:ss")
                         row.Cells(colVideoEndTime.Name).Value = Format(yyyyMMddHHmmss2Date(rec.RecEndTime), "HH:mm:ss")
                         row.Cells(colVideoDuration.Name).Value = rec.RecDuration
@@ -106,15 +106,15 @@ Public Class CtlLocalPlayBackList
                 Next
             End If
             ' Adding a day keeps the time of day taken from the start box.
-            lngDay = DateAdd(DateInterval.Day, 1, lngDay)
+            scanDay = DateAdd(DateInterval.Day, 1, scanDay)
         Loop
     End Sub
     Private Sub LoadPictures()
         CDgvPictures.Rows.Clear()
         If Not ExistsDirectory(m_PicturePath) Then Exit Sub
-        Dim lngDay As Date = CDtStartDate.Value
-        Do While lngDay <= CDtEndDate.Value
-            Dim strPictureDate As String = Date2yyyyMMdd(lngDay)
+        Dim scanDay As Date = CDtStartDate.Value
+        Do While scanDay <= CDtEndDate.Value
+            Dim strPictureDate As String = Date2yyyyMMdd(scanDay)
             Dim datePath As String = m_PicturePath & "\" & strPictureDate
             If ExistsDirectory(datePath) Then
                 For Each dir As String In System.IO.Directory.GetDirectories(datePath)
@@ -160,7 +160,7 @@ Public Class CtlLocalPlayBackList
                         End If
                         Dim index As Integer = CDgvPictures.Rows.Add
                         Dim row As DataGridViewRow = CDgvPictures.Rows(index)
-                        row.Cells(colPicDate.Name).Value = Format(lngDay, "yyyy/MM/dd")
+                        row.Cells(colPicDate.Name).Value = Format(scanDay, "yyyy/MM/dd")
                         row.Cells(colPicTime.Name).Value = strPicTime
                         ' The serial is the zero-based grid row index, counted across all days,
                         ' not a value from the index.
@@ -172,7 +172,7 @@ Public Class CtlLocalPlayBackList
                     Next
                 Next
             End If
-            lngDay = DateAdd(DateInterval.Day, 1, lngDay)
+            scanDay = DateAdd(DateInterval.Day, 1, scanDay)
         Loop
     End Sub
     ''' <summary>

@@ -32,8 +32,8 @@ Public Class CtlPlanActionInfo
   Private Sub InitOrders()
     LvOrders.Items.Clear()
     For Each presetinfo As ClsDBPresets.DBPresetInfo In G_Presets.Presets
-      Dim presetimagefilename As String = Application.StartupPath & "\data\icons"
-      Dim presetimagepath As String = presetimagefilename & "\preset_" & presetinfo.PresetImage & ".png"
+      Dim iconfolder As String = Application.StartupPath & "\data\icons"
+      Dim presetimagepath As String = iconfolder & "\preset_" & presetinfo.PresetImage & ".png"
 
       ' Presets without an icon file are left out of the list, so they can never be picked or
       ' shown as checked.
@@ -99,21 +99,21 @@ Public Class CtlPlanActionInfo
       ' Walks the existing actions in collection order to find the first free gap. E.g. with
       ' 000000-090000 and 130000-180000, the new action gets 090000-130000.
       If planactions IsNot Nothing AndAlso planactions.Count > 0 Then
-        For Each plan As ClsPlanActions.PlanActionInfo In planactions
+        For Each action As ClsPlanActions.PlanActionInfo In planactions
           If String.IsNullOrEmpty(m_PlanAction.ActionStartTime) Then
-            If CLng(plan.ActionStartTime) > 0 Then
+            If CLng(action.ActionStartTime) > 0 Then
               m_PlanAction.ActionStartTime = "000000"
-              m_PlanAction.ActionEndTime = plan.ActionStartTime
+              m_PlanAction.ActionEndTime = action.ActionStartTime
               Exit For
             Else
-              m_PlanAction.ActionStartTime = plan.ActionEndTime
+              m_PlanAction.ActionStartTime = action.ActionEndTime
             End If
           Else
-            If CLng(m_PlanAction.ActionStartTime) < CLng(plan.ActionStartTime) Then
-              m_PlanAction.ActionEndTime = plan.ActionStartTime
+            If CLng(m_PlanAction.ActionStartTime) < CLng(action.ActionStartTime) Then
+              m_PlanAction.ActionEndTime = action.ActionStartTime
               Exit For
             Else
-              m_PlanAction.ActionStartTime = plan.ActionEndTime
+              m_PlanAction.ActionStartTime = action.ActionEndTime
             End If
           End If
         Next
@@ -156,11 +156,11 @@ Public Class CtlPlanActionInfo
     End If
 
     '加载动作指令
-    Dim postypelst As New ArrayList(Split(m_PlanAction.ActionOrder, ",").ToArray)
+    Dim ordervalues As New ArrayList(Split(m_PlanAction.ActionOrder, ",").ToArray)
     For Each itm As ListViewItem In LvOrders.Items
       Dim presetinfo As ClsDBPresets.DBPresetInfo = itm.Tag
 
-      If postypelst.Contains(CStr(presetinfo.PresetValue)) Then
+      If ordervalues.Contains(CStr(presetinfo.PresetValue)) Then
         itm.Checked = True
       End If
     Next

@@ -34,9 +34,9 @@ Public Class CtlSADPDeviceInfo
     Private Sub BtnModify_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnModify.Click
         Dim errMsg As String
         Dim defNetParam As New ClsSADP.SADP_DEV_NET_PARAM
-        Dim upgradeStatus As New ClsSADP.SADP_DEV_RET_NET_PARAM
+        Dim retNetParam As New ClsSADP.SADP_DEV_RET_NET_PARAM
         ' Tells the native call the marshalled size of the status buffer it fills.
-        Dim dataLen As UInteger = CUInt(Marshal.SizeOf(Of ClsSADP.SADP_DEV_RET_NET_PARAM)(upgradeStatus))
+        Dim dataLen As UInteger = CUInt(Marshal.SizeOf(Of ClsSADP.SADP_DEV_RET_NET_PARAM)(retNetParam))
         Dim macAddress As String = Trim(CTxtMACAddress.Text)
         ' Leading and trailing spaces in the password are dropped before it is sent.
         Dim adminPwd As String = Trim(CTxtAdminPWD.Text)
@@ -86,7 +86,7 @@ Public Class CtlSADPDeviceInfo
         defNetParam.byRes = strByteArray
 
         ' Only a return of 1 counts as success; any other value takes the error path.
-        If ClsSADP.SADP_ModifyDeviceNetParam_V40(macAddress, adminPwd, defNetParam, upgradeStatus, dataLen) = 1 Then
+        If ClsSADP.SADP_ModifyDeviceNetParam_V40(macAddress, adminPwd, defNetParam, retNetParam, dataLen) = 1 Then
             ' The event carries the parameters as sent, not values read back from the device.
             RaiseEvent DeviceModifiedEvent(macAddress, defNetParam, True)
         Else
