@@ -152,59 +152,59 @@ namespace SysCGI.Param
             OSDStructure osd;
 
             // Replies that use bare LF stay as one line, so only the first key is matched.
-            string[] tokens = data.Split(new string[] { "\r\n" }, StringSplitOptions.None);
-            string[] tokens2;
-            string[] tokens3, tokens4;
+            string[] lines = data.Split(new string[] { "\r\n" }, StringSplitOptions.None);
+            string[] keyValue;
+            string[] parts, xy;
 
-            foreach (string token in tokens)
+            foreach (string line in lines)
             {
 
                 // These are prefix tests, so a longer key that starts with the same text is taken
                 // as this one.
-                if (token.ToUpper().StartsWith("root.OSD.IntervColor".ToUpper()) || token.ToUpper().StartsWith("root.TEMPOSD.IntervColor".ToUpper()))
+                if (line.ToUpper().StartsWith("root.OSD.IntervColor".ToUpper()) || line.ToUpper().StartsWith("root.TEMPOSD.IntervColor".ToUpper()))
                 {
-                    tokens2 = token.Split(new string[] { "=" }, StringSplitOptions.None);
-                    if (tokens2.Length == 2)
-                        OSDOptions.IntervColor = Convert.ToInt32(tokens2[1]);
+                    keyValue = line.Split(new string[] { "=" }, StringSplitOptions.None);
+                    if (keyValue.Length == 2)
+                        OSDOptions.IntervColor = Convert.ToInt32(keyValue[1]);
                     else
                         OSDOptions.IntervColor = 0;
                 }
-                else if (token.ToUpper().StartsWith("root.OSD.osdColor".ToUpper()) || token.ToUpper().StartsWith("root.TEMPOSD.osdColor".ToUpper()))
+                else if (line.ToUpper().StartsWith("root.OSD.osdColor".ToUpper()) || line.ToUpper().StartsWith("root.TEMPOSD.osdColor".ToUpper()))
                 {
-                    tokens2 = token.Split(new string[] { "=" }, StringSplitOptions.None);
-                    if (tokens2.Length == 2)
-                        OSDOptions.OSDColor = tokens2[1];
+                    keyValue = line.Split(new string[] { "=" }, StringSplitOptions.None);
+                    if (keyValue.Length == 2)
+                        OSDOptions.OSDColor = keyValue[1];
                     else
                         OSDOptions.OSDColor = Convert.ToString(0);
                 }
-                else if (token.ToUpper().StartsWith("root.OSD.enTime".ToUpper()) || token.ToUpper().StartsWith("root.TEMPOSD.enTime".ToUpper()))
+                else if (line.ToUpper().StartsWith("root.OSD.enTime".ToUpper()) || line.ToUpper().StartsWith("root.TEMPOSD.enTime".ToUpper()))
                 {
-                    tokens2 = token.Split(new string[] { "=" }, StringSplitOptions.None);
-                    if (tokens2.Length == 2)
-                        OSDOptions.EnTime = Convert.ToInt32(tokens2[1]);
+                    keyValue = line.Split(new string[] { "=" }, StringSplitOptions.None);
+                    if (keyValue.Length == 2)
+                        OSDOptions.EnTime = Convert.ToInt32(keyValue[1]);
                     else
                         OSDOptions.EnTime = 0;
                 }
-                else if (token.ToUpper().StartsWith("root.OSD.enFrame".ToUpper()) || token.ToUpper().StartsWith("root.TEMPOSD.enFrame".ToUpper()))
+                else if (line.ToUpper().StartsWith("root.OSD.enFrame".ToUpper()) || line.ToUpper().StartsWith("root.TEMPOSD.enFrame".ToUpper()))
                 {
-                    tokens2 = token.Split(new string[] { "=" }, StringSplitOptions.None);
-                    if (tokens2.Length == 2)
-                        OSDOptions.EnFrame = Convert.ToInt32(tokens2[1]);
+                    keyValue = line.Split(new string[] { "=" }, StringSplitOptions.None);
+                    if (keyValue.Length == 2)
+                        OSDOptions.EnFrame = Convert.ToInt32(keyValue[1]);
                     else
                         OSDOptions.EnFrame = 0;
                 }
-                else if (token.ToUpper().StartsWith("root.OSD.timePos".ToUpper()) || token.ToUpper().StartsWith("root.TEMPOSD.timePos".ToUpper()))
+                else if (line.ToUpper().StartsWith("root.OSD.timePos".ToUpper()) || line.ToUpper().StartsWith("root.TEMPOSD.timePos".ToUpper()))
                 {
                     // "x,y" pairs; anything other than exactly two parts resets both to 0, for
                     // example "10,20" gives X=10, Y=20.
-                    tokens2 = token.Split(new string[] { "=" }, StringSplitOptions.None);
-                    if (tokens2.Length == 2)
+                    keyValue = line.Split(new string[] { "=" }, StringSplitOptions.None);
+                    if (keyValue.Length == 2)
                     {
-                        tokens3 = tokens2[1].Split(new string[] { "," }, StringSplitOptions.None);
-                        if (tokens3.Length == 2)
+                        parts = keyValue[1].Split(new string[] { "," }, StringSplitOptions.None);
+                        if (parts.Length == 2)
                         {
-                            OSDOptions.TimePos.X = Convert.ToInt32(tokens3[0]);
-                            OSDOptions.TimePos.Y = Convert.ToInt32(tokens3[1]);
+                            OSDOptions.TimePos.X = Convert.ToInt32(parts[0]);
+                            OSDOptions.TimePos.Y = Convert.ToInt32(parts[1]);
                         }
                         else
                         {
@@ -219,36 +219,36 @@ namespace SysCGI.Param
                     }
 
                 }
-                else if (token.ToUpper().StartsWith("root.OSD.TEXT".ToUpper()) || token.ToUpper().StartsWith("root.TEMPOSD.TEXT".ToUpper()))
+                else if (line.ToUpper().StartsWith("root.OSD.TEXT".ToUpper()) || line.ToUpper().StartsWith("root.TEMPOSD.TEXT".ToUpper()))
                 {
-                    tokens2 = token.Split(new string[] { "=" }, 2, StringSplitOptions.None);
-                    if (tokens2.Length == 2)
+                    keyValue = line.Split(new string[] { "=" }, 2, StringSplitOptions.None);
+                    if (keyValue.Length == 2)
                     {
-                        tokens3 = tokens2[0].Split(new string[] { "." }, StringSplitOptions.None);
-                        if (tokens3.Length == 4)
+                        parts = keyValue[0].Split(new string[] { "." }, StringSplitOptions.None);
+                        if (parts.Length == 4)
                         {
-                            if (OSDs.ContainsKey(tokens3[2]))
-                                osd = OSDs[tokens3[2]];
+                            if (OSDs.ContainsKey(parts[2]))
+                                osd = OSDs[parts[2]];
                             else
                             {
                                 // The item's first key creates its entry, and later keys fill in
                                 // further fields.
                                 osd = new OSDStructure();
-                                osd.Token = tokens3[2];
-                                OSDs.Add(tokens3[2], osd);
+                                osd.Token = parts[2];
+                                OSDs.Add(parts[2], osd);
                             }
 
-                            if (Strings.UCase(tokens3[3]) == Strings.UCase("enable"))
-                                osd.Enable = Convert.ToInt32(tokens2[1]);
-                            else if (Strings.UCase(tokens3[3]) == Strings.UCase("Cont"))
-                                osd.Cont = tokens2[1];
-                            else if (Strings.UCase(tokens3[3]) == Strings.UCase("Pos"))
+                            if (Strings.UCase(parts[3]) == Strings.UCase("enable"))
+                                osd.Enable = Convert.ToInt32(keyValue[1]);
+                            else if (Strings.UCase(parts[3]) == Strings.UCase("Cont"))
+                                osd.Cont = keyValue[1];
+                            else if (Strings.UCase(parts[3]) == Strings.UCase("Pos"))
                             {
-                                tokens4 = tokens2[1].Split(new string[] { "," }, StringSplitOptions.None);
-                                if (tokens4.Length == 2)
+                                xy = keyValue[1].Split(new string[] { "," }, StringSplitOptions.None);
+                                if (xy.Length == 2)
                                 {
-                                    osd.Pos.X = Convert.ToInt32(tokens4[0]);
-                                    osd.Pos.Y = Convert.ToInt32(tokens4[1]);
+                                    osd.Pos.X = Convert.ToInt32(xy[0]);
+                                    osd.Pos.Y = Convert.ToInt32(xy[1]);
                                 }
                                 else
                                 {
@@ -256,16 +256,16 @@ namespace SysCGI.Param
                                     osd.Pos.Y = 0;
                                 }
                             }
-                            else if (Strings.UCase(tokens3[3]) == Strings.UCase("bmpenable"))
-                                osd.BMPEnable = Convert.ToInt32(tokens2[1]);
-                            else if (Strings.UCase(tokens3[3]) == Strings.UCase("base64"))
-                                osd.Base64 = Convert.ToInt32(tokens2[1]);
-                            else if (Strings.UCase(tokens3[3]) == Strings.UCase("Bga"))
-                                osd.BGA = Convert.ToInt32(tokens2[1]);
+                            else if (Strings.UCase(parts[3]) == Strings.UCase("bmpenable"))
+                                osd.BMPEnable = Convert.ToInt32(keyValue[1]);
+                            else if (Strings.UCase(parts[3]) == Strings.UCase("base64"))
+                                osd.Base64 = Convert.ToInt32(keyValue[1]);
+                            else if (Strings.UCase(parts[3]) == Strings.UCase("Bga"))
+                                osd.BGA = Convert.ToInt32(keyValue[1]);
 
                             // OSDStructure is a value type, so the changed copy must be stored
                             // back or the update is lost.
-                            OSDs[tokens3[2]] = osd;
+                            OSDs[parts[2]] = osd;
                         }
                     }
                 }
