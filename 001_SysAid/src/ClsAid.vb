@@ -761,7 +761,7 @@ Public Class ClsAid
                     If receivedBytes(14) = UPGRADE_DATA_OK Then
 
                         ' The package number is big-endian at bytes 15–16: 01 2C gives 300.
-                        Dim package As Integer = receivedBytes(15) * 256 + Int(receivedBytes(16))
+                        Dim package As Integer = receivedBytes(15) * 256 + receivedBytes(16)
 
                         ip = GetIPFormat(receivedBytes, 2)
                         mac = GetMacFormat(receivedBytes, 6)

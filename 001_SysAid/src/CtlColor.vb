@@ -100,45 +100,45 @@ Public Class CtlColor
             RemoveHandler CCboRGBEffect.SelectedIndexChanged, AddressOf CCboRGBEffect_SelectedIndexChanged
 
             CCboColorControl.SelectedValue = colorInfo.ColorControl
-            If CStr(colorInfo.ColorMode) = 0 Then
+            If colorInfo.ColorMode = 0 Then
                 ' A field the user currently has focus in is never overwritten by device data.
                 If Not CCboColorMode.Focused Then
                     CCboColorMode.SelectedValue = ClsAid.g_ColorMode_AllClosed
                 End If
-            ElseIf colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Red)) OrElse
-             colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Orange)) OrElse
-             colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Yellow)) OrElse
-             colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Green)) OrElse
-              colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Blue)) OrElse
-               colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Indigo)) OrElse
-            colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Purple)) Then
+            ElseIf colorInfo.ColorMode = ClsAid.COLOUR_MODEL_RED OrElse
+             colorInfo.ColorMode = ClsAid.COLOUR_MODEL_ORANGE OrElse
+             colorInfo.ColorMode = ClsAid.COLOUR_MODEL_YELLOW OrElse
+             colorInfo.ColorMode = ClsAid.COLOUR_MODEL_GREEN OrElse
+              colorInfo.ColorMode = ClsAid.COLOUR_MODEL_BLUE OrElse
+               colorInfo.ColorMode = ClsAid.COLOUR_MODEL_INDIGO OrElse
+            colorInfo.ColorMode = ClsAid.COLOUR_MODEL_PURPLE Then
                 If Not CCboColorMode.Focused Then
                     CCboColorMode.SelectedValue = ClsAid.g_ColorMode_AloneColor
                 End If
 
-                If colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Red)) Then
+                If colorInfo.ColorMode = ClsAid.COLOUR_MODEL_RED Then
                     RdbRed.Checked = True
-                ElseIf colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Orange)) Then
+                ElseIf colorInfo.ColorMode = ClsAid.COLOUR_MODEL_ORANGE Then
                     RdbOrange.Checked = True
-                ElseIf colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Yellow)) Then
+                ElseIf colorInfo.ColorMode = ClsAid.COLOUR_MODEL_YELLOW Then
                     RdbYellow.Checked = True
-                ElseIf colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Green)) Then
+                ElseIf colorInfo.ColorMode = ClsAid.COLOUR_MODEL_GREEN Then
                     RdbGreen.Checked = True
-                ElseIf colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Blue)) Then
+                ElseIf colorInfo.ColorMode = ClsAid.COLOUR_MODEL_BLUE Then
                     RdbBlue.Checked = True
-                ElseIf colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Indigo)) Then
+                ElseIf colorInfo.ColorMode = ClsAid.COLOUR_MODEL_INDIGO Then
                     RdbIndigo.Checked = True
-                ElseIf colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Purple)) Then
+                ElseIf colorInfo.ColorMode = ClsAid.COLOUR_MODEL_PURPLE Then
                     RdbPurple.Checked = True
                 End If
 
-            ElseIf colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_RGBEect_Breathing_Lamp)) OrElse
-             colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_RGBEect_Left_Running_Water_Light)) OrElse
-             colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_RGBEect_Right_Running_Water_Light)) OrElse
-             colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_RGBEect_FullColorScroll)) OrElse
-              colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_Blue)) OrElse
-               colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_RGBEect_Left_Full_Color_Scroll)) OrElse
-            colorInfo.ColorMode = CInt(Val(ClsAid.g_CmdSelect_RGBEect_Right_Full_Color_Scroll)) Then
+            ElseIf colorInfo.ColorMode = ClsAid.COLOUR_MODEL_BREATHLAMP OrElse
+             colorInfo.ColorMode = ClsAid.COLOUR_MODEL_HORSERACE1 OrElse
+             colorInfo.ColorMode = ClsAid.COLOUR_MODEL_HORSERACE2 OrElse
+             colorInfo.ColorMode = ClsAid.COLOUR_MODEL_ALLROLL OrElse
+              colorInfo.ColorMode = ClsAid.COLOUR_MODEL_BLUE OrElse
+               colorInfo.ColorMode = ClsAid.COLOUR_MODEL_LEFTROLL OrElse
+            colorInfo.ColorMode = ClsAid.COLOUR_MODEL_RIGHTROLL Then
                 If Not CCboColorMode.Focused Then
                     CCboColorMode.SelectedValue = ClsAid.g_ColorMode_RGBEffect
                 End If
@@ -265,7 +265,7 @@ Public Class CtlColor
             ' visible and cannot be clicked.
             PlSingleColor.Visible = True
             PlSingleColor.Enabled = False
-            CCboColorMode.Tag = CStr(ClsAid.g_ColorMode_AllClosed)
+            CCboColorMode.Tag = ClsAid.g_ColorMode_AllClosed
         ElseIf CCboColorMode.SelectedValue = ClsAid.g_ColorMode_AloneColor Then
             PlSingleColor.Visible = True
             PlSingleColor.Enabled = True
