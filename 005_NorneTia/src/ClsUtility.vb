@@ -507,7 +507,7 @@ Public Class ClsUtility
     Public Shared Sub Color2HSL(ByVal color As Color, ByRef hue As Double, ByRef saturation As Double, ByRef lightness As Double)
         ' Channels are scaled to 0..1. The results are hue in degrees from 0 up to 360, and
         ' saturation and lightness in 0..1. A grey (delta 0) gets hue and saturation 0.
-        Dim r As Double = CDbl(color.R) / 255.0
+        Dim r As Double = color.R / 255.0
         Dim g As Double = color.G / 255.0
         Dim b As Double = color.B / 255.0
 
