@@ -35,7 +35,7 @@ Partial Public Class MvCamCtrlSDK
 
     Private Shared Function DeviceInfo(cam As MvCamera) As MV_CC_DEVICE_INFO
         Dim info As New MV_CC_DEVICE_INFO With {.nTLayerType = cam.TLayer, .nMacAddrHigh = CUInt(cam.Mac >> 32), .nMacAddrLow = CUInt(cam.Mac And &HFFFFFFFFUL)}
-        Dim user As String = If(cam.F("DeviceUserID") Is Nothing, "", cam.F("DeviceUserID").Text)
+        Dim user As String = If(cam.Feature("DeviceUserID") Is Nothing, "", cam.Feature("DeviceUserID").Text)
         If cam.TLayer = MV_GIGE_DEVICE Then
             info.stGigEInfo = New MV_GIGE_DEVICE_INFO With {.nCurrentIp = cam.Ip, .nCurrentSubNetMask = cam.Mask, .nDefaultGateWay = cam.Gateway,
                 .chManufacturerName = cam.Vendor, .chModelName = cam.Model, .chDeviceVersion = cam.Version, .chSerialNumber = cam.Serial, .chUserDefinedName = user}
@@ -154,7 +154,7 @@ Partial Public Class MvCamCtrlSDK
         If h Is Nothing Then Return MV_E_HANDLE
         SyncLock h
             If Not h.Opened OrElse h.Grabbing Then Return MV_E_CALLORDER
-            Dim size = CInt(h.Cam.CurrentInt(h.Cam.F("PayloadSize")))
+            Dim size = CInt(h.Cam.CurrentInt(h.Cam.Feature("PayloadSize")))
             If size <= 0 Then Return MV_E_PARAMETER
             If size <> h.BufSize Then
                 ' Buffers of the former size stay allocated (and acceptable to FreeImageBuffer)
@@ -336,7 +336,7 @@ Partial Public Class MvCamCtrlSDK
         If h Is Nothing Then Return MV_E_HANDLE
         If Not h.Opened Then Return MV_E_CALLORDER
         cam = h.Cam
-        f = cam.F(key)
+        f = cam.Feature(key)
         If f Is Nothing Then Return MV_E_GC_NODE
         If f.Kind <> kind Then Return MV_E_GC_TYPE
         Dim am = cam.Access(f)
@@ -506,7 +506,7 @@ Partial Public Class MvCamCtrlSDK
         Dim cam As MvCamera = Nothing
         Dim ret = OpenedCamera(handle, cam)
         If ret <> MV_OK Then Return ret
-        Dim f = cam.F(strName)
+        Dim f = cam.Feature(strName)
         If f IsNot Nothing Then
             pAccessMode = cam.Access(f)
         ElseIf strName = "Root" OrElse cam.Categories.Contains(strName) Then

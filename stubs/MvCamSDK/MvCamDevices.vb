@@ -36,14 +36,14 @@ Friend Class MvCamera
     Public Owner As MvHandle
     Public Triggers As Integer
 
-    Public Function F(name As String) As MvFeature
+    Public Function Feature(name As String) As MvFeature
         Dim feat As MvFeature = Nothing
         Features.TryGetValue(name, feat)
         Return feat
     End Function
 
     Public Function Num(name As String, dflt As Double) As Double
-        Dim feat = F(name)
+        Dim feat = Feature(name)
         If feat Is Nothing Then Return dflt
         Return If(feat.Kind = T.IFT_IFloat, feat.FloatValue, CDbl(CurrentInt(feat)))
     End Function
@@ -216,7 +216,7 @@ Friend Module MvCamHost
                 Next
             Next
             ' Computed features.
-            If cam.F("AcquisitionFrameRate") IsNot Nothing Then
+            If cam.Feature("AcquisitionFrameRate") IsNot Nothing Then
                 Add(cam, New MvFeature With {.Name = "ResultingFrameRate", .Category = "AcquisitionControl", .Kind = T.IFT_IFloat, .Unit = "Hz", .Max = 1000, .AlwaysReadOnly = True})
             End If
             Dim netNames = If(cam.TLayer = MvCamCtrlSDK.MV_GIGE_DEVICE, {"GevCurrentIPAddress", "GevCurrentSubnetMask", "GevCurrentDefaultGateway", "GevMACAddress", "PayloadSize"}, {"PayloadSize"})
@@ -238,7 +238,7 @@ Friend Module MvCamHost
 
     ''' <summary>The node record of a feature or category, as the XML calls report it.</summary>
     Friend Function Node(cam As MvCamera, name As String) As MvCamCtrlSDK.MV_XML_NODE_FEATURE
-        Dim feat = cam.F(name)
+        Dim feat = cam.Feature(name)
         Dim n As New MvCamCtrlSDK.MV_XML_NODE_FEATURE With {.strName = name, .strDisplayName = SplitWords(name)}
         If feat Is Nothing Then
             n.enType = T.IFT_ICategory
