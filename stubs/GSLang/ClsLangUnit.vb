@@ -46,8 +46,7 @@ Public Class ClsLangUnit
     End Function
 
     Public Function GetText(defaultText As String) As String
-        Dim text As String = m_Worker.FindText(m_Path)
-        Return If(text, defaultText)
+        Return If(m_Worker.FindText(m_Path), defaultText)
     End Function
 
 End Class
