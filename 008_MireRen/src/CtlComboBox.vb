@@ -49,9 +49,8 @@ Public Class CtlComboBox
     Public Sub SetItemText(value As String, text As String)
         Dim i As Integer = IndexOfValue(value)
         If i < 0 Then Return
-        Dim item As New ListItem(text, value)
         ' Assigned anew so that the list shows the new text.
-        m_Cbo.Items(i) = item
+        m_Cbo.Items(i) = New ListItem(text, value)
     End Sub
 
     Public Sub RemoveItem(value As String)

@@ -98,8 +98,7 @@ Public Module ModAppCtl
             .ShowInTaskbar = False, .StartPosition = FormStartPosition.CenterScreen, .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink}
         Dim tbl As New TableLayoutPanel With {.AutoSize = True, .ColumnCount = 2, .Padding = New Padding(10), .Dock = DockStyle.Fill}
         If icon IsNot Nothing Then tbl.Controls.Add(New PictureBox With {.Image = icon.ToBitmap, .SizeMode = PictureBoxSizeMode.AutoSize}, 0, 0)
-        Dim lbl As New Label With {.Text = prompt, .AutoSize = True, .MaximumSize = New Size(420, 0), .Margin = New Padding(6, 6, 6, 12)}
-        tbl.Controls.Add(lbl, 1, 0)
+        tbl.Controls.Add(New Label With {.Text = prompt, .AutoSize = True, .MaximumSize = New Size(420, 0), .Margin = New Padding(6, 6, 6, 12)}, 1, 0)
         If body IsNot Nothing Then tbl.Controls.Add(body, 1, 1)
         Dim flow As New FlowLayoutPanel With {.AutoSize = True, .Anchor = AnchorStyles.Right, .WrapContents = False}
         flow.Controls.AddRange(buttons.ToArray())
