@@ -141,8 +141,7 @@ Public Class ClsTcpClient
     ''' </summary>
     Public Function Send(ByVal buffer As Byte()) As Integer
         Try
-            Dim sendSize = m_Tcp.Client.Send(buffer)
-            Return sendSize
+            Return m_Tcp.Client.Send(buffer)
         Catch ex As SocketException
             Throw ex
         Catch ex As Exception
@@ -180,8 +179,7 @@ Public Class ClsTcpClient
     Public Function Receive(ByRef buffer As Byte()) As Integer
         Try
             ReDim buffer(1024 - 1)
-            Dim rtn = m_Tcp.Client.Receive(buffer)
-            Return rtn
+            Return m_Tcp.Client.Receive(buffer)
         Catch ex As SocketException
             Throw ex
         Catch ex As Exception
@@ -237,8 +235,7 @@ Public Class ClsTcpClient
         Dim prefix(30 - 1) As Byte
 
         Buffer.BlockCopy(data, 0, prefix, 0, 30)
-        Dim str = text.Encoding.utf8.getstring(prefix)
-        Return str
+        Return text.Encoding.utf8.getstring(prefix)
     End Function
 
 
@@ -398,8 +395,7 @@ Public Class ClsTcpClient
         Dim rnds() As Integer = Nothing
         Dim checksum = GenChecksum(time, rnds)
 
-        Dim rtn = m_PrefixHeader & Hex(dayDiff).PadLeft(5, "0") & Hex(timediff).PadLeft(5, "0") & checksum & Hex(rnds(0)) & Hex(rnds(1))
-        Return rtn
+        Return m_PrefixHeader & Hex(dayDiff).PadLeft(5, "0") & Hex(timediff).PadLeft(5, "0") & checksum & Hex(rnds(0)) & Hex(rnds(1))
     End Function
 
     Private Function GenChecksum(ByVal time As Date, ByRef rnds() As Integer) As String

@@ -62,8 +62,7 @@ Public Class ClsUdp
             Try
                 ' The sender's address is written into the temporary endpoint and discarded. A
                 ' failure without cancellation leaves Result as Nothing.
-                Dim res As Byte() = m_Udp.Receive(New IPEndPoint(IPAddress.Any, Port))
-                e.Result = res
+                e.Result = m_Udp.Receive(New IPEndPoint(IPAddress.Any, Port))
 
             Catch ex As Exception
                 If m_BWReceive.CancellationPending Then

@@ -117,9 +117,7 @@ Public Class ClsSocket
 
     Public Overloads Function SendFile(ByRef socket As ClsSocketClient, fileName As String) As Boolean
         Try
-            Dim r As Boolean = False
-            r = socket.SendFile(fileName)
-            Return r
+            Return socket.SendFile(fileName)
         Catch ex As Exception
             Return False
         Finally
@@ -170,8 +168,7 @@ Public Class ClsSocket
         If str.StartsWith(vbNullChar, StringComparison.Ordinal) Then
             Exit Sub
         End If
-        Dim remoteEndPoint As EndPoint = socket.RemoteEndPoint
-        Dim ipp As String = remoteEndPoint.ToString
+        Dim ipp As String = socket.RemoteEndPoint.ToString
         Dim ip As String = ipp.Split({":"c})(0)
         Dim port As Integer = Int(ipp.Split({":"c})(1))
 
