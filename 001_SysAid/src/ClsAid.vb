@@ -1154,7 +1154,6 @@ Public Class ClsAid
         Dim IOWriter As New IO.BinaryWriter(IOStream)
         Dim IOReader As New IO.BinaryReader(IOStream)
         Dim tempNumber As UInt32
-        Dim tempSingle As Single
 
         tempNumber = Val(receivedBytes(pos)) << 24 Or Val(receivedBytes(pos + 1)) << 16 _
                Or Val(receivedBytes(pos + 2)) << 8 Or Val(receivedBytes(pos + 3)) << 0
@@ -1165,9 +1164,7 @@ Public Class ClsAid
         IOWriter.Write(BitConverter.GetBytes(tempNumber))
         IOStream.Position = 0
 
-        tempSingle = IOReader.ReadSingle
-
-        Return tempSingle
+        Return IOReader.ReadSingle
 
     End Function
 
