@@ -1005,7 +1005,7 @@ Public Class ClsAid
     Private Function GetNetCmd(ByVal mac() As Byte, ByVal goalIp() As Byte, ByVal cmd As Byte, ByVal data As Byte(), ByVal len As Integer) As Byte()
 
         Dim tem(255) As Byte
-        Dim cmdstring As Byte()
+        Dim frame As Byte()
         Dim chksum As UInt16 = 0
 
         Dim pos As Integer = 0
@@ -1045,12 +1045,12 @@ Public Class ClsAid
         pos += 1
         tem(pos) = ClsUtility.Bin2Dec(Right(ClsUtility.Dec2Bin(chksum), 8))
 
-        ReDim cmdstring(pos)
+        ReDim frame(pos)
         For i = 0 To pos
-            cmdstring(i) = tem(i)
+            frame(i) = tem(i)
         Next
 
-        Return cmdstring
+        Return frame
 
     End Function
 
@@ -1061,7 +1061,7 @@ Public Class ClsAid
     Public Function GetTcpNetCmd(ByVal cmd As Byte, ByVal data As Byte(), ByVal len As Integer) As Byte()
 
         Dim tem(255) As Byte
-        Dim cmdstring As Byte()
+        Dim frame As Byte()
         Dim pos As Integer = 0
 
         tem(pos) = &H55
@@ -1075,14 +1075,14 @@ Public Class ClsAid
             tem(pos) = data(i)
         Next
 
-        ReDim cmdstring(pos)
+        ReDim frame(pos)
         For i = 0 To pos
-            cmdstring(i) = tem(i)
+            frame(i) = tem(i)
         Next
 
-        cmdstring(pos) = &HAA
+        frame(pos) = &HAA
 
-        Return cmdstring
+        Return frame
 
     End Function
 
@@ -1179,27 +1179,27 @@ Public Class ClsAid
 
             Dim len As Integer = receivedBytes(startIndex + 1)
 
-            Dim determine As New ColorInfoStructure()
+            Dim colorInfo As New ColorInfoStructure()
 
-            determine.Len = len
+            colorInfo.Len = len
 
             If len > 0 Then
 
-                determine.ColorMode = receivedBytes(startIndex + 2)
-                determine.ColorSpeed = receivedBytes(startIndex + 3)
-                determine.ColorControl = receivedBytes(startIndex + 4)
-                determine.ColorR = receivedBytes(startIndex + 5)
-                determine.ColorG = receivedBytes(startIndex + 6)
-                determine.ColorB = receivedBytes(startIndex + 7)
-                determine.EnableTimeH = receivedBytes(startIndex + 8)
-                determine.EnableTimeM = receivedBytes(startIndex + 9)
-                determine.DisableTimeH = receivedBytes(startIndex + 10)
-                determine.DisableTimeM = receivedBytes(startIndex + 11)
-                determine.RGBBrightness = receivedBytes(startIndex + 12)
+                colorInfo.ColorMode = receivedBytes(startIndex + 2)
+                colorInfo.ColorSpeed = receivedBytes(startIndex + 3)
+                colorInfo.ColorControl = receivedBytes(startIndex + 4)
+                colorInfo.ColorR = receivedBytes(startIndex + 5)
+                colorInfo.ColorG = receivedBytes(startIndex + 6)
+                colorInfo.ColorB = receivedBytes(startIndex + 7)
+                colorInfo.EnableTimeH = receivedBytes(startIndex + 8)
+                colorInfo.EnableTimeM = receivedBytes(startIndex + 9)
+                colorInfo.DisableTimeH = receivedBytes(startIndex + 10)
+                colorInfo.DisableTimeM = receivedBytes(startIndex + 11)
+                colorInfo.RGBBrightness = receivedBytes(startIndex + 12)
 
             End If
 
-            Return determine
+            Return colorInfo
 
         End If
 
@@ -1217,30 +1217,30 @@ Public Class ClsAid
 
             Dim len = receivedBytes(startIndex + 1)
 
-            Dim determine As New CaptureInfoStructure()
-            determine.Len = len
-            determine.ControlMode = receivedBytes(startIndex + 2)
-            determine.GetTimeMode = receivedBytes(startIndex + 3)
-            determine.CaptureTimeMode = receivedBytes(startIndex + 4)
-            determine.EnableTime = receivedBytes(startIndex + 5).ToString.PadLeft(2, "0") &
+            Dim captureInfo As New CaptureInfoStructure()
+            captureInfo.Len = len
+            captureInfo.ControlMode = receivedBytes(startIndex + 2)
+            captureInfo.GetTimeMode = receivedBytes(startIndex + 3)
+            captureInfo.CaptureTimeMode = receivedBytes(startIndex + 4)
+            captureInfo.EnableTime = receivedBytes(startIndex + 5).ToString.PadLeft(2, "0") &
                                     receivedBytes(startIndex + 6).ToString.PadLeft(2, "0") &
                                     receivedBytes(startIndex + 7).ToString.PadLeft(2, "0")
-            determine.DisableTime = receivedBytes(startIndex + 8).ToString.PadLeft(2, "0") &
+            captureInfo.DisableTime = receivedBytes(startIndex + 8).ToString.PadLeft(2, "0") &
                                     receivedBytes(startIndex + 9).ToString.PadLeft(2, "0") &
                                     receivedBytes(startIndex + 10).ToString.PadLeft(2, "0")
-            determine.ContinuousTime = receivedBytes(startIndex + 11).ToString.PadLeft(2, "0") &
+            captureInfo.ContinuousTime = receivedBytes(startIndex + 11).ToString.PadLeft(2, "0") &
                                         receivedBytes(startIndex + 12).ToString.PadLeft(2, "0") &
                                         receivedBytes(startIndex + 13).ToString.PadLeft(2, "0")
-            determine.ContinuousMS = CInt(receivedBytes(startIndex + 14)) << 24 Or CInt(receivedBytes(startIndex + 15)) << 16 _
+            captureInfo.ContinuousMS = CInt(receivedBytes(startIndex + 14)) << 24 Or CInt(receivedBytes(startIndex + 15)) << 16 _
                     Or CInt(receivedBytes(startIndex + 16)) << 8 Or CInt(receivedBytes(startIndex + 17)) << 0
-            determine.LoopEnableMS = CInt(receivedBytes(startIndex + 18)) << 24 Or CInt(receivedBytes(startIndex + 19)) << 16 _
+            captureInfo.LoopEnableMS = CInt(receivedBytes(startIndex + 18)) << 24 Or CInt(receivedBytes(startIndex + 19)) << 16 _
                     Or CInt(receivedBytes(startIndex + 20)) << 8 Or CInt(receivedBytes(startIndex + 21)) << 0
-            determine.LoopDisableMS = CInt(receivedBytes(startIndex + 22)) << 24 Or CInt(receivedBytes(startIndex + 23)) << 16 _
+            captureInfo.LoopDisableMS = CInt(receivedBytes(startIndex + 22)) << 24 Or CInt(receivedBytes(startIndex + 23)) << 16 _
                     Or CInt(receivedBytes(startIndex + 24)) << 8 Or CInt(receivedBytes(startIndex + 25)) << 0
-            determine.PromptlyMS = CInt(receivedBytes(startIndex + 26)) << 24 Or CInt(receivedBytes(startIndex + 27)) << 16 _
+            captureInfo.PromptlyMS = CInt(receivedBytes(startIndex + 26)) << 24 Or CInt(receivedBytes(startIndex + 27)) << 16 _
                     Or CInt(receivedBytes(startIndex + 28)) << 8 Or CInt(receivedBytes(startIndex + 29)) << 0
 
-            Return determine
+            Return captureInfo
 
         End If
 
@@ -1257,15 +1257,15 @@ Public Class ClsAid
 
             Dim len = receivedBytes(startIndex + 1)
 
-            Dim determine As New WiperInfoStructure()
-            determine.Len = len
-            determine.WiperStatus = receivedBytes(startIndex + 2)
-            determine.WiperTimeH = CInt(receivedBytes(startIndex + 3)) << 8 Or receivedBytes(startIndex + 4)
-            determine.WiperTimeM = CInt(receivedBytes(startIndex + 5)) << 8 Or receivedBytes(startIndex + 6)
-            determine.WiperTimes = receivedBytes(startIndex + 7)
-            determine.WiperSpeed = receivedBytes(startIndex + 8)
+            Dim wiperInfo As New WiperInfoStructure()
+            wiperInfo.Len = len
+            wiperInfo.WiperStatus = receivedBytes(startIndex + 2)
+            wiperInfo.WiperTimeH = CInt(receivedBytes(startIndex + 3)) << 8 Or receivedBytes(startIndex + 4)
+            wiperInfo.WiperTimeM = CInt(receivedBytes(startIndex + 5)) << 8 Or receivedBytes(startIndex + 6)
+            wiperInfo.WiperTimes = receivedBytes(startIndex + 7)
+            wiperInfo.WiperSpeed = receivedBytes(startIndex + 8)
 
-            Return determine
+            Return wiperInfo
 
         End If
 
@@ -1283,15 +1283,15 @@ Public Class ClsAid
 
             Dim len As Integer = receivedBytes(startIndex + 1)
 
-            Dim determine As New ExtendInfoStructure()
-            determine.Len = len
-            determine.StepDown = receivedBytes(startIndex + 2)
-            determine.FlashBrightness = receivedBytes(startIndex + 3)
-            determine.Leak = receivedBytes(startIndex + 4)
+            Dim extendInfo As New ExtendInfoStructure()
+            extendInfo.Len = len
+            extendInfo.StepDown = receivedBytes(startIndex + 2)
+            extendInfo.FlashBrightness = receivedBytes(startIndex + 3)
+            extendInfo.Leak = receivedBytes(startIndex + 4)
 
-            determine.Temperature2 = GetBinaryValue(receivedBytes, startIndex + 5, 4)
-            determine.Humidity2 = GetBinaryValue(receivedBytes, startIndex + 9, 4)
-            determine.CapTimeUnit = receivedBytes(startIndex + 13)
+            extendInfo.Temperature2 = GetBinaryValue(receivedBytes, startIndex + 5, 4)
+            extendInfo.Humidity2 = GetBinaryValue(receivedBytes, startIndex + 9, 4)
+            extendInfo.CapTimeUnit = receivedBytes(startIndex + 13)
 
             ' The UV and red/white fields are read only when the body is at least 41 bytes. A
             ' 41-byte body starts at startIndex + 2 and ends at startIndex + 42, the last index
@@ -1325,7 +1325,7 @@ Public Class ClsAid
 
             End If
 
-            Return determine
+            Return extendInfo
 
         End If
 
@@ -2597,7 +2597,7 @@ Public Class ClsAid
         If m_Aids.ContainsKey(mac) Then
 
             Dim aid As ClsAidInfo = m_Aids(mac)
-            Dim checkBuff() As Byte = aid.UpgradeFileBuffer
+            Dim fileBuffer() As Byte = aid.UpgradeFileBuffer
 
             If aid.UpgradeStarted Then
 
@@ -2642,7 +2642,7 @@ Public Class ClsAid
     ''' </summary>
     Private Sub UpgardeData(ByRef aid As ClsAidInfo)
 
-        Dim checkBuff() As Byte = aid.UpgradeFileBuffer
+        Dim fileBuffer() As Byte = aid.UpgradeFileBuffer
 
         If aid.UpgradeStarted Then
 
@@ -2658,7 +2658,7 @@ Public Class ClsAid
                 If (aid.UploadedPackage + 1) < aid.UpgradeFilePackage Then
 
                     ReDim Preserve package(129)
-                    Buffer.BlockCopy(checkBuff, (aid.UploadedPackage + 1) * UPGRADE_UNIT_PKG_SIZE, package, 2, UPGRADE_UNIT_PKG_SIZE)
+                    Buffer.BlockCopy(fileBuffer, (aid.UploadedPackage + 1) * UPGRADE_UNIT_PKG_SIZE, package, 2, UPGRADE_UNIT_PKG_SIZE)
                     aid.UploadedLen += UPGRADE_UNIT_PKG_SIZE
 
                 Else
@@ -2677,7 +2677,7 @@ Public Class ClsAid
 
                         ReDim Preserve package(len + 1)
 
-                        Buffer.BlockCopy(checkBuff, (aid.UploadedPackage + 1) * UPGRADE_UNIT_PKG_SIZE, package, 2, len)
+                        Buffer.BlockCopy(fileBuffer, (aid.UploadedPackage + 1) * UPGRADE_UNIT_PKG_SIZE, package, 2, len)
                         aid.UploadedLen = aid.UpgradeFileDataLen
 
                     Catch ex As Exception
@@ -2702,7 +2702,7 @@ Public Class ClsAid
     Public Sub AidNetworkModify(ByVal mac As String, ByVal ip As String, ByVal newip As String,
                                 ByVal newmask As String, ByVal newgateway As String)
 
-        Dim con_newt() As Byte
+        Dim netData() As Byte
         Dim tempArray() As String
 
         Dim byteIp(3) As Byte
@@ -2711,7 +2711,7 @@ Public Class ClsAid
         Dim byteNewMask(3) As Byte
         Dim byteNewGateway(3) As Byte
 
-        ReDim con_newt(11)
+        ReDim netData(11)
 
         tempArray = Split(ip, ".")
         For i As Integer = 0 To tempArray.Length - 1
@@ -2738,11 +2738,11 @@ Public Class ClsAid
             byteNewGateway(i) = Trim(tempArray(i))
         Next
 
-        byteNewIp.CopyTo(con_newt, 0)
-        byteNewMask.CopyTo(con_newt, byteNewIp.Length)
-        byteNewGateway.CopyTo(con_newt, byteNewIp.Length + byteNewMask.Length)
+        byteNewIp.CopyTo(netData, 0)
+        byteNewMask.CopyTo(netData, byteNewIp.Length)
+        byteNewGateway.CopyTo(netData, byteNewIp.Length + byteNewMask.Length)
 
-        UdpSend(mac, ip, NET_CMD_SET_NET, con_newt)
+        UdpSend(mac, ip, NET_CMD_SET_NET, netData)
 
     End Sub
 
