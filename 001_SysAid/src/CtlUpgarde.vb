@@ -122,7 +122,7 @@ Public Class CtlUpgarde
         Dim UpgrdStartFlag As String
         Dim Index As Integer
         Dim CheckSum As UShort
-        Dim Temp As Integer
+        Dim headerOffset As Integer
 
         UpgrdStartFlag = "_JYZF_"
         ' Files shorter than one 128-byte header block are rejected before it is indexed.
@@ -143,15 +143,15 @@ Public Class CtlUpgarde
 
         ' Bytes 32 to 43 hold three big-endian 32-bit fields: data length, package count and file
         ' checksum.
-        Temp = 32
+        headerOffset = 32
 
         ' For Byte operands VB masks the shift count to 0-7, so these shifts leave each byte
         ' unchanged and the multiplies do the scaling. Bytes 00 00 01 2C give 300.
-        m_FileDataLen = ((m_FileBuffer(Temp) << 24) * 16777216.0# + (m_FileBuffer(Temp + 1) << 16) * 65536.0# + (m_FileBuffer(Temp + 2) << 8) * 256.0#) + m_FileBuffer(Temp + 3)
+        m_FileDataLen = ((m_FileBuffer(headerOffset) << 24) * 16777216.0# + (m_FileBuffer(headerOffset + 1) << 16) * 65536.0# + (m_FileBuffer(headerOffset + 2) << 8) * 256.0#) + m_FileBuffer(headerOffset + 3)
 
-        m_FilePackage = ((m_FileBuffer(Temp + 4) << 24) * 16777216.0# + (m_FileBuffer(Temp + 5) << 16) * 65536.0# + (m_FileBuffer(Temp + 6) << 8) * 256.0#) + m_FileBuffer(Temp + 7)
+        m_FilePackage = ((m_FileBuffer(headerOffset + 4) << 24) * 16777216.0# + (m_FileBuffer(headerOffset + 5) << 16) * 65536.0# + (m_FileBuffer(headerOffset + 6) << 8) * 256.0#) + m_FileBuffer(headerOffset + 7)
 
-        m_FileCheckSum = ((m_FileBuffer(Temp + 8) << 24) * 16777216.0# + (m_FileBuffer(Temp + 9) << 16) * 65536.0# + (m_FileBuffer(Temp + 10) << 8) * 256.0#) + m_FileBuffer(Temp + 11)
+        m_FileCheckSum = ((m_FileBuffer(headerOffset + 8) << 24) * 16777216.0# + (m_FileBuffer(headerOffset + 9) << 16) * 65536.0# + (m_FileBuffer(headerOffset + 10) << 8) * 256.0#) + m_FileBuffer(headerOffset + 11)
 
         Return True
     End Function

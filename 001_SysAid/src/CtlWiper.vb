@@ -1,6 +1,6 @@
 Public Class CtlWiper
     Inherits UserControl
-    Public Delegate Sub LoadWiperInfoDelegate(wiperInfoInfo As ClsAid.WiperInfoStructure)
+    Public Delegate Sub LoadWiperInfoDelegate(wiperInfo As ClsAid.WiperInfoStructure)
 
     ''' <summary>
     ''' Raised with the command byte and its data: 0x92 with Nothing for single wiping, 0x90 with 1
@@ -37,15 +37,15 @@ Public Class CtlWiper
         SetLang()
     End Sub
 
-    Public Sub LoadWiperInfo(wiperInfoInfo As ClsAid.WiperInfoStructure)
+    Public Sub LoadWiperInfo(wiperInfo As ClsAid.WiperInfoStructure)
         ' Only one load is taken per GetDeviceInfo call, so later calls leave the user's edits in
         ' place.
         If m_AllowLoadWiperInfo = True Then
-            m_WiperInfo = wiperInfoInfo
+            m_WiperInfo = wiperInfo
 
-            CSTxtWiperTimeH.Value = wiperInfoInfo.WiperTimeH
-            CSTxtWiperTimeM.Value = wiperInfoInfo.WiperTimeM
-            CCboWiperTimes.SelectedValue = CStr(wiperInfoInfo.WiperTimes)
+            CSTxtWiperTimeH.Value = wiperInfo.WiperTimeH
+            CSTxtWiperTimeM.Value = wiperInfo.WiperTimeM
+            CCboWiperTimes.SelectedValue = CStr(wiperInfo.WiperTimes)
 
             m_AllowLoadWiperInfo = False
         End If
