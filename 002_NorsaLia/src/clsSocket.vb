@@ -96,12 +96,12 @@ Public Class ClsSocket
     End Sub
 
     Private Sub m_BwSub_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
-        Dim sub1 As BackgroundWorker = TryCast(sender, BackgroundWorker)
-        If m_BwSubSet.Contains(sub1) Then
-            If sub1.IsBusy Then
-                sub1.CancelAsync()
+        Dim bwSub As BackgroundWorker = TryCast(sender, BackgroundWorker)
+        If m_BwSubSet.Contains(bwSub) Then
+            If bwSub.IsBusy Then
+                bwSub.CancelAsync()
             End If
-            m_BwSubSet.Remove(sub1)
+            m_BwSubSet.Remove(bwSub)
         End If
     End Sub
 
@@ -238,12 +238,12 @@ Public Class ClsSocket
             Try
                 bwEnumerator = m_BwSubSet.ToList().GetEnumerator
                 While bwEnumerator.MoveNext()
-                    Dim vtr As BackgroundWorker = bwEnumerator.Current
-                    If vtr IsNot Nothing Then
-                        m_BwSubSet.Remove(vtr)
-                        vtr.CancelAsync()
-                        vtr.Dispose()
-                        vtr = Nothing
+                    Dim bwSub As BackgroundWorker = bwEnumerator.Current
+                    If bwSub IsNot Nothing Then
+                        m_BwSubSet.Remove(bwSub)
+                        bwSub.CancelAsync()
+                        bwSub.Dispose()
+                        bwSub = Nothing
                     End If
                 End While
             Finally
