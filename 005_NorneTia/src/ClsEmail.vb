@@ -71,12 +71,12 @@ Public Class ClsEmail
     ''' </returns>
     ''' <remarks></remarks>
     Public Function CheckEmail(ByVal sEmail As String) As Long
-        Dim oStream As NetworkStream, sMX As String, sEmailSetting As String, sEmailAddress As String
+        Dim oStream As NetworkStream, sMX As String, sRcptAddress As String, sEmailAddress As String
         Dim lResult As String, sSuffix As String, nRet As Long, sEmailUser As String
         Dim aryValid As Object
 
         sMX = CStr(3)
-        sEmailSetting = "<" & sEmail & ">"
+        sRcptAddress = "<" & sEmail & ">"
         aryValid = sEmail.Split("@"c)
         If sMX = "" Then
             CheckEmail = 4
@@ -96,7 +96,7 @@ Public Class ClsEmail
             lResult = SendData(oStream, "HELO " & sSuffix & vbCrLf)
             lResult = SendData(oStream, "MAIL FROM: " & sEmailAddress & vbCrLf)
             If ValidResponse(lResult) Then
-                lResult = SendData(oStream, "RCPT TO: " & sEmailSetting & vbCrLf)
+                lResult = SendData(oStream, "RCPT TO: " & sRcptAddress & vbCrLf)
                 If ValidResponse(lResult) Then
                     CheckEmail = 1
                 Else
