@@ -30,7 +30,7 @@ Partial Public Class CtlICamFeatures
         ElseIf ctrl.GetType Is GetType(CtlScrollTextBox) Then
             RemoveHandler CType(ctrl, CtlScrollTextBox).ValueChanged, AddressOf CSTxt_ValueChanged
             Dim CtrlNode As ClsICamCtrl.FeatureNode = CType(ctrl.Tag, ClsICamCtrl.FeatureNode)
-            Dim pAOIMinmax As ClsICamCtrl.ICamIntValueStructure = value
+            Dim intValue As ClsICamCtrl.ICamIntValueStructure = value
             ' Exposure time is read-only while ExposureAuto is 1, the same rule SetFeatureValueEx
             ' applies when auto exposure is switched.
             If CtrlNode.FeatureName = ClsICamCtrl.ExposureControlEnum.ExposureTime.ToString Then
@@ -44,9 +44,9 @@ Partial Public Class CtlICamFeatures
             End If
             ' Min and Max are set before Value so the current value is applied within the new
             ' range.
-            CType(ctrl, CtlScrollTextBox).Minimum = pAOIMinmax.Min
-            CType(ctrl, CtlScrollTextBox).Maximum = pAOIMinmax.Max
-            CType(ctrl, CtlScrollTextBox).Value = pAOIMinmax.CurValue
+            CType(ctrl, CtlScrollTextBox).Minimum = intValue.Min
+            CType(ctrl, CtlScrollTextBox).Maximum = intValue.Max
+            CType(ctrl, CtlScrollTextBox).Value = intValue.CurValue
             AddHandler CType(ctrl, CtlScrollTextBox).ValueChanged, AddressOf CSTxt_ValueChanged
         End If
     End Sub
@@ -151,10 +151,10 @@ Partial Public Class CtlICamFeatures
                             intValue = ipValue
                         End If
                     Case ClsICamCtrl.FeatureIntValueTypeEnum.Mac
-                        Dim ccode = CType(ctrl, CtlTextBox)
+                        Dim CText = CType(ctrl, CtlTextBox)
                         ' The MAC box is only refreshed from the camera as six dash-separated byte
                         ' pairs. intValue stays at the current value, so nothing is written.
-                        ccode.Text = Hex((pIntValue.nCurValue And &HFF0000000000) >> 40).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF00000000) >> 32).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF000000L) >> 24).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF0000) >> 16).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF00) >> 8).PadLeft(2, "0"c) & "-" & Hex(pIntValue.nCurValue And &HFF).PadLeft(2, "0"c)
+                        CText.Text = Hex((pIntValue.nCurValue And &HFF0000000000) >> 40).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF00000000) >> 32).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF000000L) >> 24).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF0000) >> 16).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF00) >> 8).PadLeft(2, "0"c) & "-" & Hex(pIntValue.nCurValue And &HFF).PadLeft(2, "0"c)
                         intValue = CLng(pIntValue.nCurValue)
                 End Select
                 If intValue <> pIntValue.nCurValue Then
@@ -267,21 +267,21 @@ Partial Public Class CtlICamFeatures
                     InitComboBoxIForEnumeration(ctrlMode)
                 End If
             Case ClsICamCtrl.DigitalIOControlEnum.LineMode.ToString
-                Dim ctrlSelector = m_DeviceInfo.ICam.LineSelector
+                Dim lineIndex = m_DeviceInfo.ICam.LineSelector
                 Dim ctrlnamestatus = CStr(CType(ctrl.Parent.Parent, Panel).Name) & "_LineStatus"
                 ' Line selectors number the input lines first, from 0 to ICamInputIoCounts - 1,
                 ' and the outputs after them. With 2 inputs, selector 3 addresses output 1.
-                If ctrlSelector > (m_DeviceInfo.ICam.ICamInputIoCounts - 1) Then
-                    m_DeviceInfo.ICam.OutPutIOMode(ctrlSelector - m_DeviceInfo.ICam.ICamInputIoCounts) = GetCtrlValue(ctrl)
+                If lineIndex > (m_DeviceInfo.ICam.ICamInputIoCounts - 1) Then
+                    m_DeviceInfo.ICam.OutPutIOMode(lineIndex - m_DeviceInfo.ICam.ICamInputIoCounts) = GetCtrlValue(ctrl)
                 Else
-                    m_DeviceInfo.ICam.InPutIOMode(ctrlSelector) = GetCtrlValue(ctrl)
+                    m_DeviceInfo.ICam.InPutIOMode(lineIndex) = GetCtrlValue(ctrl)
                 End If
                 If m_Features.ContainsKey(ctrlnamestatus) Then
                     Dim ctrlstatus = CType(m_Features(ctrlnamestatus).Controls(0), CtlComboBox)
                     ' The status box is enabled only for an output line in mode 3. Input lines
                     ' always have it disabled.
-                    If ctrlSelector > (m_DeviceInfo.ICam.ICamInputIoCounts - 1) Then
-                        If m_DeviceInfo.ICam.OutPutIOMode(ctrlSelector - m_DeviceInfo.ICam.ICamInputIoCounts) = 3 Then
+                    If lineIndex > (m_DeviceInfo.ICam.ICamInputIoCounts - 1) Then
+                        If m_DeviceInfo.ICam.OutPutIOMode(lineIndex - m_DeviceInfo.ICam.ICamInputIoCounts) = 3 Then
                             ctrlstatus.Enabled = True
                         Else
                             ctrlstatus.Enabled = False
@@ -291,11 +291,11 @@ Partial Public Class CtlICamFeatures
                     End If
                 End If
             Case ClsICamCtrl.DigitalIOControlEnum.LineStatus.ToString
-                Dim ctrlSelector = m_DeviceInfo.ICam.LineSelector
+                Dim lineIndex = m_DeviceInfo.ICam.LineSelector
                 ' Status is written only for output lines. For an input line this case does
                 ' nothing.
-                If ctrlSelector > (m_DeviceInfo.ICam.ICamInputIoCounts - 1) Then
-                    m_DeviceInfo.ICam.LineStatus(ctrlSelector - m_DeviceInfo.ICam.ICamInputIoCounts) = GetCtrlValue(ctrl)
+                If lineIndex > (m_DeviceInfo.ICam.ICamInputIoCounts - 1) Then
+                    m_DeviceInfo.ICam.LineStatus(lineIndex - m_DeviceInfo.ICam.ICamInputIoCounts) = GetCtrlValue(ctrl)
                 End If
             Case ClsICamCtrl.UserSetControlEnum.UserSetSelector.ToString
                 ' Choosing a user set loads its parameters immediately rather than storing the
