@@ -155,7 +155,7 @@ Partial Public Class CtlICamFeatures
                         ' The MAC box is only refreshed from the camera as six dash-separated byte
                         ' pairs. intValue stays at the current value, so nothing is written.
                         CText.Text = Hex((pIntValue.nCurValue And &HFF0000000000) >> 40).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF00000000) >> 32).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF000000L) >> 24).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF0000) >> 16).PadLeft(2, "0"c) & "-" & Hex((pIntValue.nCurValue And &HFF00) >> 8).PadLeft(2, "0"c) & "-" & Hex(pIntValue.nCurValue And &HFF).PadLeft(2, "0"c)
-                        intValue = CLng(pIntValue.nCurValue)
+                        intValue = pIntValue.nCurValue
                 End Select
                 If intValue <> pIntValue.nCurValue Then
                     nRet = m_DeviceInfo.ICam.SetIntValueEx(CtrlNode.FeatureName, intValue)
@@ -201,7 +201,7 @@ Partial Public Class CtlICamFeatures
             Case ClsICamCtrl.ExposureControlEnum.ExposureAuto.ToString
                 ' The "<panel>_ExposureTime" entry must exist, because the dictionary indexer
                 ' throws when the key is missing.
-                Dim ctrlName = CStr(CType(ctrl.Parent.Parent, Panel).Name) & "_ExposureTime"
+                Dim ctrlName = CType(ctrl.Parent.Parent, Panel).Name & "_ExposureTime"
                 Dim ctrlExposureTime = CType(m_Features(ctrlName).Controls(0), CtlScrollTextBox)
                 m_DeviceInfo.ICam.ExposureAuto = GetCtrlValue(ctrl)
                 If m_DeviceInfo.ICam.ExposureAuto = 1 Then
@@ -237,7 +237,7 @@ Partial Public Class CtlICamFeatures
                 m_DeviceInfo.ICam.ISPNR2Alg = GetCtrlValue(ctrl)
                 ' The parameter list is rebuilt after the algorithm is written. The
                 ' "<panel>_ISPNR2AlgParam" entry must exist.
-                Dim ctrlparam = CType(m_Features(CStr(CType(ctrl.Parent.Parent, Panel).Name) & "_ISPNR2AlgParam").Controls(0), CtlComboBox)
+                Dim ctrlparam = CType(m_Features(CType(ctrl.Parent.Parent, Panel).Name & "_ISPNR2AlgParam").Controls(0), CtlComboBox)
                 InitComboBoxIForEnumeration(ctrlparam)
             Case ClsICamCtrl.AnalogControlEnum.ISPNR2AlgParam.ToString
                 m_DeviceInfo.ICam.ISPNR2AlgParam = GetCtrlValue(ctrl)
@@ -258,7 +258,7 @@ Partial Public Class CtlICamFeatures
             Case ClsICamCtrl.ColorControlEnum.Saturation.ToString
                 m_DeviceInfo.ICam.Saturation = GetCtrlValue(ctrl)
             Case ClsICamCtrl.DigitalIOControlEnum.LineSelector.ToString
-                Dim ctrlname = CStr(CType(ctrl.Parent.Parent, Panel).Name) & "_LineMode"
+                Dim ctrlname = CType(ctrl.Parent.Parent, Panel).Name & "_LineMode"
                 ' The selector is written before the mode list is rebuilt, so the list reflects
                 ' the newly selected line.
                 m_DeviceInfo.ICam.LineSelector = CType(ctrl, CtlComboBox).SelectedValue
@@ -268,7 +268,7 @@ Partial Public Class CtlICamFeatures
                 End If
             Case ClsICamCtrl.DigitalIOControlEnum.LineMode.ToString
                 Dim lineIndex = m_DeviceInfo.ICam.LineSelector
-                Dim ctrlnamestatus = CStr(CType(ctrl.Parent.Parent, Panel).Name) & "_LineStatus"
+                Dim ctrlnamestatus = CType(ctrl.Parent.Parent, Panel).Name & "_LineStatus"
                 ' Line selectors number the input lines first, from 0 to ICamInputIoCounts - 1,
                 ' and the outputs after them. With 2 inputs, selector 3 addresses output 1.
                 If lineIndex > (m_DeviceInfo.ICam.ICamInputIoCounts - 1) Then
