@@ -145,8 +145,7 @@ Partial Public Class CtlICamFeatures
                         ' The current value is shown as a dotted quad with the highest byte first.
                         ' The typed text is parsed and written only when it differs from that.
                         If CText.Text <> ((pIntValue.nCurValue And &HFF000000) >> 24).ToString & "." & ((pIntValue.nCurValue And &HFF0000) >> 16).ToString & "." & ((pIntValue.nCurValue And &HFF00) >> 8).ToString & "." & (pIntValue.nCurValue And &HFF).ToString Then
-                            Dim ip = CText.Text
-                            Dim ipList() = Split(ip, ".")
+                            Dim ipList() = Split(CText.Text, ".")
                             Dim ipValue As UInt32 = Convert.ToUInt32(Hex(ipList(0)).PadLeft(2, "0"c) & Hex(ipList(1)).PadLeft(2, "0"c) & Hex(ipList(2)).PadLeft(2, "0"c) & Hex(ipList(3)).PadLeft(2, "0"c), 16)
                             intValue = ipValue
                         End If
