@@ -283,11 +283,11 @@ Partial Public Class CtlICamFeatures
                 cbo.AddItem(tmpT, tmpV)
             Next
             If cbo.Items.Count > 0 Then
-                ' Output lines are editable only when their OutPutIOMode is 3; input lines are
+                ' Output lines are editable only when their OutPutIOMode is IOMODE_GP_OUTPUT; input lines are
                 ' always shown read-only.
                 If idx > (m_DeviceInfo.ICam.ICamInputIoCounts - 1) Then
                     cbo.SelectedValue = CType(m_DeviceInfo.ICam.LineStatus(idx - m_DeviceInfo.ICam.ICamInputIoCounts), String)
-                    If (m_DeviceInfo.ICam.OutPutIOMode(idx - m_DeviceInfo.ICam.ICamInputIoCounts) = 3) Then
+                    If (m_DeviceInfo.ICam.OutPutIOMode(idx - m_DeviceInfo.ICam.ICamInputIoCounts) = ClsChinaVision.emCameraGPIOMode.IOMODE_GP_OUTPUT) Then
                         cbo.Enabled = True
                     Else
                         cbo.Enabled = False

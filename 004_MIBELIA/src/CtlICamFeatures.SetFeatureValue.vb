@@ -277,10 +277,10 @@ Partial Public Class CtlICamFeatures
                 End If
                 If m_Features.ContainsKey(ctrlnamestatus) Then
                     Dim ctrlstatus = CType(m_Features(ctrlnamestatus).Controls(0), CtlComboBox)
-                    ' The status box is enabled only for an output line in mode 3. Input lines
+                    ' The status box is enabled only for an output line in IOMODE_GP_OUTPUT mode. Input lines
                     ' always have it disabled.
                     If lineIndex > (m_DeviceInfo.ICam.ICamInputIoCounts - 1) Then
-                        If m_DeviceInfo.ICam.OutPutIOMode(lineIndex - m_DeviceInfo.ICam.ICamInputIoCounts) = 3 Then
+                        If m_DeviceInfo.ICam.OutPutIOMode(lineIndex - m_DeviceInfo.ICam.ICamInputIoCounts) = ClsChinaVision.emCameraGPIOMode.IOMODE_GP_OUTPUT Then
                             ctrlstatus.Enabled = True
                         Else
                             ctrlstatus.Enabled = False
