@@ -29,14 +29,14 @@ Partial Public Class CtlICamFeatures
     Private Sub AutoHide()
         ' The Tag holds the current pin state; the image, Tag and AutoHideEvent all take the
         ' toggled value.
-        Dim ok As Boolean = CBool(Me.PicAutoHide.Tag)
-        If ok Then
+        Dim wasHidden As Boolean = CBool(Me.PicAutoHide.Tag)
+        If wasHidden Then
             Me.PicAutoHide.Image = My.Resources.pin_h
         Else
             Me.PicAutoHide.Image = My.Resources.pin_v
         End If
-        Me.PicAutoHide.Tag = Not ok
-        RaiseEvent AutoHideEvent(Not ok)
+        Me.PicAutoHide.Tag = Not wasHidden
+        RaiseEvent AutoHideEvent(Not wasHidden)
         RaiseEvent TitleDoubleClick(Me, Me.Location)
     End Sub
 
