@@ -201,7 +201,7 @@ Partial Public Class CtlICamFeatures
     End Sub
 
     Public Sub InitDeviceInfo()
-        Dim dt As New Dictionary(Of String, Long)
+        Dim timings As New Dictionary(Of String, Long)
         Dim sw As New System.Diagnostics.Stopwatch
         sw.Start()
 
@@ -233,7 +233,7 @@ Partial Public Class CtlICamFeatures
                         m_CtlAids.Add(aid.AidMAC, ctlAid)
                     End If
                 Next
-                dt.Add("InitAids", sw.ElapsedMilliseconds)
+                timings.Add("InitAids", sw.ElapsedMilliseconds)
                 sw.Restart()
             Else
                 If Me.TabCamFeatures.Controls.Contains(Me.TpAid) = True Then
@@ -257,7 +257,7 @@ Partial Public Class CtlICamFeatures
                     LblDeviceName.Text = Me.m_DeviceInfo.DeviceName & "(" & Me.m_DeviceInfo.ICam.DeviceSerialNumber & ")"
                     Me.GetAllFeatureValue(True)
                 End If
-                dt.Add("GetAllFeatureValue", sw.ElapsedMilliseconds)
+                timings.Add("GetAllFeatureValue", sw.ElapsedMilliseconds)
                 sw.Restart()
 
                 If Me.TabCamFeatures.Controls.Contains(Me.TpFeatureTree) = False Then
