@@ -78,8 +78,7 @@ Partial Public Class CtlICamFeatures
         ' The check is repeated at click time so a second Add cannot create a duplicate entry.
         If ModMain.G_ICamFeatures.ContainsICamFavorite(nodetag.FeatureName, ModMain.G_Users.CurrentLoginUser.UserID, m_DeviceInfo.DeviceID) Then Return
         If ModMain.G_ICamFeatures.AddICamFavorite(nodetag.FeatureName, ModMain.G_Users.CurrentLoginUser.UserID, m_DeviceInfo.DeviceID) Then
-            Dim tPanel As Panel = AddFeature(parentPanel, nodetag)
-            GetFeatureValue(tPanel, False)
+            GetFeatureValue(AddFeature(parentPanel, nodetag), False)
             ' Saving happens only after the favourite was accepted and its panel built.
             ModMain.G_ICamFeatures.SaveICamFeatures()
         End If

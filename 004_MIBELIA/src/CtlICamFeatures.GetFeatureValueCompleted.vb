@@ -114,12 +114,11 @@ Partial Public Class CtlICamFeatures
 	
 	'获取ICAM（256码流）中搜搜到的整数类型
     Private Function GetICamIntValue(ByVal min As Long, ByVal max As Long, ByVal inc As Long, ByVal value As Long) As ClsICamCtrl.ICamIntValueStructure
-        Dim iIcamIntValue As New ClsICamCtrl.ICamIntValueStructure With {
+        Return New ClsICamCtrl.ICamIntValueStructure With {
             .Min = min,
             .Max = max,
             .CurValue = value,
             .Inc = inc
         }
-        Return iIcamIntValue
     End Function
 End Class

@@ -157,8 +157,7 @@ Partial Public Class CtlICamFeatures
             ' A favourite whose feature was not added to any group panel is skipped without
             ' notice. The rest keep the row order returned for this user and device.
             If m_FeatureNode.ContainsKey(featureName) Then
-                Dim node2 As ClsICamCtrl.FeatureNode = m_FeatureNode(featureName)
-                AddFeature(pl, node2)
+                AddFeature(pl, m_FeatureNode(featureName))
             End If
         Next
     End Sub
