@@ -31,7 +31,7 @@ Partial Public Class CtlICamFeatures
             ' must hold the FeatureNode.
             If (tmpPan.Visible OrElse (Not m_InitializationCompleted)) AndAlso tmpPan.Controls.Count > 0 Then
                 Dim tmpSonControl As MireRen.CtlBase = TryCast(tmpPan.Controls(0), MireRen.CtlBase)
-                Dim tmpFeatureNode As FeatureNode = CType(CType(tmpSonControl, Control).Tag, FeatureNode)
+                Dim tmpFeatureNode As FeatureNode = CType(tmpSonControl.Tag, FeatureNode)
                 Dim tmpKey As String = tmpFeatureNode.FeatureName
                 ' The explicit Nothing is required. A VB local declared in a loop body without an
                 ' initializer keeps its value from the previous pass, so a failed read would
