@@ -110,22 +110,22 @@ Public Class CtlDeviceInfo
     ''' field except the name is sent back to the device unchanged.
     ''' </summary>
     Public Sub ApplyDeviceInfo(ByVal loginID As Integer)
-        Dim strUsername As Byte() = System.Text.Encoding.GetEncoding("GBK").GetBytes(CTxtDevName.Text)
+        Dim devNameBytes As Byte() = System.Text.Encoding.GetEncoding("GBK").GetBytes(CTxtDevName.Text)
         Dim lastErr As UInteger = 0
 
         ' The name array is cleared first so a shorter new name leaves none of the old name's
         ' trailing bytes. CopyTo throws if the encoded name is longer than sDVRName.
         Array.Clear(DeviceConfig.sDVRName, 0, DeviceConfig.sDVRName.Length)
-        strUsername.CopyTo(DeviceConfig.sDVRName, 0)
+        devNameBytes.CopyTo(DeviceConfig.sDVRName, 0)
         Dim str As String
-        Dim NET_DVR_DEVICECFGPtr As IntPtr
+        Dim errMsgPtr As IntPtr
         Dim nSize As Integer = Marshal.SizeOf(DeviceConfig)
         Dim DeviceCfgPtr As IntPtr = Marshal.AllocHGlobal(nSize)
         Marshal.StructureToPtr(DeviceConfig, DeviceCfgPtr, False)
         If Not ClsHCNet.NET_DVR_SetDVRConfig(loginID, ClsHCNet.NET_DVR_SET_DEVICECFG_V40, -1, DeviceCfgPtr, CType(nSize, UInteger)) Then
             lastErr = ClsHCNet.NET_DVR_GetLastError()
-            NET_DVR_DEVICECFGPtr = ClsHCNet.NET_DVR_GetErrorMsg(lastErr)
-            str = Marshal.PtrToStringAnsi(NET_DVR_DEVICECFGPtr)
+            errMsgPtr = ClsHCNet.NET_DVR_GetErrorMsg(lastErr)
+            str = Marshal.PtrToStringAnsi(errMsgPtr)
             MessageBox.Show(str)
         Else
             MessageBox.Show("设置设备参数成功！")
