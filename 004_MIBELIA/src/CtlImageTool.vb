@@ -37,13 +37,13 @@ Public Class CtlImageTool
             Dim index As Integer = 0
             ' VB array bounds are inclusive, so Count - 1 gives exactly one slot per selected
             ' image.
-            Dim mats(CtlImages1.SelectedImages.Count - 1) As Image(Of Bgr, Byte)
-            Dim matmats(CtlImages1.SelectedImages.Count - 1) As Mat
+            Dim bgrImages(CtlImages1.SelectedImages.Count - 1) As Image(Of Bgr, Byte)
+            Dim mats(CtlImages1.SelectedImages.Count - 1) As Mat
             For Each item As CtlImage In CtlImages1.SelectedImages
                 ' Images are loaded from the original files, not from the cropped images used by
                 ' the side-by-side stitch.
-                mats(index) = New Image(Of Bgr, Byte)(item.FileName)
-                matmats(index) = mats(index).Mat
+                bgrImages(index) = New Image(Of Bgr, Byte)(item.FileName)
+                mats(index) = bgrImages(index).Mat
                 index += 1
             Next
             Dim myStitcher As New Stitcher(Stitcher.Mode.Panorama)
@@ -52,7 +52,7 @@ Public Class CtlImageTool
             ' If stitching throws, the message is shown and the method goes on with the
             ' still-empty result.
             Try
-                status = myStitcher.Stitch(New VectorOfMat(matmats), result)
+                status = myStitcher.Stitch(New VectorOfMat(mats), result)
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             End Try
@@ -87,9 +87,9 @@ Public Class CtlImageTool
     End Sub
 
     Private Sub BtnRanging_Click(sender As Object, e As EventArgs) Handles BtnRanging.Click
-        ' 从文件中读取视差图像或深度图像数据
-        Dim disparityMap = CvInvoke.Imread(CtlImages1.SelectedImages(0).FileName, ImreadModes.Grayscale)
-        Dim depthMap = CvInvoke.Imread(CtlImages1.SelectedImages(1).FileName, ImreadModes.Grayscale)
+        ' 从文件中读取左、右两幅图像
+        Dim leftImage = CvInvoke.Imread(CtlImages1.SelectedImages(0).FileName, ImreadModes.Grayscale)
+        Dim rightImage = CvInvoke.Imread(CtlImages1.SelectedImages(1).FileName, ImreadModes.Grayscale)
 
         ' 创建StereoSGBM对象进行立体匹配
         Dim matcher As New StereoSGBM(0, 128, 11, 121, 352, 1, 63, 10, 200, 2)
@@ -97,7 +97,7 @@ Public Class CtlImageTool
         Dim dispMap As New Mat()
         ' The first selected image is the left view and the second the right, so at least two
         ' images must be selected.
-        matcher.Compute(disparityMap, depthMap, dispMap)
+        matcher.Compute(leftImage, rightImage, dispMap)
 
         ' 根据已知的摄像头参数计算距离
         Dim focalLength As Double = 0.1 ' 镜头焦距，这里假设为0.1米
