@@ -212,7 +212,7 @@ Public Class CtlDeviceLoginInfo
 
         End If
 
-        Dim mybk As New ClsDBDevices.DBDeviceInfo
+        Dim newDevice As New ClsDBDevices.DBDeviceInfo
 
         ' 设备名称
         Dim strdname As String = CTxtDevName.Text
@@ -250,16 +250,16 @@ Public Class CtlDeviceLoginInfo
             If ChkVerify.Checked Then
 
                 ' IP摄像机测试登录
-                mybk.LoginID = HCLoginDevice(CTxtIP.Text.Trim, Integer.Parse(CTxtPort.Text.Trim), CTxtUsername.Text, CTxtPassword.Text, Nothing, err)
+                newDevice.LoginID = HCLoginDevice(CTxtIP.Text.Trim, Integer.Parse(CTxtPort.Text.Trim), CTxtUsername.Text, CTxtPassword.Text, Nothing, err)
 
                 ' 登录成功
-                If mybk.LoginID >= 0 Then
+                If newDevice.LoginID >= 0 Then
 
                     ' 登出
                     If loginid < 0 Then
                         ' loginid is still -1 here, so a successful test login is always logged
                         ' out right away. The login only checks the address and credentials.
-                        ClsHCNet.NET_DVR_Logout_V30(mybk.LoginID)
+                        ClsHCNet.NET_DVR_Logout_V30(newDevice.LoginID)
                     End If
 
                 Else
@@ -273,16 +273,16 @@ Public Class CtlDeviceLoginInfo
             End If
 
         ElseIf m_DeviceType = ClsDBDevices.DeviceTypeEnum.ICAM OrElse m_DeviceType = ClsDBDevices.DeviceTypeEnum.CNICAM Then
-            mybk.DeviceType = m_DeviceType
-            mybk.UserName = ""
-            mybk.Password = ""
+            newDevice.DeviceType = m_DeviceType
+            newDevice.UserName = ""
+            newDevice.Password = ""
             ' 设置登陆id
-            mybk.LoginID = (-1)
+            newDevice.LoginID = (-1)
         ElseIf m_DeviceType = ClsDBDevices.DeviceTypeEnum.AID Then
-            mybk.DeviceType = ClsDBDevices.DeviceTypeEnum.AID
-            mybk.UserName = ""
-            mybk.Password = ""
-            mybk.LoginID = (-1)
+            newDevice.DeviceType = ClsDBDevices.DeviceTypeEnum.AID
+            newDevice.UserName = ""
+            newDevice.Password = ""
+            newDevice.LoginID = (-1)
         End If
 
         ' Both events carry the raw field values, including username and password for non-IPC
