@@ -137,7 +137,7 @@ Public Class CtlIndCamPara
         Dim nRet As Integer = m_DeviceInfo.ICam.GetEnumValue("TriggerMode", e_stParam)
 
         If (nRet = ClsMvCamCtrl.MV_OK) Then
-            If (CUInt(Math.Truncate(1)) = e_stParam.nCurValue) Then
+            If (1UI = e_stParam.nCurValue) Then
                 RdbTrigger.Checked = True
                 RdbContinues.Checked = False
 
@@ -146,7 +146,7 @@ Public Class CtlIndCamPara
                 If (nRet = ClsMvCamCtrl.MV_OK) Then
                     ' Only TriggerSource value 7 ticks ChkSoftware. This code only ever turns
                     ' ChkSoftware and BtnTrigger on.
-                    If (CUInt(Math.Truncate(7)) = e_stParam.nCurValue) Then
+                    If (7UI = e_stParam.nCurValue) Then
                         ChkSoftware.Checked = True
 
                         If PlayHandle >= 0 Then
