@@ -34,11 +34,8 @@ Public Class CtlICamForceIP
 	End Sub
 	
 	Private Sub BtnConfirm_Click(sender As Object, e As System.EventArgs) Handles BtnConfirm.Click
-		Dim tmpIP As String = Me.CTxtIP.Text
-		Dim tmpMask As String = Me.CTxtMask.Text
-		Dim tmpGateway As String = Me.CTxtGateway.Text
 		' Raw box texts are passed on without validation.
-		RaiseEvent ConfirmEvent(tmpIP, tmpMask, tmpGateway)
+		RaiseEvent ConfirmEvent(Me.CTxtIP.Text, Me.CTxtMask.Text, Me.CTxtGateway.Text)
 	End Sub
 
 	Private Sub BtnCancel_Click(sender As Object, e As System.EventArgs) Handles BtnCancel.Click

@@ -61,9 +61,7 @@ Public Class CtlImageColor
                                      lpSaturationValue, lpHueValue)
         ' Order is brightness, contrast, saturation, hue; RunWorkerCompleted reads the values back
         ' by these indexes.
-        Dim m_VideoEffect() As UInteger = New UInteger() {lpBrightValue, lpContrastValue, lpSaturationValue, lpHueValue}
-
-        e.Result = m_VideoEffect
+        e.Result = New UInteger() {lpBrightValue, lpContrastValue, lpSaturationValue, lpHueValue}
     End Sub
 
     Private Sub m_VideoEffectBW_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles m_VideoEffectBW.RunWorkerCompleted

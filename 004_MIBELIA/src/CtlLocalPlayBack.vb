@@ -59,10 +59,7 @@ Public Class CtlLocalPlayBack
         fileDlg.RestoreDirectory = True
 
         If fileDlg.ShowDialog() = DialogResult.OK Then
-            Dim sFileName As String
-
-            sFileName = fileDlg.FileName
-            OpenFile(sFileName)
+            OpenFile(fileDlg.FileName)
         Else
         End If
     End Sub
@@ -344,9 +341,8 @@ Public Class CtlLocalPlayBack
         Dim frameNum As ULong = ClsPlayCtrl.PlayM4_GetCurrentFrameNum(m_PlayerPort)
         ' Integer division to whole seconds, e.g. 65432 gives 65.
         Dim playedTime As UInteger = CUInt(ClsPlayCtrl.PlayM4_GetPlayedTimeEx(m_PlayerPort) \ 1000)
-        Dim relativeTime As UInteger = playedTime
 
-        lblPlayedTime.Text = ClsUtility.SecondsToDDHHMMSS(relativeTime)
+        lblPlayedTime.Text = ClsUtility.SecondsToDDHHMMSS(playedTime)
         TbLocalPlayBack.Value = frameNum
     End Sub
 
