@@ -137,7 +137,7 @@ Partial Public Class CtlConfig
 
 		' CInt(Nothing) is 0, so with no mode selected the size list is used. Duration values are
 		' seconds, so 60 is 1 minute. Size values are bytes.
-		If (CInt(CCboRecordMode.SelectedValue) = 1) Then
+		If (CInt(CCboRecordMode.SelectedValue) = RecordModeEnum.Duration) Then
 			CCboRecordDuration.CaptionL = LangConfig.GetUnit("GrpRecord").GetUnit("CCboRecordDuration").GetText
 			CCboRecordDuration.SetItemText(60, "1 " & LangCom.GetUnit("minutes").GetText)
 			CCboRecordDuration.SetItemText(120, "2 " & LangCom.GetUnit("minutes").GetText)

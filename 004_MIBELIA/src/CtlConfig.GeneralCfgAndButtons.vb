@@ -349,7 +349,7 @@ Partial Public Class CtlConfig
         If (G_Users.CurrentLoginUser.Username = G_SuperUser.Username) Then
             SetLocalGeneralCfg()
         Else
-            If G_Config.RecordMode = 0 Then
+            If G_Config.RecordMode = RecordModeEnum.Size Then
                 SetRecordFileSize(CULng(G_Config.RecordDuration))
             Else
                 ' 104857600 is 100 × 1024 × 1024.
