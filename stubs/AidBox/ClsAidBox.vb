@@ -1,6 +1,6 @@
 ' Stand-in for one "aid" box (辅助设备), the network controller beside a camera that drives its
 ' fill lights, colour lamp, capture sync, wiper, lens and pan/tilt head, reports its sensors and
-' takes firmware upgrades, as 001_SysAid (ClsAid) speaks to it. Written from ClsAid's frames:
+' takes firmware upgrades, as SysAid (ClsAid) speaks to it. Written from ClsAid's frames:
 ' it keeps what each set command sets, reports it in the 0x50 status frame (the blocks ClsAid
 ' parses), acknowledges every command with the same command byte and a status (0 done, 1 refused),
 ' answers search, verify (through ModAid.GetAidVerify), network change, restart, and runs the

@@ -1,6 +1,6 @@
 ' Stand-in for a network camera's web side, which cannot be had here: its ONVIF device and media
 ' services (SOAP 1.2 over HTTP, WS-Security UsernameToken digest) and its HTTP CGI overlay pages
-' (cgi-bin/param.cgi and devInfo.cgi, Basic authentication), as 003_SysONVIF and 006_SysCGI call
+' (cgi-bin/param.cgi and devInfo.cgi, Basic authentication), as SysONVIF and SysCGI call
 ' them. It listens on a loopback address only, answers from the device file (device.xml) and the
 ' clock of this machine, and keeps OSD and CGI parameter changes while it runs.
 Imports System.IO

@@ -1,4 +1,4 @@
-// Stands in for Emgu.CV (not served here): Mat, Matrix(Of T) and VectorOfMat as 004_MIBELIA calls
+// Stands in for Emgu.CV (not served here): Mat, Matrix(Of T) and VectorOfMat as MIBELIA calls
 // them. Each array is a thin shell over an OpenCvSharp4 Mat, which does the real work (JPEG files
 // excepted: see Native.Read).
 using System;

@@ -1,5 +1,5 @@
 // Stands in for Emgu.CV (not served here): CvInvoke, StereoSGBM, Stitcher and the enums that
-// 004_MIBELIA calls, handed on to OpenCvSharp4. Imshow/WaitKey/DestroyAllWindows show the image in a
+// MIBELIA calls, handed on to OpenCvSharp4. Imshow/WaitKey/DestroyAllWindows show the image in a
 // plain WinForms Form instead of OpenCV's highgui: the linux-x64 runtime's highgui is GTK 3, and
 // Mono's WinForms has GTK 2 loaded, so highgui fails there ("GTK2/GTK3 libraries conflict").
 using System.Collections.Generic;

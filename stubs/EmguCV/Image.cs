@@ -1,5 +1,5 @@
 // Stands in for Emgu.CV (not served here): Image(Of TColor, TDepth), the Bgr and Gray colours and
-// Bitmap.ToImage as 004_MIBELIA calls them, handing the pixel work on to OpenCvSharp4.
+// Bitmap.ToImage as MIBELIA calls them, handing the pixel work on to OpenCvSharp4.
 using System.Drawing;
 using Cv = OpenCvSharp;
 

@@ -4,7 +4,7 @@ Imports Xunit
 Imports MIBELIA
 
 ''' <summary>
-''' The built program (004_MIBELIA/src/bin/&lt;configuration&gt;) copied to a temp folder whose Data
+''' The built program (MIBELIA/src/bin/&lt;configuration&gt;) copied to a temp folder whose Data
 ''' holds only what the build lays there (Script\table\*.sql, lang.db), and started as its users
 ''' start it: mono MIBELIA.exe with the sc stand-in on PATH and MONO_IOMAP=all. The first start runs
 ''' once for the class: it goes on until the login dialog is up, and is then killed.
@@ -25,7 +25,7 @@ Public Class ProgramCopy
         Dim configuration As String = Path.GetFileName(bin)
         m_ScDir = Path.Combine(root, "stubs", "Sc", "bin", configuration)
         Try
-            CopyProgram(Path.Combine(root, "004_MIBELIA", "src", "bin", configuration), Dir)
+            CopyProgram(Path.Combine(root, "MIBELIA", "src", "bin", configuration), Dir)
             ' As root the start runs elevated; for anyone else dev.config keeps it from relaunching
             ' itself with "runas" (under Mono: again and again).
             File.WriteAllText(Path.Combine(Dir, "dev.config"), "")
