@@ -442,6 +442,12 @@ Public Class SysAidJobTests
                 F.Expect("resp|" & MAC & "|NET_CMD_SET_SYSTEM - 0")
                 Click(ctl.BtnDefaultSetting)
                 F.Expect("resp|" & MAC & "|NET_CMD_RECOVER_DEFAULT - 0")
+                ' The row deselected while the address is edited: OK goes back to the list.
+                Click(ctl.BtnNetworkModify)
+                ctl.CDgvAids.ClearSelection()
+                Click(ctl.BtnNetworkOk)
+                Assert.True(ctl.PlSelect.Visible)
+                ctl.CDgvAids.Rows(0).Selected = True
                 Click(ctl.BtnNetworkModify)
                 ctl.CTxtIP.Text = "127.0.0.2"
                 Click(ctl.BtnNetworkOk)

@@ -361,6 +361,11 @@ Public Class CtlAids
     End Sub
 
     Private Sub BtnNetworkOk_Click(sender As Object, e As EventArgs) Handles BtnNetworkOk.Click
+        If CDgvAids.SelectedRows.Count = 0 Then
+            PlSelect.Visible = True
+            PlNetwork.Visible = False
+            Return
+        End If
         Dim row As DataGridViewRow = CDgvAids.SelectedRows(0)
         Dim ip As String = row.Cells(AidColumnEnum.IP.ToString).Value
         Dim mac As String = row.Cells(AidColumnEnum.Mac.ToString).Value
