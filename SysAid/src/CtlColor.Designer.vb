@@ -206,7 +206,7 @@ Partial Class CtlColor
         Me.CSTxtEnableTimeM.HighlightFocused = False
         Me.CSTxtEnableTimeM.IsReadOnly = False
         Me.CSTxtEnableTimeM.Location = New System.Drawing.Point(127, 0)
-        Me.CSTxtEnableTimeM.Maximum = CType(100, Long)
+        Me.CSTxtEnableTimeM.Maximum = CType(59, Long)
         Me.CSTxtEnableTimeM.Minimum = CType(0, Long)
         Me.CSTxtEnableTimeM.Name = "CSTxtEnableTimeM"
         Me.CSTxtEnableTimeM.Size = New System.Drawing.Size(70, 21)
@@ -266,7 +266,7 @@ Partial Class CtlColor
         Me.CSTxtDisableTimeM.HighlightFocused = False
         Me.CSTxtDisableTimeM.IsReadOnly = False
         Me.CSTxtDisableTimeM.Location = New System.Drawing.Point(127, 27)
-        Me.CSTxtDisableTimeM.Maximum = CType(100, Long)
+        Me.CSTxtDisableTimeM.Maximum = CType(59, Long)
         Me.CSTxtDisableTimeM.Minimum = CType(0, Long)
         Me.CSTxtDisableTimeM.Name = "CSTxtDisableTimeM"
         Me.CSTxtDisableTimeM.Size = New System.Drawing.Size(70, 21)

@@ -293,7 +293,7 @@ Public Class CtlColor
 
     Private Sub ColorSetUp()
         ' Four bytes: enable hour, enable minute, disable hour, disable minute. The designer
-        ' ranges (hours 0 to 23, minutes 0 to 100) keep each value within a byte.
+        ' ranges (hours 0 to 23, minutes 0 to 59) keep each value within a byte.
         Dim data(3) As Byte
         data(0) = CSTxtEnableTimeH.Value
 
