@@ -475,6 +475,12 @@ Public Class SysAidJobTests
         Assert.Equal({"progress|256/300", "progress|300/300"}, F.Events.Where(Function(e) e.StartsWith("progress|")).Distinct)
         ' Nothing is sent past the last package.
         Assert.DoesNotContain(F.Events, Function(e) e.StartsWith("error|"))
+        ' A file whose header CRC ends in a zero byte goes through as well.
+        data = Enumerable.Range(1, 5000).Select(Function(n) New Byte(n - 1) {}).First(Function(d) ModAid.GetAidVerify(Firmware(d).Take(126).ToArray) Mod 256 = 0)
+        F.Reset()
+        F.Aid.UdpSend(MAC, IP, ClsAid.NET_CMD_UPGRADE_RESET, Firmware(data))
+        F.Expect("result|0")
+        Assert.Equal(data, F.Box.Firmware)
     End Sub
 
     <Fact>

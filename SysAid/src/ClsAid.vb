@@ -2535,7 +2535,7 @@ Public Class ClsAid
 
             Dim checkValue As UInt16 = Crc16Check(checkBuff, 126)
 
-            If checkBuff(126) <> checkValue >> 8 OrElse checkBuff(127) <> IIf(checkValue > ((checkValue >> 8) * 256), checkValue - ((checkValue >> 8) * 256), checkValue) Then
+            If checkBuff(126) <> checkValue >> 8 OrElse checkBuff(127) <> (checkValue And &HFF) Then
                 Return False
             Else
 

@@ -58,6 +58,7 @@ Public Class CtlUpgarde
         If ToOpenFile.ShowDialog() = Windows.Forms.DialogResult.OK Then
             FileName = ToOpenFile.FileName
 
+            Dim OldBuffer As Byte() = m_FileBuffer
             m_FileBuffer = File.ReadAllBytes(FileName)
 
             m_UpdateStart = False
@@ -65,6 +66,7 @@ Public Class CtlUpgarde
             If UpdataFileCheck() Then
                 CTxtFileName.Text = FileName
             Else
+                m_FileBuffer = OldBuffer
                 SysMsgBox("打开的文件错误，不是可以升级的文件!", SysMsgBoxStyle.Information, G_Title)
             End If
         End If
@@ -137,7 +139,7 @@ Public Class CtlUpgarde
         CheckSum = Crc16Check(m_FileBuffer, 126)
 
         ' Byte 126 must hold the CRC high byte and byte 127 the low byte.
-        If m_FileBuffer(126) <> CByte(CheckSum >> 8) OrElse m_FileBuffer(127) <> CByte(IIf(CheckSum > (CheckSum >> 8) * 256, CheckSum - (CheckSum >> 8) * 256, CheckSum)) Then
+        If m_FileBuffer(126) <> CByte(CheckSum >> 8) OrElse m_FileBuffer(127) <> CByte(CheckSum And &HFF) Then
             Return False
         End If
 
@@ -185,7 +187,7 @@ Public Class CtlUpgarde
         End If
 
         If package = m_UploadedPkg Then
-            If m_UploadedPkg < m_FilePackage Then
+            If m_UploadedPkg + 1 < m_FilePackage Then
                 m_UploadedPkg += 1
 
                 UpgardeData()
