@@ -138,6 +138,25 @@ Public Class NorsaLiaJobTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ClsTcpClient_APeerThatClosesInsteadOfAnsweringEndsTheExchangeWithAnError()
+        G_License = New GrantingLicense
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        ' The peer has no answer for the text: it closes where the answer's first unit belongs.
+        Dim server = Threading.Tasks.Task.Run(Sub() ServeFramedTcp(listener, Function(data) If(data = "sys", "KEY-1", Nothing)))
+        Try
+            Dim client As New ClsTcpClient("127.0.0.1", CType(listener.LocalEndpoint, IPEndPoint).Port, ModNetwork.TcpClientModeEnum.Read, "XX", "sys")
+            Dim exchange = Threading.Tasks.Task.Run(Sub() client.SendString("hello camera"))
+            Assert.IsType(Of SocketException)(Assert.Throws(Of AggregateException)(Function() exchange.Wait(5000)).InnerException)
+            ' Closed, the client refuses to send.
+            client.Close()
+            Assert.ThrowsAny(Of Exception)(Sub() client.SendString("again"))
+        Finally
+            listener.Stop()
+        End Try
+    End Sub
+
     ''' <summary>
     ''' The peer of ClsTcpClient's framed exchange for one connection: acknowledges start, units and end,
     ''' then sends back answer(the text sent) in one unit. Its frames are 1024 bytes, step code at 16.

@@ -137,7 +137,7 @@ Public Class ClsTcpClient
 
 
     ''' <summary>
-    ''' A SocketException propagates. Any other exception retries the same buffer.
+    ''' A SocketException propagates, as does any other exception.
     ''' </summary>
     Public Function Send(ByVal buffer As Byte()) As Integer
         Try
@@ -145,7 +145,7 @@ Public Class ClsTcpClient
         Catch ex As SocketException
             Throw ex
         Catch ex As Exception
-            Return Send(buffer)
+            Throw ex
         End Try
     End Function
 
@@ -183,15 +183,15 @@ Public Class ClsTcpClient
         Catch ex As SocketException
             Throw ex
         Catch ex As Exception
-            Return Receive(buffer)
+            Throw ex
         End Try
     End Function
 
     Public Sub Close()
-        If Not m_Tcp Is Nothing AndAlso Not m_Tcp.Client Is Nothing AndAlso m_Tcp.Client.Connected Then
+        If Not m_Tcp Is Nothing AndAlso Not m_Tcp.Client Is Nothing Then
             m_Tcp.Client.Close()
         End If
-        If Not m_Tcp Is Nothing AndAlso m_Tcp.Connected Then
+        If Not m_Tcp Is Nothing Then
             m_Tcp.Close()
         End If
 
@@ -214,7 +214,7 @@ Public Class ClsTcpClient
         Try
             While True
                 Dim rcvbuffer(128 - 1) As Byte
-                m_Tcp.Client.Receive(rcvbuffer)
+                If m_Tcp.Client.Receive(rcvbuffer) = 0 Then Exit While
                 RaiseEvent TcpReceivedEvent(rcvbuffer)
             End While
 
@@ -306,7 +306,7 @@ Public Class ClsTcpClient
                             '循环接收
                             While True
                                 ReDim sbuffer(1024 - 1)
-                                Receive(sbuffer)
+                                If Receive(sbuffer) = 0 Then Throw New SocketException(CInt(SocketError.ConnectionReset))
                                 recvstr = AnslysisPrefix(sbuffer)
                                 If recvstr.Substring(16, 2) = "00" Then
                                     If rtnBuffer Is Nothing Then
@@ -340,9 +340,9 @@ Public Class ClsTcpClient
             End If
 
         Catch ex As SocketException
-            ' A SocketException, including the receive timeout, ends the exchange quietly and
-            ' leaves rcvbuffer unchanged. Other exceptions propagate.
-            Dim dbg = 0
+            ' A SocketException, including the receive timeout, propagates to the caller, as do
+            ' other exceptions.
+            Throw ex
         Catch ex As Exception
             Throw ex
         End Try
