@@ -11,6 +11,7 @@ Public Class ClsUdp
     Private m_Udp As UdpClient
 
     Private m_BWReceive As System.ComponentModel.BackgroundWorker
+    Private m_InitError As Exception
 
     Public Property IP As String
     Public Property Port As Integer
@@ -23,12 +24,13 @@ Public Class ClsUdp
     End Sub
 
     ''' <summary>
-    ''' An invalid address is reported through UDPExceptionEvent with code 0 during construction,
-    ''' before any handler can be attached.
+    ''' An invalid address is thrown from the constructor, since no handler can be attached yet
+    ''' to receive UDPExceptionEvent.
     ''' </summary>
     Public Sub New(ByVal ip As String, ByVal port As Integer)
         Me.New()
         Init(ip, port)
+        If m_InitError IsNot Nothing Then Throw New InvalidOperationException(m_InitError.Message, m_InitError)
     End Sub
 
     Public Sub Init(ByVal ip As String, ByVal port As Integer)
@@ -48,6 +50,7 @@ Public Class ClsUdp
             m_BWReceive.RunWorkerAsync()
 
         Catch ex As Exception
+            m_InitError = ex
             RaiseEvent UDPExceptionEvent(0, ex.Message)
         End Try
     End Sub
@@ -61,7 +64,7 @@ Public Class ClsUdp
 
             Try
                 ' The sender's address is written into the temporary endpoint and discarded. A
-                ' failure without cancellation leaves Result as Nothing.
+                ' failure without cancellation is passed on to RunWorkerCompleted as Error.
                 e.Result = m_Udp.Receive(New IPEndPoint(IPAddress.Any, Port))
 
             Catch ex As Exception
@@ -69,6 +72,7 @@ Public Class ClsUdp
                     e.Cancel = True
                     Return
                 End If
+                Throw
             End Try
         End If
     End Sub
@@ -81,8 +85,12 @@ Public Class ClsUdp
         Try
             If e.Cancelled Then
             Else
-                Dim dgram() As Byte = e.Result
-                RaiseEvent UDPReceivedEvent(dgram)
+                If e.Error IsNot Nothing Then
+                    RaiseEvent UDPExceptionEvent(99, e.Error.Message)
+                Else
+                    Dim dgram() As Byte = e.Result
+                    RaiseEvent UDPReceivedEvent(dgram)
+                End If
                 If Not m_Udp Is Nothing Then
                     m_BWReceive.RunWorkerAsync()
                 End If

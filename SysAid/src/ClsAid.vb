@@ -607,7 +607,8 @@ Public Class ClsAid
     Public Sub AddUdpIP(ByVal ip As String)
 
         ' One ClsUdp per local address, each initialised with UDP_LISTEN_PORT; an address already
-        ' registered is ignored. Failures are reported as AidExceptionEvent code 9, not thrown.
+        ' registered is ignored. Failures are reported as AidExceptionEvent, code 0 when the address
+        ' cannot be bound and 9 otherwise, not thrown.
         Try
 
             If m_Udps Is Nothing Then
@@ -628,9 +629,9 @@ Public Class ClsAid
             End If
 
             m_Udps(m_Udps.Length - 1) = New ClsUdp
-            m_Udps(m_Udps.Length - 1).Init(ip, UDP_LISTEN_PORT)
             AddHandler m_Udps(m_Udps.Length - 1).UDPReceivedEvent, AddressOf m_Udp_UDPReceivedEvent
             AddHandler m_Udps(m_Udps.Length - 1).UDPExceptionEvent, AddressOf m_Udp_UDPExceptionEvent
+            m_Udps(m_Udps.Length - 1).Init(ip, UDP_LISTEN_PORT)
 
         Catch ex As Exception
 
