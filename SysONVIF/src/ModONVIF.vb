@@ -113,7 +113,7 @@ Module ModONVIF
     ' Picks length characters from validChars. All are ASCII, so each becomes one UTF-8 byte, and
     ' 16 characters encode to 24 Base64 characters.
     For i = 0 To length - 1
-      res.Append(validChars(rnd.[Next](0, validChars.Length - 1)))
+      res.Append(validChars(rnd.[Next](0, validChars.Length)))
     Next i
 
     ' convert res.string to Base64 string
