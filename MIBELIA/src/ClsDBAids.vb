@@ -267,6 +267,7 @@ Public Class ClsDBAids
             G_DBWorker.TruncateTable(m_AidsDT.TableName)
             G_DBWorker.InsertTable(dt)
             m_AidsDT = dt
+            LoadAids()
             Return True
         Catch ex As Exception
             Return False
