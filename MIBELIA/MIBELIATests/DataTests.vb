@@ -223,6 +223,21 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub ImportingABackupTheTableRefusesKeepsTheSettings()
+        G_Config.MonitorCount = 16
+        G_Config.SaveConfig()
+        G_Config.RememberUid = "alice"
+        ' A dt_config.json from a build whose table has one more column.
+        Dim dt As DataTable = G_DBWorker.GetDataSet("select * from dt_config").Tables(0)
+        dt.TableName = "dt_config"
+        dt.Columns.Add("config_note")
+        NorneTia.WriteToFile(m_Dir & "\dt_config.json", GSDBLib.ModDBLib.DataTableToJson(dt))
+        Assert.False(G_Config.RestoreConfig(m_Dir & "\dt_config.json"))
+        Assert.True(G_Config.SaveConfig())
+        Assert.Equal({"16", "alice"}, {CStr(New ClsDBConfig().MonitorCount), New ClsDBConfig().RememberUid})
+    End Sub
+
+    <Fact>
     Public Sub LangDbGivesAControlItsCaptionsInEnglishAndChinese()
         Using ctl As New CtlImageColor()
             G_LangWK.CurrentLangID = 0
