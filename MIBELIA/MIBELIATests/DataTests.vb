@@ -214,6 +214,7 @@ Public Class DataTests
         Assert.True(G_Config.RestoreConfig(toFolder & "\dt_config.json"))
         Assert.True(G_Points.RestorePoints(toFolder & "\dt_points.json"))
         Assert.True(G_Devices.RestoreDevices(toFolder & "\dt_devices.json"))
+        Assert.Equal({"Gate"}, G_Devices.GetDevices(1).Select(Function(d) d.DeviceName))
 
         Assert.Equal(16, G_Config.MonitorCount)
         Assert.Equal(16, New ClsDBConfig().MonitorCount)

@@ -398,6 +398,7 @@ Public Class ClsDBDevices
             ' Replaced only after both database calls return, so on an exception the old table
             ' stays in use.
             m_DevicesDT = newDT
+            LoadDevices()
             Return True
         Catch ex As Exception
             Return False
