@@ -239,6 +239,18 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub ImportingAfterAnUnsavedRemovalKeepsTheImportedPoints()
+        Dim points As New ClsDBPoints()
+        points.Add("Harbour", New ClsDBPoints.DBPointInfo With {.PointID = 1, .PointName = "Harbour"})
+        points.SavePoints()
+        points.BackupPoints(m_Dir)
+        points.Remove("Harbour")
+        Assert.True(points.RestorePoints(m_Dir & "\dt_points.json"))
+        Assert.True(points.SavePoints())
+        Assert.Equal({"Harbour"}, New ClsDBPoints().Points.Select(Function(p) p.PointName))
+    End Sub
+
+    <Fact>
     Public Sub LangDbGivesAControlItsCaptionsInEnglishAndChinese()
         Using ctl As New CtlImageColor()
             G_LangWK.CurrentLangID = 0

@@ -335,6 +335,7 @@ Public Class ClsDBOSDs
             G_DBWorker.InsertTable(dt)
             ' The cache is replaced only after both database steps succeed.
             m_OSDsDT = dt
+            LoadOSDs()
             Return True
         Catch ex As Exception
             Return False

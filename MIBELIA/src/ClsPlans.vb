@@ -251,6 +251,7 @@ Public Class ClsPlans
             ' fails, the database table may already be truncated while m_PlansDT keeps its old
             ' rows.
             m_PlansDT = rcDT
+            LoadPlans()
             Return True
         Catch ex As Exception
             Return False
