@@ -121,6 +121,7 @@ Public Class DataTests
         dock.PresetTooltip = "Dry dock"
         presets(dock.PresetName) = dock
         presets.Remove("custom1")
+        Assert.Equal({"custom0"}, presets.Presets.Select(Function(p) p.PresetName))
         Assert.True(presets.SavePresets())
 
         presets = New ClsDBPresets()

@@ -41,6 +41,7 @@ Public Class ClsDBPresets
             Dim PreRec As DBPresetInfo
             Dim _Rtn As New Collection(Of DBPresetInfo)
             For Each DRow As DataRow In m_PresetsDT.Rows
+                If DRow.RowState = DataRowState.Deleted Then Continue For
 
                 Dim presetid As Integer = DRow.Item(PresetDataColumnsEnum.preset_id.ToString)
                 Dim presetname As String = DRow.Item(PresetDataColumnsEnum.preset_name.ToString)
@@ -147,7 +148,7 @@ Public Class ClsDBPresets
         If _DRows.Count > 0 Then
             Return True
         Else
-            Dim _DRowsD() As DataRow = m_PresetsDT.Select("preset_id=" & presetid)
+            Dim _DRowsD() As DataRow = m_PresetsDTDelete.Select("preset_id=" & presetid)
             If _DRowsD.Count > 0 Then
                 Return True
             Else
@@ -226,7 +227,7 @@ Public Class ClsDBPresets
             G_DBWorker.InsertTable(dt)
             ' The in-memory table is replaced only after both database calls return, so on failure
             ' m_PresetsDT keeps its old rows.
-            m_PresetsDT = dt
+            LoadPresets()
             Return True
         Catch ex As Exception
             Return False
