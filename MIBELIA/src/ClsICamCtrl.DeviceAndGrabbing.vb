@@ -591,7 +591,9 @@ Partial Public Class ClsICamCtrl
             ' passing it to FreeImageBuffer. Every call writes the same buffer, so calls must
             ' not overlap.
             Dim nRet As Integer = ClsChinaVision.CameraImageProcess(m_CNICamHandle, pFrame.FrameRawBuf, m_pFrameBuffer, stOutFrame)
-            nRet = ClsChinaVision.CameraImageOverlay(m_CNICamHandle, m_pFrameBuffer, stOutFrame)
+            If nRet = 0 Then
+                nRet = ClsChinaVision.CameraImageOverlay(m_CNICamHandle, m_pFrameBuffer, stOutFrame)
+            End If
             If nRet = 0 Then
                 nRet = ClsChinaVision.CameraDisplayRGB24(m_CNICamHandle, m_pFrameBuffer, stOutFrame)
             End If
