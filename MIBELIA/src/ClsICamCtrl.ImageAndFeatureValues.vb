@@ -451,9 +451,10 @@ Partial Public Class ClsICamCtrl
             Return Nothing
         End If
         Dim stValue As New ClsMvCamCtrl.MVCC_ENUMVALUE()
-        ' The status from GetEnumValue is discarded. On failure the caller gets stValue as
-        ' constructed here, or as the failed call left it, with no indication of the error.
-        GetEnumValue(strKey, stValue)
+        ' On failure this returns Nothing, the same as when there is no handle.
+        If GetEnumValue(strKey, stValue) <> 0 Then
+            Return Nothing
+        End If
         Return stValue
     End Function
     ''' <summary>
@@ -596,14 +597,13 @@ Partial Public Class ClsICamCtrl
             ' acted on; every other key is ignored without notice.
             Select Case strKey
                 Case AcquisitionControlEnum.AcquisitionStart.ToString()
-                    ClsChinaVision.CameraPlay(CNICamHandle)
+                    Return ClsChinaVision.CameraPlay(CNICamHandle)
                 Case AcquisitionControlEnum.AcquisitionStop.ToString()
-                    ClsChinaVision.CameraStop(CNICamHandle)
+                    Return ClsChinaVision.CameraStop(CNICamHandle)
             End Select
         End If
-        ' Every CNICAM path ends here, including the ones that called CameraPlay or CameraStop.
-        ' The result therefore does not show whether the command ran; only the ICAM branch passes
-        ' back a real SDK code.
+        ' CNICAM paths that called CameraPlay or CameraStop return its status above; other keys and
+        ' other device types end here.
         Return -1
     End Function
     ''' <summary>
@@ -648,17 +648,18 @@ Partial Public Class ClsICamCtrl
             Dim bufSize As UInteger = 2 * 1024 * 1024
             Dim stReadCnt As UInteger
             pBufForDriverAddr = Runtime.InteropServices.Marshal.AllocHGlobal(CInt(bufSize))
-            ' The return code and stReadCnt are not checked. Success is judged only by whether the
-            ' string read next is non-empty.
-            GetGenICamXML(pBufForDriverAddr, bufSize, stReadCnt)
-            ' PtrToStringAnsi stops at the first zero byte, so the XML must be zero-terminated
-            ' inside the 2 MiB buffer. The length comes from that terminator, not from stReadCnt.
-            m_ICAMFeatureXML = Runtime.InteropServices.Marshal.PtrToStringAnsi(pBufForDriverAddr)
+            ' A failed read releases the buffer and returns False.
+            If GetGenICamXML(pBufForDriverAddr, bufSize, stReadCnt) <> 0 Then
+                Runtime.InteropServices.Marshal.FreeHGlobal(pBufForDriverAddr)
+                Return False
+            End If
+            ' Only the stReadCnt bytes the SDK wrote are read; trailing zero bytes are trimmed.
+            m_ICAMFeatureXML = Runtime.InteropServices.Marshal.PtrToStringAnsi(pBufForDriverAddr, CInt(stReadCnt)).TrimEnd(ChrW(0))
             ' PtrToStringAnsi has already copied the text into a managed string, so the unmanaged
             ' buffer can be released before parsing. Moving this line later would leak the buffer
             ' on the early-return paths.
             Runtime.InteropServices.Marshal.FreeHGlobal(pBufForDriverAddr)
-            ' An empty result also covers a buffer whose first byte is zero, so an SDK call that
+            ' An empty result also covers a read count of zero, so an SDK call that
             ' wrote nothing is treated as failure here.
             If Not String.IsNullOrEmpty(m_ICAMFeatureXML) Then
                 m_ICAMFeatureDoc = New ClsXmlDocument
