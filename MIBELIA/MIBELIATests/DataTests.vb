@@ -296,6 +296,10 @@ Public Class DataTests
         Assert.True(acts.UpdateAction(0, 1, "080000", New ClsPlanActions.PlanActionInfo With {.PlanDateID = 0, .ActionType = 1, .ActionStartTime = "080000", .ActionEndTime = "093000", .ActionOrder = ""}))
         Assert.True(plans.SavePlans())
         Assert.Equal({"093000"}, New ClsPlans().PlanDates.PlanActions(0).Select(Function(a) a.ActionEndTime))
+        ' Moving it onto the key of another action is refused and keeps both.
+        acts.AddAction(New ClsPlanActions.PlanActionInfo With {.PlanDateID = 0, .ActionType = 1, .ActionStartTime = "120000", .ActionEndTime = "130000", .ActionOrder = ""})
+        Assert.False(acts.UpdateAction(0, 1, "080000", New ClsPlanActions.PlanActionInfo With {.PlanDateID = 0, .ActionType = 1, .ActionStartTime = "120000", .ActionEndTime = "140000", .ActionOrder = ""}))
+        Assert.Equal({"080000", "120000"}, acts.PlanActions(0).Select(Function(a) a.ActionStartTime))
     End Sub
 
     <Fact>

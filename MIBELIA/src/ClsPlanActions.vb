@@ -208,6 +208,9 @@ Public Class ClsPlanActions
     Public Function UpdateAction(ByVal plan_date_id As Integer, ByVal act_type As Integer, ByVal act_start_time As String, ByVal act As PlanActionInfo) As Boolean
         Dim dra() As DataRow = Me.GetActionRows(plan_date_id, act_type, act_start_time)
         If (dra.Count > 0) Then
+            If ((act.PlanDateID <> plan_date_id OrElse act.ActionType <> act_type OrElse act.ActionStartTime <> act_start_time) AndAlso Me.ContainsPlanAction(act.PlanDateID, act.ActionType, act.ActionStartTime)) Then
+                Return False
+            End If
             Dim odra() As DataRow = Me.m_PlanActionsDTDelete.Select("plan_date_id=" & CStr(plan_date_id) & " and act_type=" & CStr(act_type) & " and act_start_time='" & act_start_time & "'")
             ' The row's values are saved for deletion only once per key. A second update of the
             ' same key would otherwise add a duplicate to the keyed delete list.
@@ -327,9 +330,11 @@ Public Class ClsPlanActions
             Dim dt As DataTable = JsonToDataTable(backstr)
             ' The table is truncated before the insert. If the insert throws, the database table
             ' stays empty while the in-memory table is unchanged, and False is returned.
+            dt.TableName = Me.m_PlanActionsDT.TableName
             ModMain.G_DBWorker.TruncateTable(Me.m_PlanActionsDT.TableName)
             ModMain.G_DBWorker.InsertTable(dt)
             Me.m_PlanActionsDT = dt
+            Call Me.LoadPlanActions()
             Return True
         Catch ex As Exception
             Return False
