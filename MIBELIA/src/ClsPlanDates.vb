@@ -325,6 +325,9 @@ Public Class ClsPlanDates
             G_DBWorker.InsertTable(dt)
 
             m_PlanDatesDT = dt
+            m_PlanDatesDT.TableName = "dt_plan_dates"
+            m_PlanDatesDT.PrimaryKey = New DataColumn() {m_PlanDatesDT.Columns(PDDataColumnsEnum.plan_date_id.ToString)}
+            m_PlanDatesDTDelete.Rows.Clear()
 
             Return True
         Catch ex As Exception
