@@ -95,10 +95,11 @@ Public Class ClsPictures
                 picInfoLine = GeneratePicInfoLine(picInfo.PicID, picInfo.PicName, picInfo.PicTime, picInfo.PicWidth, picInfo.PicHeight, picInfo.PicPixelType, picInfo.PicFileType, picInfo.PicFileSize, picInfo.PicFilePath, picInfo.PicFrameInfo)
             Catch ex As Exception
                 Dim sDebug As String = ex.Message
+                Continue For
             End Try
             picInfoLines(i) = picInfoLine
         Next
-        ClsFileStream.WriteLines(picInfoPath, picInfoLines, True, Nothing, 1048576)
+        ClsFileStream.WriteLines(picInfoPath, picInfoLines.Where(Function(l) l IsNot Nothing), True, Nothing, 1048576)
         ' Whole seconds, truncated, so ...120000000 to ...120130500 gives 90.
         lRecDuration = DateDiff(DateInterval.Second, ClsUtility.yyyyMMddHHmmssfff2Date(sStartTime), ClsUtility.yyyyMMddHHmmssfff2Date(sEndTime))
 
@@ -136,10 +137,11 @@ Public Class ClsPictures
                 picInfoLine = GeneratePicInfoLine(picInfo.PicID, picInfo.PicName, picInfo.PicTime, picInfo.PicWidth, picInfo.PicHeight, picInfo.PicPixelType, picInfo.PicFileType, picInfo.PicFileSize, picPath, picInfo.PicFrameInfo)
             Catch ex As Exception
                 Dim sDebug As String = ex.Message
+                Continue For
             End Try
             picInfoLines(i) = picInfoLine
         Next
-        ClsFileStream.WriteLines(picInfoPath, picInfoLines, True, Nothing, 1048576)
+        ClsFileStream.WriteLines(picInfoPath, picInfoLines.Where(Function(l) l IsNot Nothing), True, Nothing, 1048576)
         lRecDuration = DateDiff(DateInterval.Second, ClsUtility.yyyyMMddHHmmssfff2Date(sStartTime), ClsUtility.yyyyMMddHHmmssfff2Date(sEndTime))
 
         sRecID = Mid(sStartTime, 1, 8)

@@ -57,12 +57,13 @@ Public Class ClsRecords
                 myLine = GenerateRecInfoLine(recinfo.RecName, recinfo.RecDate, recinfo.RecStartTime, recinfo.RecEndTime, recinfo.RecDuration, recinfo.RecFileSize, recinfo.RecFilePath)
             Catch ex As Exception
                 Dim exMessage As String = ex.Message
+                Continue For
             End Try
 
             myLines(index) = myLine
         Next
         ' 文件流写入数据
-        NorneTia.ClsFileStream.WriteLines(recInfoFile, myLines, True, Nothing, 1048576)
+        NorneTia.ClsFileStream.WriteLines(recInfoFile, myLines.Where(Function(l) l IsNot Nothing), True, Nothing, 1048576)
         Return True
     End Function
 
