@@ -353,4 +353,15 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ''' <summary>The super user's OK with the SDK's file size box left blank still runs to its end.</summary>
+    <Fact>
+    Public Sub SuperUsersConfigOKWithABlankFileSizeRunsToItsEnd()
+        Using frm As FrmMain = NewMainWindow(superUser:=True)
+            frm.TmrMain.Stop()
+            frm.CtlConfig1.CTxtFileSize.Text = ""
+            Click(frm.CtlConfig1.BtnOK)
+            Assert.Equal(G_LangWK.GetUnit("forms").GetUnit("FrmMain").GetUnit("msgs").GetUnit("020").GetText(), frm.TsslblMsg.Text)
+        End Using
+    End Sub
+
 End Class

@@ -34,6 +34,8 @@ Partial Public Class CtlConfig
                 CCboGPSPorts.AddItem(_mObj.GetPropertyValue("Caption"), _gpsPortName, -1)
                 Exit For
             Next
+            _collection.Dispose()
+            _query.Dispose()
 
             _index += 1
         Loop
@@ -118,6 +120,7 @@ Partial Public Class CtlConfig
         Dim _ptrGeneralCfg As IntPtr = Marshal.AllocHGlobal(_dwSize)
         Dim _ret As Boolean = ClsHCNet.NET_DVR_GetSDKLocalCfg(17, _ptrGeneralCfg)
         _lpGeneralCfg = Marshal.PtrToStructure(_ptrGeneralCfg, GetType(ClsHCNet.NET_DVR_LOCAL_GENERAL_CFG))
+        Marshal.FreeHGlobal(_ptrGeneralCfg)
 
         With CCboExceptionCbDirectly
             .Items.Clear()
@@ -167,26 +170,36 @@ Partial Public Class CtlConfig
         Dim _dwSize As Integer = Marshal.SizeOf(GetType(ClsHCNet.NET_DVR_LOCAL_GENERAL_CFG))
         Dim _lpGeneralCfg As New ClsHCNet.NET_DVR_LOCAL_GENERAL_CFG
         Dim _ptrGeneralCfg As IntPtr = Marshal.AllocHGlobal(_dwSize)
-        Dim _ret As Boolean = ClsHCNet.NET_DVR_GetSDKLocalCfg(17, _ptrGeneralCfg)
-        _lpGeneralCfg = Marshal.PtrToStructure(_ptrGeneralCfg, GetType(ClsHCNet.NET_DVR_LOCAL_GENERAL_CFG))
+        Try
+            Dim _ret As Boolean = ClsHCNet.NET_DVR_GetSDKLocalCfg(17, _ptrGeneralCfg)
+            If Not _ret Then
+                Return False
+            End If
+            _lpGeneralCfg = Marshal.PtrToStructure(_ptrGeneralCfg, GetType(ClsHCNet.NET_DVR_LOCAL_GENERAL_CFG))
 
-        _lpGeneralCfg.byExceptionCbDirectly = CCboExceptionCbDirectly.SelectedValue
-        _lpGeneralCfg.byNotSplitRecordFile = CCboNotSplitRecordFile.SelectedValue
-        _lpGeneralCfg.byResumeUpgradeEnable = CCboResumeUpgradeEnable.SelectedValue
-        _lpGeneralCfg.byAlarmJsonPictureSeparate = CCboAlarmJsonPictureSeparate.SelectedValue
-        ' The text boxes are converted implicitly, so a blank or non-numeric entry throws here
-        ' before anything is sent to the SDK.
-        _lpGeneralCfg.i64FileSize = CTxtFileSize.Text
-        _lpGeneralCfg.dwResumeUpgradeTimeout = CTxtResumeUpgradeTimeout.Text
+            _lpGeneralCfg.byExceptionCbDirectly = CCboExceptionCbDirectly.SelectedValue
+            _lpGeneralCfg.byNotSplitRecordFile = CCboNotSplitRecordFile.SelectedValue
+            _lpGeneralCfg.byResumeUpgradeEnable = CCboResumeUpgradeEnable.SelectedValue
+            _lpGeneralCfg.byAlarmJsonPictureSeparate = CCboAlarmJsonPictureSeparate.SelectedValue
+            ' The text boxes are converted implicitly, so a blank or non-numeric entry throws here
+            ' before anything is sent to the SDK.
+            _lpGeneralCfg.i64FileSize = CTxtFileSize.Text
+            _lpGeneralCfg.dwResumeUpgradeTimeout = CTxtResumeUpgradeTimeout.Text
 
-        Marshal.StructureToPtr(_lpGeneralCfg, _ptrGeneralCfg, False)
-        _ret = ClsHCNet.NET_DVR_SetSDKLocalCfg(17, _ptrGeneralCfg)
-        ' Reloading after a successful write makes the panel show the values the SDK now reports,
-        ' not just what was typed.
-        If _ret Then
-            LoadLocalGeneralCfg()
-        End If
-        Return _ret
+            Marshal.StructureToPtr(_lpGeneralCfg, _ptrGeneralCfg, False)
+            _ret = ClsHCNet.NET_DVR_SetSDKLocalCfg(17, _ptrGeneralCfg)
+            ' Reloading after a successful write makes the panel show the values the SDK now reports,
+            ' not just what was typed.
+            If _ret Then
+                LoadLocalGeneralCfg()
+            End If
+            Return _ret
+        Catch ex As Exception
+            G_Log.WriteLog("SetLocalGeneralCfg Exception:" & ex.Message)
+            Return False
+        Finally
+            Marshal.FreeHGlobal(_ptrGeneralCfg)
+        End Try
     End Function
 
     Private Sub BtnPictureBrowse_Click(sender As Object, e As EventArgs) Handles BtnPictureBrowse.Click
@@ -439,6 +452,7 @@ Partial Public Class CtlConfig
             End If
         End If
         If ExistsFile(_nFile) Then
+            _dlg.InitialDirectory = New FileInfo(_nFile).DirectoryName
             _dlg.FileName = New FileInfo(_nFile).Name
         Else
             _dlg.InitialDirectory = _BakPath
