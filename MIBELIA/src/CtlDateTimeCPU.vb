@@ -99,7 +99,7 @@ Public Class CtlDateTimeCPU
                 For Each oDriveInfo As IO.DriveInfo In AllDrive
                     ' Disks lists drive names each followed by "|", so a drive counts only if its
                     ' full name, such as "C:\", appears with the separator.
-                    If G_Config.Disks.IndexOf(oDriveInfo.Name & "|") >= 0 Then
+                    If G_Config.Disks.IndexOf(oDriveInfo.Name & "|") >= 0 AndAlso oDriveInfo.IsReady Then
                         TotalDisk += oDriveInfo.TotalSize
                         UsedDisk += (oDriveInfo.TotalSize - oDriveInfo.AvailableFreeSpace)
                         FreeDisk += oDriveInfo.AvailableFreeSpace
@@ -152,7 +152,7 @@ Public Class CtlDateTimeCPU
             ' bars as they were.
             e.Result = rets
         Catch ex As Exception
-
+            If G_Log IsNot Nothing Then G_Log.WriteLog(Me.Name & ".UpdateBW_DoWork:" & ex.Message)
         End Try
 
     End Sub
