@@ -473,4 +473,22 @@ Public Class MonitorTests
         Assert.False(talk.Checked)
     End Sub
 
+    ''' <summary>The camera's configuration page with PPPoE on: a user name applied, then a shorter one;
+    ''' the camera holds the shorter one as entered.</summary>
+    <Fact>
+    Public Sub DeviceConfigAppliesAShorterPPPoEUserAsEntered()
+        Using cfg As New CtlDeviceConfig(), dialogs As New Dialogs()
+            cfg.Init()
+            cfg.LoginID = m_Dev.LoginID
+            cfg.CtlDeviceNetwork1.ChkPPPoE.Checked = True
+            For Each user In {"dialup-yard", "gate"}
+                cfg.CtlDeviceNetwork1.Controls.Find("CTxtPPPoEUserID", True).First().Text = user
+                MainWindowTests.Click(cfg.BtnApply)
+            Next
+        End Using
+        Dim doc As New XmlDocument()
+        doc.Load(m_Devices)
+        Assert.Equal("gate", CType(doc.SelectSingleNode("//device[@name='Gate PTZ']"), XmlElement).GetAttribute("pppoeUser"))
+    End Sub
+
 End Class

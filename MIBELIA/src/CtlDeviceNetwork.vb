@@ -35,7 +35,7 @@ Public Class CtlDeviceNetwork
 
             End If
 
-            Me.ChkDHCP.Checked = devInfo.ONVIF.DeviceManagement.NetworkInterfaces.IPv4.DHCP
+            Me.CChkDHCP.Checked = devInfo.ONVIF.DeviceManagement.NetworkInterfaces.IPv4.DHCP
             CTxtIPv4Address.Text = devInfo.ONVIF.DeviceManagement.NetworkInterfaces.IPv4.Address
             CTxtIPv4SubnetMask.Text = ""
             CTxtIPv4DefaultGateway.Text = devInfo.ONVIF.DeviceManagement.NetworkGateway.IPv4Address
@@ -122,7 +122,7 @@ Public Class CtlDeviceNetwork
 
             If m_NetworkConfig.struPPPoE.dwPPPOE = 1 Then
                 ChkPPPoE.Checked = True
-                CTxtPPPoEUserID.Text = System.Text.Encoding.UTF8.GetString(Me.m_NetworkConfig.struPPPoE.sPPPoEUser)
+                CTxtPPPoEUserID.Text = System.Text.Encoding.Default.GetString(Me.m_NetworkConfig.struPPPoE.sPPPoEUser)
                 CTxtPPPoEPassword.Text = m_NetworkConfig.struPPPoE.sPPPoEPassword
                 DeviceNetworkReadOnly(True)
             Else
@@ -178,6 +178,7 @@ Public Class CtlDeviceNetwork
         If ChkPPPoE.Checked Then
             m_NetworkConfig.struPPPoE.dwPPPOE = 1
             Dim sValue As Byte() = System.Text.Encoding.Default.GetBytes(CTxtPPPoEUserID.Text)
+            Array.Clear(m_NetworkConfig.struPPPoE.sPPPoEUser, 0, m_NetworkConfig.struPPPoE.sPPPoEUser.Length)
             sValue.CopyTo(m_NetworkConfig.struPPPoE.sPPPoEUser, 0)
             m_NetworkConfig.struPPPoE.sPPPoEPassword = CTxtPPPoEPassword.Text
         Else
