@@ -20,7 +20,7 @@ Public Class CtlDeviceXML
         struInput.dwInBufferSize = dwRequestParamsLen
 
         Dim struOutput As ClsHCNet.NET_DVR_XML_CONFIG_OUTPUT = New ClsHCNet.NET_DVR_XML_CONFIG_OUTPUT()
-        struOutput.dwSize = System.Convert.ToUInt32(System.Runtime.InteropServices.Marshal.SizeOf(struInput))
+        struOutput.dwSize = System.Convert.ToUInt32(System.Runtime.InteropServices.Marshal.SizeOf(struOutput))
         ' The size given here must equal dwOutBufferSize: 3 * 1024 * 1024 = 3,145,728 bytes.
         struOutput.lpOutBuffer = Runtime.InteropServices.Marshal.AllocHGlobal(3 * 1024 * 1024)
         struOutput.dwOutBufferSize = 3 * 1024 * 1024
@@ -34,12 +34,13 @@ Public Class CtlDeviceXML
         End If
 
         Dim strOutputXML As String = Runtime.InteropServices.Marshal.PtrToStringAnsi(struOutput.lpOutBuffer)
-        ' The ASCII round trip turns every non-ASCII character into '?'.
-        CTxtOutputXML.Text = System.Text.Encoding.ASCII.GetString(System.Text.Encoding.ASCII.GetBytes(strOutputXML))
+        ' The output text is shown as read from the buffer.
+        CTxtOutputXML.Text = strOutputXML
         CTxtStatusXML.Text = Runtime.InteropServices.Marshal.PtrToStringAnsi(struOutput.lpStatusBuffer)
 
         ' Freeing has to wait until the output and status text are copied above.
         Runtime.InteropServices.Marshal.FreeHGlobal(struInput.lpRequestUrl)
+        Runtime.InteropServices.Marshal.FreeHGlobal(struInput.lpInBuffer)
         Runtime.InteropServices.Marshal.FreeHGlobal(struOutput.lpOutBuffer)
         Runtime.InteropServices.Marshal.FreeHGlobal(struOutput.lpStatusBuffer)
 
