@@ -206,7 +206,19 @@ Partial Public Class CtlICamFeatures
 
         ' The aid tabs are hidden while they are rebuilt and shown again at the end on every path.
         Me.TabAids.Visible = False
+        If m_CtlAids IsNot Nothing Then
+            For Each oldAid As CtlAid In m_CtlAids.Values
+                RemoveHandler oldAid.AidSetUpEvent, AddressOf Me.CtlAid_AidSetUpEvent
+            Next
+        End If
+        Dim oldPages As New List(Of Control)
+        For Each oldPage As Control In Me.TabAids.Controls
+            oldPages.Add(oldPage)
+        Next
         Me.TabAids.Controls.Clear()
+        For Each oldPage As Control In oldPages
+            oldPage.Dispose()
+        Next
         m_CtlAids = New Dictionary(Of String, CtlAid)
 
         If Me.m_DeviceInfo IsNot Nothing Then
