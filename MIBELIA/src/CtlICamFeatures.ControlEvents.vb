@@ -179,7 +179,7 @@ Partial Public Class CtlICamFeatures
                 ' VB "/" gives a Double, which is rounded when stored in an Integer. For example,
                 ' a main form 1025 wide gives 112.5, which becomes nX 112.
                 Dim nX As Integer = (G_FormMain.Width - 800) / 2
-                Dim nY As Integer = (G_FormMain.Height - 800) / 2
+                Dim nY As Integer = (G_FormMain.Height - 600) / 2
                 ' The feature form is disabled while the device dialog runs and enabled again
                 ' after the call returns.
                 m_DeviceInfo.ICAMFeatureForm.Enabled = False
@@ -201,6 +201,7 @@ Partial Public Class CtlICamFeatures
                 form.DeviceInfo = m_DeviceInfo
                 form.SetLang()
                 form.ShowDialog(G_FormMain)
+                form.Dispose()
                 m_DeviceInfo.ICAMFeatureForm.Enabled = True
             Case ClsICamCtrl.UserSetControlEnum.UserSetSave.ToString
                 ' The selector is found by name, not by reference: its key is the button's
@@ -387,7 +388,7 @@ Partial Public Class CtlICamFeatures
                             ' Item captions are keyed by feature name and the item's Value,
                             ' matching the keys built in SetLang.
                             If Not m_LangFeature.ContainsKey(sFeatureName & "_" & item.Value) Then
-                                If lang.ContainsUnitName(sFeatureName & "_" & item.Value) Then
+                                If lang.ContainsUnitName(sFeatureName) AndAlso lang.GetUnit(sFeatureName).ContainsUnitName(item.Value) Then
                                     m_LangFeature.Add(sFeatureName & "_" & item.Value, lang.GetUnit(sFeatureName).GetUnit(item.Value).GetText())
                                 End If
                             End If
