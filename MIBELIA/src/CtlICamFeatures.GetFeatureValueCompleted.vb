@@ -29,7 +29,7 @@ Partial Public Class CtlICamFeatures
 							' Stays False when the feature has no entry in m_FeatureAccessMode.
 							Dim blnIsReadOnly As Boolean
 							If (m_FeatureAccessMode).ContainsKey(tmpName) = True Then
-								Select Case tmpNode.FeatureAccessMode
+								Select Case m_FeatureAccessMode(tmpName)
 									Case ClsICamCtrl.FeatureAccessModeEnum.IsReadOnly
 										blnIsReadOnly = True
 									Case Else
