@@ -48,13 +48,19 @@ Public Class CtlImage
     Public ReadOnly Property CroppedImage As Image
         Get
             ' Converting to Bgr keeps three channels, so any alpha in the source is dropped.
-            Dim sourceImage As Image(Of Bgr, Byte) = New Bitmap(PicImage.Image).ToImage(Of Bgr, Byte)()
-            Dim rect As New Rectangle(
-                CInt(CDbl((LblX1.Left + 2)) / PicImage.Width * sourceImage.Mat.Width),
-                CInt(CDbl((LblY1.Top + 2)) / PicImage.Height * sourceImage.Mat.Height),
-                CInt(CDbl((LblX1.Width - 4)) / PicImage.Width * sourceImage.Mat.Width),
-                CInt(CDbl((LblY1.Height - 4)) / PicImage.Height * sourceImage.Mat.Height))
-            Return sourceImage.Copy(rect).ToBitmap()
+            Using sourceBitmap As New Bitmap(PicImage.Image)
+                Using sourceImage As Image(Of Bgr, Byte) = sourceBitmap.ToImage(Of Bgr, Byte)()
+                    Dim rect As New Rectangle(
+                        CInt(CDbl((LblX1.Left + 2)) / PicImage.Width * sourceImage.Mat.Width),
+                        CInt(CDbl((LblY1.Top + 2)) / PicImage.Height * sourceImage.Mat.Height),
+                        CInt(CDbl((LblX1.Width - 4)) / PicImage.Width * sourceImage.Mat.Width),
+                        CInt(CDbl((LblY1.Height - 4)) / PicImage.Height * sourceImage.Mat.Height))
+                    If rect.Width <= 0 OrElse rect.Height <= 0 Then Return Nothing
+                    Using croppedPart As Image(Of Bgr, Byte) = sourceImage.Copy(rect)
+                        Return croppedPart.ToBitmap()
+                    End Using
+                End Using
+            End Using
         End Get
     End Property
     Public Property FileName As String
@@ -210,7 +216,7 @@ Public Class CtlImage
         Dim openFileBox As New OpenFileDialog
         Dim filter As String
         ' The filter is made of "label|patterns" pairs, with patterns separated by ";".
-        filter = "BMP|*.bmp;*dip"
+        filter = "BMP|*.bmp;*.dib"
         filter &= "|JPEG|*.jpg;*.jpeg;*.jpe;*.jfif"
         filter &= "|GIF|*.gif"
         filter &= "|TIFF|*.tif;*tiff"
@@ -218,7 +224,7 @@ Public Class CtlImage
         filter &= "|ICO|*.ico"
         filter &= "|HEIC|*.heic;*hif"
         filter &= "|WEBP|*.webp"
-        filter &= "|All Image Files|*.jpg;*.jpeg;*.jpe;*.jfif;*.bmp;*dip;*.gif;*.tif;*tiff;*.png;*.ico;*.heic;*hif;*.webp"
+        filter &= "|All Image Files|*.jpg;*.jpeg;*.jpe;*.jfif;*.bmp;*.dib;*.gif;*.tif;*tiff;*.png;*.ico;*.heic;*hif;*.webp"
         filter &= "|All Files|*.*"
         openFileBox.Title = TsmiOpen.Text
         openFileBox.Filter = filter
@@ -246,7 +252,7 @@ Public Class CtlImage
     Private Sub TsmiOpen_Click(sender As Object, e As EventArgs) Handles TsmiOpen.Click
         Dim openFileBox As New OpenFileDialog
         Dim filter As String
-        filter = "BMP|*.bmp;*dip"
+        filter = "BMP|*.bmp;*.dib"
         filter &= "|JPEG|*.jpg;*.jpeg;*.jpe;*.jfif"
         filter &= "|GIF|*.gif"
         filter &= "|TIFF|*.tif;*tiff"
@@ -254,15 +260,21 @@ Public Class CtlImage
         filter &= "|ICO|*.ico"
         filter &= "|HEIC|*.heic;*hif"
         filter &= "|WEBP|*.webp"
-        filter &= "|All Image Files|*.jpg;*.jpeg;*.jpe;*.jfif;*.bmp;*dip;*.gif;*.tif;*tiff;*.png;*.ico;*.heic;*hif;*.webp"
+        filter &= "|All Image Files|*.jpg;*.jpeg;*.jpe;*.jfif;*.bmp;*.dib;*.gif;*.tif;*tiff;*.png;*.ico;*.heic;*hif;*.webp"
         filter &= "|All Files|*.*"
         openFileBox.Title = TsmiOpen.Text
         openFileBox.Filter = filter
         openFileBox.FilterIndex = 9
         openFileBox.RestoreDirectory = True
         If openFileBox.ShowDialog(Me) = DialogResult.OK Then
-            FileName = openFileBox.FileName
-            Image = Image.FromFile(openFileBox.FileName)
+            Try
+                Dim previousImage As Image = PicImage.Image
+                Image = Image.FromFile(openFileBox.FileName)
+                FileName = openFileBox.FileName
+                If previousImage IsNot Nothing Then previousImage.Dispose()
+            Catch ex As Exception When TypeOf ex Is OutOfMemoryException OrElse TypeOf ex Is System.IO.IOException OrElse TypeOf ex Is ArgumentException
+                MessageBox.Show(Me, ex.Message, TsmiOpen.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End Try
         Else
             'Nothing
         End If
@@ -375,6 +387,7 @@ Public Class CtlImage
                 Dim p2 As Point = CType(TmrCrop.Tag, Point)
                 Dim dX As Integer = p2.X - p1.X
                 Dim dY As Integer = p2.Y - p1.Y
+                TmrCrop.Tag = p1
                 ' LblX2.Tag holds the grabbed label, which was set in LblX1_MouseDown.
                 Select Case (TryCast((LblX2.Tag), Label)).Name
                     Case LblX1.Name, LblDrawT.Name
@@ -587,7 +600,9 @@ Public Class CtlImage
         RaiseEvent StitchButtonClickEvent(ImageIndex)
     End Sub
     Private Sub TsmiClose_Click(sender As Object, e As EventArgs) Handles TsmiClose.Click
+        Dim previousImage As Image = PicImage.Image
         PicImage.Image = Nothing
+        If previousImage IsNot Nothing Then previousImage.Dispose()
     End Sub
     ''' <summary>
     ''' The button strip shows only when there is an image and no crop is in progress.
@@ -623,6 +638,7 @@ Public Class CtlImage
             m_IsDragging = True
             ' Stores the grab point and the grabbed label for TmrCrop_Tick.
             LblX1.Tag = e.Location
+            TmrCrop.Tag = e.Location
             LblX2.Tag = sender
             TmrCrop.Start()
         End If
