@@ -57,8 +57,11 @@ Public Class CtlImageColor
         Dim lpSaturationValue As UInteger = Nothing
         Dim lpHueValue As UInteger = Nothing
 
-        ClsHCNet.NET_DVR_ClientGetVideoEffect(PlayHandle, lpBrightValue, lpContrastValue,
-                                     lpSaturationValue, lpHueValue)
+        If Not ClsHCNet.NET_DVR_ClientGetVideoEffect(PlayHandle, lpBrightValue, lpContrastValue,
+                                     lpSaturationValue, lpHueValue) Then
+            e.Result = Nothing
+            Exit Sub
+        End If
         ' Order is brightness, contrast, saturation, hue; RunWorkerCompleted reads the values back
         ' by these indexes.
         e.Result = New UInteger() {lpBrightValue, lpContrastValue, lpSaturationValue, lpHueValue}
@@ -66,6 +69,9 @@ Public Class CtlImageColor
 
     Private Sub m_VideoEffectBW_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles m_VideoEffectBW.RunWorkerCompleted
         '获取返回数值
+        If e.Result Is Nothing Then
+            Exit Sub
+        End If
         Dim m_VideoEffect As Integer() = e.Result
         Dim lpBrightValue As Integer = m_VideoEffect(0)
         Dim lpContrastValue As Integer = m_VideoEffect(1)
@@ -205,16 +211,24 @@ Public Class CtlImageColor
 
         'MouseEnter，使用加粗
         Dim lbl As Label = TryCast(sender, Label)
-        Dim newFont As New Drawing.Font(lbl.Font, FontStyle.Bold)
+        Dim oldFont As Drawing.Font = lbl.Font
+        Dim newFont As New Drawing.Font(oldFont, FontStyle.Bold)
         lbl.Font = newFont
+        If lbl.Parent Is Nothing OrElse oldFont IsNot lbl.Parent.Font Then
+            oldFont.Dispose()
+        End If
     End Sub
 
     Private Sub LblBrightnessUp_MouseLeave(sender As Object, e As EventArgs) Handles LblSaturationUp.MouseLeave, LblSaturationDown.MouseLeave, LblContrastUp.MouseLeave, LblContrastDown.MouseLeave, LblToneUp.MouseLeave, LblToneDown.MouseLeave, LblBrightnessUp.MouseLeave, LblBrightnessDown.MouseLeave
 
         '一个新的Font变量，设置为常规
         Dim lbl As Label = TryCast(sender, Label)
-        Dim newFont As New Drawing.Font(lbl.Font, FontStyle.Regular)
+        Dim oldFont As Drawing.Font = lbl.Font
+        Dim newFont As New Drawing.Font(oldFont, FontStyle.Regular)
         lbl.Font = newFont
+        If lbl.Parent Is Nothing OrElse oldFont IsNot lbl.Parent.Font Then
+            oldFont.Dispose()
+        End If
     End Sub
 
     Private Sub LblBrightnessUp_MouseDown(sender As Object, e As EventArgs) Handles LblSaturationUp.MouseDown, LblContrastUp.MouseDown, LblBrightnessUp.MouseDown, LblToneUp.MouseDown
