@@ -118,7 +118,7 @@ Public Class CtlImages
                 m_Images(0).Visible = True
             ' Only these square counts are laid out. Any other count leaves every tile hidden
             ' after the loop above.
-            Case 4, 9, 16, 25, 36, 64
+            Case 4, 9, 16, 25, 36, 49, 64
                 s = CInt(Math.Sqrt(ImageCount))
                 ' Subtract s so the s gap pixels fit inside the usable width before dividing it
                 ' among the columns.
