@@ -135,6 +135,8 @@ Public Class CtlIndCamPara
     Private Sub GetTriggerMode()
         Dim e_stParam As New ClsMvCamCtrl.MVCC_ENUMVALUE
         Dim nRet As Integer = m_DeviceInfo.ICam.GetEnumValue("TriggerMode", e_stParam)
+        ChkSoftware.Checked = False
+        BtnTrigger.Enabled = False
 
         If (nRet = ClsMvCamCtrl.MV_OK) Then
             If (1UI = e_stParam.nCurValue) Then
@@ -144,8 +146,8 @@ Public Class CtlIndCamPara
                 nRet = m_DeviceInfo.ICam.GetEnumValue("TriggerSource", e_stParam)
 
                 If (nRet = ClsMvCamCtrl.MV_OK) Then
-                    ' Only TriggerSource value 7 ticks ChkSoftware. This code only ever turns
-                    ' ChkSoftware and BtnTrigger on.
+                    ' Only TriggerSource value 7 ticks ChkSoftware. ChkSoftware and BtnTrigger
+                    ' are cleared above before the trigger mode is checked.
                     If (7UI = e_stParam.nCurValue) Then
                         ChkSoftware.Checked = True
 
