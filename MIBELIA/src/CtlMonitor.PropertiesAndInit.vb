@@ -77,7 +77,7 @@ Partial Public Class CtlMonitor
             Return ChkMonitor.Checked
         End Get
         Set(ByVal value As Boolean)
-            ChkMonitor.Checked = False
+            ChkMonitor.Checked = value
         End Set
     End Property
 
