@@ -18,6 +18,7 @@ Partial Public Class CtlMonitor
         Dim FrameInfo As New ClsICamCtrl.ICamFrameInfoStructure
         Dim PicInfo As New ClsPictures.PictureInfoStructure
         Dim TmSpanShow As New Stopwatch()
+        Dim BufHeld As Boolean = False
         TmSpanShow.Start()
         ' Runs until ConnectRealPlay sets m_PlayHandle below 0 or the device info is cleared.
         ' GetImageBuffer waits at most 1000 ms, so the exit is seen within about a second.
@@ -28,6 +29,7 @@ Partial Public Class CtlMonitor
                 FrameInfo = New ClsICamCtrl.ICamFrameInfoStructure
                 PicInfo = New ClsPictures.PictureInfoStructure
                 nRet = m_DevInfo.ICam.GetImageBuffer(FrameInfo, 1000)
+                BufHeld = True
                 If nRet = ClsMvCamCtrl.MV_OK Then
                     '有影像才進行處理
                     If m_IsPicNSaving OrElse m_IsPicHSaving Then m_ICamCaptured += 1
@@ -98,6 +100,8 @@ Partial Public Class CtlMonitor
                                 ' If pre-event saving was stopped during the flush, this frame is
                                 ' not appended.
                                 If Not m_IsPicHSaving Then
+                                    BufHeld = False
+                                    m_DevInfo.ICam.FreeImageBuffer(FrameInfo)
                                     Continue While
                                 End If
                             End If
@@ -158,12 +162,18 @@ Partial Public Class CtlMonitor
                 End If
                 '釋放緩衝
                 '========
+                BufHeld = False
                 m_DevInfo.ICam.FreeImageBuffer(FrameInfo)
 
             Catch ex As Exception
                 ' Exceptions are caught per frame so a single bad frame does not end the grab
                 ' loop.
                 Dim Msg As String = ex.Message
+                Trace.WriteLine(Msg)
+                If BufHeld AndAlso Not m_DevInfo Is Nothing Then
+                    BufHeld = False
+                    m_DevInfo.ICam.FreeImageBuffer(FrameInfo)
+                End If
             End Try
         End While
     End Sub
@@ -618,11 +628,13 @@ Partial Public Class CtlMonitor
         ClientInfo.byPreviewMode = 0
 
         Dim contextIntPtr As IntPtr
-        If m_IsDelayPreviewing AndAlso m_RealData Is Nothing Then
-            m_DelayPreviewQueue = New ConcurrentQueue(Of RealDataCallBackStructure)
-            ' The delegate is kept in a field so it stays alive while native code can still call
-            ' it.
-            m_RealData = AddressOf RealDataCallBack
+        If m_IsDelayPreviewing Then
+            If m_RealData Is Nothing Then
+                m_DelayPreviewQueue = New ConcurrentQueue(Of RealDataCallBackStructure)
+                ' The delegate is kept in a field so it stays alive while native code can still call
+                ' it.
+                m_RealData = AddressOf RealDataCallBack
+            End If
         Else
             m_RealData = Nothing
         End If
