@@ -167,7 +167,7 @@ Partial Public Class CtlMonitor
             ElseIf UCase(osd.TextString.Type) = UCase("Time") Then
                 Me.m_CChkOSDTime.Value = osd.TextString.TimeFormat
                 Me.m_CChkOSDTime.Checked = isChecked
-                Me.m_CChkOSDTime.Left = CInt((1 + osd.Position.Pos.x) / 2 * Me.Width) - Me.m_CChkOSDDate.CaptionLWidth
+                Me.m_CChkOSDTime.Left = CInt((1 + osd.Position.Pos.x) / 2 * Me.Width) - Me.m_CChkOSDTime.CaptionLWidth
                 Me.m_CChkOSDTime.Top = CInt((1 - osd.Position.Pos.y) / 2 * Me.Height)
                 Me.m_CChkOSDTime.Tag = osd
                 Me.m_CChkOSDDate.Value = osd.TextString.DateFormat
@@ -382,9 +382,13 @@ Partial Public Class CtlMonitor
             If lRealHandle = 0 Then
                 ' lRealHandle values 0 to 3 select what is drawn. Any other value draws nothing
                 ' but still disposes the resources.
-                myg.DrawString("Novel RPS", New Font("黑体", 18, FontStyle.Italic Or FontStyle.Bold), myBrush, New Point(100, 75))
+                Using osdFont As New Font("黑体", 18, FontStyle.Italic Or FontStyle.Bold)
+                    myg.DrawString("Novel RPS", osdFont, myBrush, New Point(100, 75))
+                End Using
             ElseIf 1 = lRealHandle Then
-                myg.DrawString("Novel RPS", New Font("黑体", 18, FontStyle.Italic Or FontStyle.Bold), myBrush, New Point(100, 75))
+                Using osdFont As New Font("黑体", 18, FontStyle.Italic Or FontStyle.Bold)
+                    myg.DrawString("Novel RPS", osdFont, myBrush, New Point(100, 75))
+                End Using
             ElseIf 2 = lRealHandle Then
                 myg.DrawRectangle(myPen, myRect)
             ElseIf 3 = lRealHandle Then
@@ -482,6 +486,9 @@ Partial Public Class CtlMonitor
                     message = Replace(Replace(G_LangWK.GetUnit("controls").GetUnit("ctlmonitor").GetUnit("msgs").GetUnit("002").GetText(), "#x1#", G_Config.PictureFormat), "#x2#", strFile)
                 Else
                     message = ClsPlayCtrl.PlayM4_GetLastErrorMsg(m_PlayerPort)
+                    Marshal.FreeHGlobal(captureBuffer)
+                    RaiseEvent MonitorPictureCapturedEvent(strPath, message)
+                    Return
                 End If
 
                 fileStream = New IO.FileStream(strFile, IO.FileMode.Create)

@@ -130,10 +130,10 @@ Partial Public Class CtlMonitor
                     ' date control is placed to its left. Otherwise the position is the date
                     ' control's and time follows it.
                     If UCase(pOSD.TextString.Type) = UCase("Time") Then
-                        ' ONVIF positions run -1..1 with Y pointing up. Width 800, CaptionLWidth
-                        ' 10, X=-0.5 gives Left = 200 - 10 = 190. Y=0.5 with Height 600 gives Top
-                        ' 150.
-                        m_CChkOSDTime.Left = CInt((1 + pOSD.Position.Pos.X) / 2 * Me.Width) - pCtl.CaptionLWidth
+                        ' ONVIF positions run -1..1 with Y pointing up. Width 800, X=-0.5 gives
+                        ' Left = 200 (the time box has no left grip). Y=0.5 with Height 600 gives
+                        ' Top 150.
+                        m_CChkOSDTime.Left = CInt((1 + pOSD.Position.Pos.X) / 2 * Me.Width) - m_CChkOSDTime.CaptionLWidth
                         m_CChkOSDTime.Top = (1 - pOSD.Position.Pos.Y) / 2 * Me.Height
 
                         m_CChkOSDDate.Left = m_CChkOSDTime.Left - m_CChkOSDDate.Width
