@@ -613,10 +613,17 @@ Public Class CtlMonitorPoints
     End Sub
 
     Public Sub CloseMonitor(index As Integer, devInfo As ClsDBDevices.DBDeviceInfo)
-        ' Device nodes are searched only at the second and third level of the tree, and the first
+        ' Device nodes are searched in the three levels below the top of the tree, and the first
         ' node with a matching DeviceID gets the passed record as its Tag.
         For Each rootNode As TreeNode In TvMonitorPoints.Nodes
             For Each pointNode As TreeNode In rootNode.Nodes
+                If pointNode.Name.StartsWith(TreeNodeTypeEnum.Device.ToString) Then
+                    Dim pointDevice = DirectCast(pointNode.Tag, ClsDBDevices.DBDeviceInfo)
+                    If pointDevice.DeviceID = devInfo.DeviceID Then
+                        pointNode.Tag = devInfo
+                        Return
+                    End If
+                End If
                 For Each deviceNode As TreeNode In pointNode.Nodes
                     If deviceNode.Name.StartsWith(TreeNodeTypeEnum.Device.ToString) Then
                         Dim device = DirectCast(deviceNode.Tag, ClsDBDevices.DBDeviceInfo)
