@@ -216,6 +216,15 @@ Public Class CtlPlanActionInfo
       End If
     Next
 
+    ' Stored orders for presets without an icon file are not in the list, so they are kept as they were.
+    Dim storedorders As New ArrayList(Split(m_PlanAction.ActionOrder, ",").ToArray)
+    For Each presetinfo As ClsDBPresets.DBPresetInfo In G_Presets.Presets
+      Dim presetimagepath As String = Application.StartupPath & "\data\icons" & "\preset_" & presetinfo.PresetImage & ".png"
+      If Not ExistsFile(presetimagepath) AndAlso storedorders.Contains(CStr(presetinfo.PresetValue)) Then
+        orderstr &= presetinfo.PresetValue & ","
+      End If
+    Next
+
     ' Drops the trailing comma. E.g. "1,3," becomes "1,3".
     If orderstr.Length > 0 Then
       orderstr = Mid(orderstr, 1, orderstr.Length - 1)
