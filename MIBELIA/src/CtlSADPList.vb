@@ -838,6 +838,7 @@ Public Class CtlSADPList
 
         ' Assigning a new form to the WithEvents field moves the DeviceModifiedEvent handler to
         ' this instance, so each opening needs a fresh dialog.
+        If m_FrmSADPDeviceInfo IsNot Nothing Then m_FrmSADPDeviceInfo.Dispose()
         m_FrmSADPDeviceInfo = New FrmSADPDeviceInfo
         m_FrmSADPDeviceInfo.SetLang()
         m_FrmSADPDeviceInfo.LoadDeviceInfo(macAddress,
@@ -873,6 +874,7 @@ Public Class CtlSADPList
             ' Disabling first stops further ticks from running while SADPStart sleeps.
             TmrSADPList.Enabled = False
             m_AutoRefreshInterval = 0   '重置刷新时间
+            m_UpdateTime = Format(Now, "yyyyMMddHHmmss")    '更新时间 作为标记用 此步骤失败将一直存在在列表中
             SADPStart()
             EnumDevices()
             RaiseEvent AidSearchEvent()
