@@ -1045,6 +1045,7 @@ Public Class CtlStoragePlan
             dgvr.Cells(PlanDateColumnEnum.PlanDate.ToString).Value = Format(NorneTia.ClsUtility.yyyyMMdd2Date(plandate.PlanDate), "yyyy/MM/dd")
             dgvr.Cells(PlanDateColumnEnum.PlanDateStatus.ToString).Value = (plandate.PlanDateStatus Mod 10 <> 0)
             dgvr.Tag = plandate
+            LoadPlanActions()
             CDgvPlans.AllowEdit = True
             CDgvPlans.AllowDisplayInput = True
         End If
@@ -1284,6 +1285,9 @@ Public Class CtlStoragePlan
                 UpdatePlanDateStatus(dgvr, False)
             End If
         Next
+        If CDgvPlanDates.SelectedRows.Count > 0 Then
+            SetPlanDateStatus(CType(CDgvPlanDates.SelectedRows(0).Tag, ClsPlanDates.PlanDateInfo).PlanDateStatus)
+        End If
         ' One save covers every row changed above.
         SyncLock G_Plans
             G_Plans.PlanDates.SavePlanDates()
