@@ -54,6 +54,6 @@ Public Class CtlSystemMenus
         ' Centres the panel horizontally. At the designer sizes, (109 - 72) / 2 = 18.5, and CInt
         ' rounds half to even, giving 18.
         PlSystemMenus.Left = CInt((Width - PlSystemMenus.Width) / 2)
-        PlSystemMenus.Height = 0
+        PlSystemMenus.Top = 0
     End Sub
 End Class
