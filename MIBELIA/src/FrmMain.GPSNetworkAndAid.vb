@@ -407,7 +407,7 @@ Partial Public Class FrmMain
             ' devids stops a camera shown in several checked monitors from getting the command
             ' more than once.
             For Each monitor As CtlMonitor In CtlMonitors1.CheckedMonitors
-                If monitor.Device.DeviceType = ClsDBDevices.DeviceTypeEnum.IPC AndAlso
+                If monitor.Device IsNot Nothing AndAlso monitor.Device.DeviceType = ClsDBDevices.DeviceTypeEnum.IPC AndAlso
                     monitor.PlayHandle >= 0 AndAlso
                     Not devids.Contains(monitor.Device.DeviceID) Then
                     devids.Add(monitor.Device.DeviceID)

@@ -313,7 +313,7 @@ Partial Public Class FrmMain
 
 
             If Not String.IsNullOrEmpty(OSD) Then
-                OSD = vbNewLine & OSD.Substring(0, OSD.Length - 1)
+                OSD = vbNewLine & OSD.Substring(0, OSD.Length - vbNewLine.Length)
                 m_OSDLog.WriteLog(OSD)
             End If
         End If
@@ -586,7 +586,7 @@ Partial Public Class FrmMain
             For Each mon In CtlMonitors1.CheckedMonitors
                 ' Several checked monitors may show the same device. The HashSet sends the command
                 ' once per DeviceID, and only to IPC monitors with a play handle of 0 or more.
-                If mon.Device.DeviceType = ClsDBDevices.DeviceTypeEnum.IPC AndAlso mon.PlayHandle >= 0 AndAlso Not devIds.Contains(mon.Device.DeviceID) Then
+                If mon.Device IsNot Nothing AndAlso mon.Device.DeviceType = ClsDBDevices.DeviceTypeEnum.IPC AndAlso mon.PlayHandle >= 0 AndAlso Not devIds.Contains(mon.Device.DeviceID) Then
                     devIds.Add(mon.Device.DeviceID)
                     mon.PTZPreset(presetIndex, presetAction)
                 End If
@@ -610,7 +610,7 @@ Partial Public Class FrmMain
 
             For Each mon In CtlMonitors1.CheckedMonitors
                 ' Same once-per-device rule as for presets.
-                If mon.Device.DeviceType = ClsDBDevices.DeviceTypeEnum.IPC AndAlso mon.PlayHandle >= 0 AndAlso Not devIds.Contains(mon.Device.DeviceID) Then
+                If mon.Device IsNot Nothing AndAlso mon.Device.DeviceType = ClsDBDevices.DeviceTypeEnum.IPC AndAlso mon.PlayHandle >= 0 AndAlso Not devIds.Contains(mon.Device.DeviceID) Then
                     devIds.Add(mon.Device.DeviceID)
                     mon.PTZCustomPreset(presetIndex)
                 End If
@@ -631,7 +631,7 @@ Partial Public Class FrmMain
             For Each mon In CtlMonitors1.CheckedMonitors
                 ' Same once-per-device rule. A stop command reaches the same set of monitors as
                 ' the start.
-                If mon.Device.DeviceType = ClsDBDevices.DeviceTypeEnum.IPC AndAlso mon.PlayHandle >= 0 AndAlso Not devIds.Contains(mon.Device.DeviceID) Then
+                If mon.Device IsNot Nothing AndAlso mon.Device.DeviceType = ClsDBDevices.DeviceTypeEnum.IPC AndAlso mon.PlayHandle >= 0 AndAlso Not devIds.Contains(mon.Device.DeviceID) Then
                     devIds.Add(mon.Device.DeviceID)
                     mon.PTZControl(ptzCmd, ptzStop, ptzSpeed)
                 End If
