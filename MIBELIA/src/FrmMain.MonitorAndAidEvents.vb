@@ -610,7 +610,6 @@ Partial Public Class FrmMain
         ' called at the end whatever the result.
         If result = 0 Then
             SysMsgBox("sucess!", MsgBoxStyle.Information, G_MSG_TITLE)
-            CtlMenus1.SelectedDevice.ICAMFeatureForm.UpgradeCompleted(mac, ip)
         ElseIf result = 1 Then
             SysMsgBox("校验错误!", MsgBoxStyle.Information, G_MSG_TITLE)
         ElseIf result = 2 Then
