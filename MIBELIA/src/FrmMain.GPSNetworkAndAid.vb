@@ -99,7 +99,7 @@ Partial Public Class FrmMain
                     ' next GPSStart.
                     m_LogTimeInterval = G_Config.LogTimeInterval
                 Else
-                    GPSStart()
+                    GPSStop()
                 End If
             Catch ex As Exception
                 G_Log.WriteLog(ex.Message)
@@ -117,6 +117,7 @@ Partial Public Class FrmMain
                 m_BWGPS.CancelAsync()
             End If
             While m_BWGPS.IsBusy
+                Application.DoEvents()
                 System.Threading.Thread.Sleep(50)
             End While
 
@@ -207,7 +208,7 @@ Partial Public Class FrmMain
         End Try
     End Sub 'End DoWork
     Private Sub m_BWNetwork_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles m_BWNetwork.RunWorkerCompleted
-        If Me.TmrMain.Enabled Then
+        If Me.TmrMain.Enabled AndAlso e.Result IsNot Nothing Then
             Dim devs As ClsDBDevices.DBDeviceInfo() = e.Result
             For n As Integer = 0 To devs.Length - 1
                 Dim dev As ClsDBDevices.DBDeviceInfo = devs(n)
@@ -435,7 +436,7 @@ Partial Public Class FrmMain
         Else
             ' With no checked monitors only the selected monitor is driven, and only if it is a
             ' playing IPC.
-            If CtlMonitors1.SelectedMonitor.Device IsNot Nothing AndAlso CtlMonitors1.SelectedMonitor.Device.DeviceType = ClsDBDevices.DeviceTypeEnum.IPC AndAlso Not (CtlMonitors1.SelectedMonitor.PlayHandle < 0) Then
+            If CtlMonitors1.SelectedMonitor IsNot Nothing AndAlso CtlMonitors1.SelectedMonitor.Device IsNot Nothing AndAlso CtlMonitors1.SelectedMonitor.Device.DeviceType = ClsDBDevices.DeviceTypeEnum.IPC AndAlso Not (CtlMonitors1.SelectedMonitor.PlayHandle < 0) Then
                 Select Case cmdvalue
                     Case 0
                         CtlMonitors1.SelectedMonitor.PTZControl(CtlPTZ.PTZCmdEnum.FocusNear, False, 1)
