@@ -619,13 +619,13 @@ Public Class ClsChinaVision
         frameinfo.bIsTrigger = CInt(strTran(7))
         frameinfo.uiTimeStamp = CInt(strTran(8))
         frameinfo.uiExpTime = CInt(strTran(9))
-        frameinfo.fAnalogGain = CInt(strTran(10))
+        frameinfo.fAnalogGain = CSng(strTran(10))
         frameinfo.iGamma = CInt(strTran(11))
         frameinfo.iContrast = CInt(strTran(12))
         frameinfo.iSaturation = CInt(strTran(13))
-        frameinfo.fRgain = CInt(strTran(14))
-        frameinfo.fGgain = CInt(strTran(15))
-        frameinfo.fBgain = CInt(strTran(16))
+        frameinfo.fRgain = CSng(strTran(14))
+        frameinfo.fGgain = CSng(strTran(15))
+        frameinfo.fBgain = CSng(strTran(16))
         ' The returned header is a value copy with no image buffer attached.
         GenerateFrameInfo = frameinfo
     End Function
@@ -1996,7 +1996,7 @@ Public Class ClsChinaVision
         Dim iRet As Integer
         ' ASCII encoding turns any non-ASCII character into '?'. The other wrappers in this class
         ' use the ANSI code page instead.
-        Dim pszCall() As Byte = System.Text.Encoding.ASCII.GetBytes(strCall)
+        Dim pszCall() As Byte = System.Text.Encoding.ASCII.GetBytes(strCall & vbNullChar)
         ' The reply buffer is 32 bytes. Its length is passed to the SDK as the limit, so longer
         ' replies cannot exceed it.
         Dim pszResult(31) As Byte
