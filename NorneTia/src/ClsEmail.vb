@@ -55,6 +55,7 @@ Public Class ClsEmail
             Return False
         Finally
             msg.Dispose()
+            sm.Dispose()
         End Try
     End Function
 
@@ -110,6 +111,8 @@ Public Class ClsEmail
             End If
         Catch
             CheckEmail = 3
+        Finally
+            oTCP.Close()
         End Try
     End Function
 
@@ -119,7 +122,7 @@ Public Class ClsEmail
         nCount = oStream.Read(bData, 0, 1024)
 
         If nCount > 0 Then
-            sResult = System.Text.ASCIIEncoding.ASCII.GetString(bData, 0, 1024)
+            sResult = System.Text.ASCIIEncoding.ASCII.GetString(bData, 0, nCount)
             GetData = sResult
         End If
     End Function
