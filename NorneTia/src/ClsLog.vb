@@ -7,6 +7,7 @@ Public Class ClsLog
     Private m_LogName As String
     Private m_LogQue As Queue(Of String)
     Private m_Writer As StreamWriter
+    Private m_Running As Boolean
 
     Private WithEvents m_BWLog As BackgroundWorker
 
@@ -42,12 +43,15 @@ Public Class ClsLog
     Private Sub m_BWLog_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles m_BWLog.RunWorkerCompleted
         ' Messages queued meanwhile reuse the still-open writer; the file closes only when the
         ' queue is empty.
-        If m_LogQue.Count > 0 Then
-            m_BWLog.RunWorkerAsync()
-        Else
-            m_Writer.Flush()
-            m_Writer.Close()
-        End If
+        SyncLock m_LogQue
+            If m_LogQue.Count > 0 Then
+                m_BWLog.RunWorkerAsync()
+            Else
+                m_Writer.Flush()
+                m_Writer.Close()
+                m_Running = False
+            End If
+        End SyncLock
     End Sub
 
     Public Sub WriteLog(msg As String)
@@ -55,16 +59,17 @@ Public Class ClsLog
         Try
             SyncLock m_LogQue
                 m_LogQue.Enqueue(msg)
-            End SyncLock
-            ' A writer is opened, in append mode, only when no run is active.
-            If m_BWLog.IsBusy = False Then
-                If ExistsDirectory(m_LogPath) = False Then
-                    CreateDirectory(m_LogPath)
+                ' A writer is opened, in append mode, only when no run is active.
+                If m_Running = False Then
+                    If ExistsDirectory(m_LogPath) = False Then
+                        CreateDirectory(m_LogPath)
+                    End If
+                    '' Write Log
+                    m_Writer = New StreamWriter(m_LogPath & "\" & m_LogName & ".log", True, Encoding.UTF8)
+                    m_BWLog.RunWorkerAsync()
+                    m_Running = True
                 End If
-                '' Write Log
-                m_Writer = New StreamWriter(m_LogPath & "\" & m_LogName & ".log", True, Encoding.UTF8)
-                m_BWLog.RunWorkerAsync()
-            End If
+            End SyncLock
         Catch ex As Exception
         End Try
     End Sub
