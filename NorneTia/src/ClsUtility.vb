@@ -7,7 +7,7 @@ Public Class ClsUtility
     ''' <summary>
     ''' count is a byte count. SetLastError lets callers read the Win32 error after a failed call.
     ''' </summary>
-    <DllImport("kernel32.dll", EntryPoint:="CopyMemory", SetLastError:=True)>
+    <DllImport("kernel32.dll", EntryPoint:="RtlMoveMemory", SetLastError:=True)>
     Public Shared Function CopyMemory(ByVal dest As IntPtr, ByVal src As IntPtr, ByVal count As UInteger) As Boolean
     End Function
 
@@ -411,8 +411,8 @@ Public Class ClsUtility
     ''' <returns></returns>
     Public Shared Function SecondsToDDHHMMSS(ByVal seconds As Long) As String
         ' For example, 90061 gives 1 day, 1 hour, 1 minute and 1 second, shown as "1:01:01:01",
-        ' while 125 gives "02:05". Days and hours appear only when above 0. Minutes and seconds
-        ' always appear, with two digits each.
+        ' while 125 gives "02:05". Days appear only when above 0, and hours when above 0 or after
+        ' days. Minutes and seconds always appear, with two digits each.
         Dim days, hours, minutes, secs, remainingSeconds As Integer
         Dim result As String = ""
 
@@ -428,7 +428,7 @@ Public Class ClsUtility
         If days > 0 Then
             result = days.ToString
         End If
-        If hours > 0 Then
+        If hours > 0 OrElse days > 0 Then
             If String.IsNullOrEmpty(result) Then
                 result = hours.ToString.PadLeft(2, "0")
             Else
@@ -893,6 +893,7 @@ Public Class ClsUtility
         ' the redirected pipe.
         Dim iOutput As String = iProc.StandardOutput.ReadToEnd()
         iProc.WaitForExit()
+        iProc.Dispose()
 
         iArry = Split(iOutput, vbCrLf)
         For Each iItem As String In iArry
@@ -956,13 +957,14 @@ Public Class ClsUtility
         End If
         iProc.StartInfo.FileName = "sc"
         iProc.StartInfo.Arguments = iCmd
-        iProc.StartInfo.RedirectStandardOutput = True
-        iProc.StartInfo.UseShellExecute = False
+        iProc.StartInfo.RedirectStandardOutput = False
+        iProc.StartInfo.UseShellExecute = True
         iProc.StartInfo.CreateNoWindow = True
+        iProc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
         iProc.StartInfo.Verb = "runas"
         iProc.Start()
-        Dim iOutput As String = iProc.StandardOutput.ReadToEnd()
         iProc.WaitForExit()
+        iProc.Dispose()
         ' Success means the next query reports 1. A service still in stop pending (3) gives False.
         iState = SCQueryState(serviceName)
         If iState = 1 Then
@@ -992,20 +994,27 @@ Public Class ClsUtility
         ElseIf iState = 4 Then
             iCmd = "stop """ + Replace(serviceName, """", "") + """"
         End If
+        ' Paused and pending states get no command and give False, as in SCStop.
+        If iCmd = "" Then
+            Return False
+        End If
         iProc.StartInfo.FileName = "sc"
         iProc.StartInfo.Arguments = iCmd
-        iProc.StartInfo.RedirectStandardOutput = True
-        iProc.StartInfo.UseShellExecute = False
+        iProc.StartInfo.RedirectStandardOutput = False
+        iProc.StartInfo.UseShellExecute = True
         iProc.StartInfo.CreateNoWindow = True
+        iProc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
         iProc.StartInfo.Verb = "runas"
         iProc.Start()
-        Dim iOutput As String = iProc.StandardOutput.ReadToEnd()
         iProc.WaitForExit()
+        iProc.Dispose()
 
-        ' Every path that does not get -1 ends in this call. The method therefore returns only
-        ' after a query gives -1, and then always returns True. A running service is stopped on
-        ' one pass and deleted on a later one.
-        Return SCDelete(serviceName)
+        ' A running service that stops at once is deleted on one more pass. Otherwise the result
+        ' is True only when a query then gives -1.
+        If iState = 4 AndAlso SCQueryState(serviceName) = 1 Then
+            Return SCDelete(serviceName)
+        End If
+        Return SCQueryState(serviceName) = -1
     End Function
 
 End Class
