@@ -43,13 +43,14 @@ Public Class ClsXML
             If (IO.Directory.Exists(iFilePath) = False) Then
                 IO.Directory.CreateDirectory(iFilePath)
             End If
-            Dim xTW As New XmlTextWriter(xmlFileName, System.Text.Encoding.GetEncoding("utf-8"))
+            Using xTW As New XmlTextWriter(xmlFileName, System.Text.Encoding.GetEncoding("utf-8"))
             xTW.Formatting = Formatting.Indented
             xTW.WriteRaw("<?xml version=""1.0"" encoding=""utf-8"" ?>")
             xTW.WriteStartElement(rootName)
             ' WriteFullEndElement writes <root></root> rather than <root />.
             xTW.WriteFullEndElement()
             xTW.Close()
+            End Using
         Catch ex As Exception
             ' Errors are shown in a message box and are not rethrown.
             MsgBox(ex.Message + vbCrLf + ex.StackTrace)
