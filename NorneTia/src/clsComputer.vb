@@ -101,8 +101,9 @@ Public Class ClsComputer
         Dim info As New ClsOSInfo()
 
         Try
-            Dim searcher As New ManagementObjectSearcher("SELECT * FROM Win32_OperatingSystem")
-            For Each os As ManagementObject In searcher.Get()
+            Using searcher As New ManagementObjectSearcher("SELECT * FROM Win32_OperatingSystem")
+            Using results As ManagementObjectCollection = searcher.Get()
+            For Each os As ManagementObject In results
                 info.Caption = SafeStr(os("Caption"))
                 info.Version = SafeStr(os("Version"))
                 info.BuildNumber = SafeStr(os("BuildNumber"))
@@ -113,6 +114,8 @@ Public Class ClsComputer
                 ' Only the first Win32_OperatingSystem instance is read.
                 Exit For
             Next
+            End Using
+            End Using
         Catch
         End Try
 
@@ -135,8 +138,9 @@ Public Class ClsComputer
         Try
             Dim cpuQuery As String = "SELECT Name,NumberOfCores,NumberOfLogicalProcessors,ProcessorId,MaxClockSpeed " &
                                  "FROM Win32_Processor"
-            Dim searcher As New ManagementObjectSearcher(cpuQuery)
-            For Each item As ManagementObject In searcher.Get()
+            Using searcher As New ManagementObjectSearcher(cpuQuery)
+            Using results As ManagementObjectCollection = searcher.Get()
+            For Each item As ManagementObject In results
                 cpu.Add(New ClsCpuInfo With {
                 .Name = SafeStr(item("Name")),
                 .Cores = SafeInt(item("NumberOfCores")),
@@ -145,6 +149,8 @@ Public Class ClsComputer
                 .MaxClockMHz = SafeInt(item("MaxClockSpeed"))
             })
             Next
+            End Using
+            End Using
         Catch
         End Try
 
@@ -166,8 +172,9 @@ Public Class ClsComputer
         Dim mem As New ClsMemoryInfo()
 
         Try
-            Dim searcher As New ManagementObjectSearcher("SELECT TotalVisibleMemorySize, FreePhysicalMemory FROM Win32_OperatingSystem")
-            For Each os As ManagementObject In searcher.Get()
+            Using searcher As New ManagementObjectSearcher("SELECT TotalVisibleMemorySize, FreePhysicalMemory FROM Win32_OperatingSystem")
+            Using results As ManagementObjectCollection = searcher.Get()
+            For Each os As ManagementObject In results
                 Dim totalKB As ULong = SafeULong(os("TotalVisibleMemorySize"))
                 Dim freeKB As ULong = SafeULong(os("FreePhysicalMemory"))
 
@@ -180,6 +187,8 @@ Public Class ClsComputer
                 mem.UsedMB = mem.TotalMB - mem.FreeMB
                 Exit For
             Next
+            End Using
+            End Using
         Catch
         End Try
 
@@ -193,8 +202,9 @@ Public Class ClsComputer
         Try
             Dim diskQuery As String = "SELECT DeviceID, FileSystem, Size, FreeSpace, VolumeName, DriveType " &
                                   "FROM Win32_LogicalDisk WHERE DriveType=3"
-            Dim searcher As New ManagementObjectSearcher(diskQuery)
-            For Each drive As ManagementObject In searcher.Get()
+            Using searcher As New ManagementObjectSearcher(diskQuery)
+            Using results As ManagementObjectCollection = searcher.Get()
+            For Each drive As ManagementObject In results
                 Dim sizeBytes As ULong = SafeULong(drive("Size"))
                 Dim freeBytes As ULong = SafeULong(drive("FreeSpace"))
 
@@ -206,6 +216,8 @@ Public Class ClsComputer
                 .FreeGB = Math.Round(freeBytes / 1024.0 / 1024.0 / 1024.0, 2)
             })
             Next
+            End Using
+            End Using
         Catch
         End Try
 
@@ -219,8 +231,9 @@ Public Class ClsComputer
         Try
             Dim nicQuery As String = "SELECT Name, Description, MACAddress, Speed FROM Win32_NetworkAdapter " &
                                  "WHERE PhysicalAdapter=True"
-            Dim searcher As New ManagementObjectSearcher(nicQuery)
-            For Each nic As ManagementObject In searcher.Get()
+            Using searcher As New ManagementObjectSearcher(nicQuery)
+            Using results As ManagementObjectCollection = searcher.Get()
+            For Each nic As ManagementObject In results
                 nics.Add(New ClsNetworkInfo With {
                 .Name = SafeStr(nic("Name")),
                 .Description = SafeStr(nic("Description")),
@@ -228,6 +241,8 @@ Public Class ClsComputer
                 .Speedbps = SafeULong(nic("Speed"))
             })
             Next
+            End Using
+            End Using
         Catch
         End Try
 

@@ -2,7 +2,7 @@
 ' NotImplementedException under Mono: assembly SystemManagement, namespace System.Management, taken
 ' by the projects instead of the framework's assembly. Only what the program calls: ManagementObjectSearcher(query)
 ' and (scope, query) with Get(); the objects' Item(name) and GetPropertyValue(name);
-' ManagementDateTimeConverter.ToDateTime. A query is WQL as the program writes it:
+' ManagementDateTimeConverter.ToDateTime; Dispose, with nothing to release. A query is WQL as the program writes it:
 '   SELECT * | p1, p2... FROM Win32_Class [WHERE p op value [AND ...]]   op: = <> != < > <= >= LIKE
 ' in the namespace root\CIMV2, answered from what Linux shows (LinuxWmi.vb). As in WMI, names
 ' are case-insensitive, a property left out of the SELECT list is "Not found", and an unknown
@@ -11,6 +11,7 @@ Imports System.Text
 Imports System.Text.RegularExpressions
 
 Public Class ManagementObjectSearcher
+    Implements IDisposable
     Private ReadOnly m_Scope As String
     Private ReadOnly m_Query As String
 
@@ -121,10 +122,13 @@ Public Class ManagementObjectSearcher
         End While
         Return sb.Append("$").ToString()
     End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+    End Sub
 End Class
 
 Public Class ManagementObjectCollection
-    Implements IEnumerable
+    Implements IEnumerable, IDisposable
 
     Private ReadOnly m_Items As List(Of ManagementBaseObject)
 
@@ -135,6 +139,9 @@ Public Class ManagementObjectCollection
     Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
         Return m_Items.GetEnumerator()
     End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+    End Sub
 End Class
 
 Public Class ManagementBaseObject
