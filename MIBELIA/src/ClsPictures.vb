@@ -93,8 +93,7 @@ Public Class ClsPictures
             lRecFileSize = lRecFileSize + picInfo.PicFileSize
             Try
                 picInfoLine = GeneratePicInfoLine(picInfo.PicID, picInfo.PicName, picInfo.PicTime, picInfo.PicWidth, picInfo.PicHeight, picInfo.PicPixelType, picInfo.PicFileType, picInfo.PicFileSize, picInfo.PicFilePath, picInfo.PicFrameInfo)
-            Catch ex As Exception
-                Dim sDebug As String = ex.Message
+            Catch
                 Continue For
             End Try
             picInfoLines(i) = picInfoLine
@@ -135,8 +134,7 @@ Public Class ClsPictures
                 ' Every line gets picPath instead of the picture's own path, so columns 9 and 10
                 ' repeat across the whole sequence.
                 picInfoLine = GeneratePicInfoLine(picInfo.PicID, picInfo.PicName, picInfo.PicTime, picInfo.PicWidth, picInfo.PicHeight, picInfo.PicPixelType, picInfo.PicFileType, picInfo.PicFileSize, picPath, picInfo.PicFrameInfo)
-            Catch ex As Exception
-                Dim sDebug As String = ex.Message
+            Catch
                 Continue For
             End Try
             picInfoLines(i) = picInfoLine

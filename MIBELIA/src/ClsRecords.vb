@@ -55,8 +55,7 @@ Public Class ClsRecords
             Dim recinfo As RecordInfoStructure = recInfos(index)
             Try
                 myLine = GenerateRecInfoLine(recinfo.RecName, recinfo.RecDate, recinfo.RecStartTime, recinfo.RecEndTime, recinfo.RecDuration, recinfo.RecFileSize, recinfo.RecFilePath)
-            Catch ex As Exception
-                Dim exMessage As String = ex.Message
+            Catch
                 Continue For
             End Try
 
