@@ -266,7 +266,6 @@ Public Class ClsDBAids
             dt = JsonToDataTable(jsonContent)
             G_DBWorker.TruncateTable(m_AidsDT.TableName)
             G_DBWorker.InsertTable(dt)
-            m_AidsDT = dt
             LoadAids()
             Return True
         Catch ex As Exception

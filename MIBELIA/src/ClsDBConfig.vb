@@ -131,16 +131,7 @@ Public Class ClsDBConfig
         Try
             Dim configData As String = NorneTia.ReadFromFile(backFile)
             Dim tempDT As DataTable = ModDBLib.JsonToDataTable(configData)
-            Dim oldDT As DataTable = G_DBWorker.GetDataSet("select * from dt_config").Tables(0)
-            oldDT.TableName = m_ConfigDT.TableName
-            G_DBWorker.TruncateTable(m_ConfigDT.TableName)
-            Try
-                G_DBWorker.InsertTable(tempDT)
-            Catch
-                G_DBWorker.TruncateTable(m_ConfigDT.TableName)
-                G_DBWorker.InsertTable(oldDT)
-                Throw
-            End Try
+            ReplaceTableRows(m_ConfigDT.TableName, tempDT)
 
             m_ConfigDT = tempDT
 

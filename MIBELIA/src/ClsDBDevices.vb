@@ -393,19 +393,9 @@ Public Class ClsDBDevices
             Dim jsonstr As String
             jsonstr = ReadFromFile(backFile)
             Dim newDT As DataTable = JsonToDataTable(jsonstr)
-            Dim oldDT As DataTable = G_DBWorker.GetDataSet("select * from dt_devices").Tables(0)
-            oldDT.TableName = m_DevicesDT.TableName
-            G_DBWorker.TruncateTable(m_DevicesDT.TableName)
-            Try
-                G_DBWorker.InsertTable(newDT)
-            Catch
-                G_DBWorker.TruncateTable(m_DevicesDT.TableName)
-                G_DBWorker.InsertTable(oldDT)
-                Throw
-            End Try
+            ReplaceTableRows(m_DevicesDT.TableName, newDT)
             ' Replaced only after both database calls return, so on an exception the old table
             ' stays in use.
-            m_DevicesDT = newDT
             LoadDevices()
             Return True
         Catch ex As Exception

@@ -334,7 +334,6 @@ Public Class ClsDBOSDs
             G_DBWorker.TruncateTable(m_OSDsDT.TableName)
             G_DBWorker.InsertTable(dt)
             ' The cache is replaced only after both database steps succeed.
-            m_OSDsDT = dt
             LoadOSDs()
             Return True
         Catch ex As Exception

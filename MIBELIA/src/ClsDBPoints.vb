@@ -228,18 +228,9 @@ Public Class ClsDBPoints
             Dim jsonstr As String = ReadFromFile(backFile)
             Dim dt As DataTable = JsonToDataTable(jsonstr)
 
-            Dim oldDT As DataTable = ModMain.G_DBWorker.GetDataSet("select * from dt_points").Tables(0)
-            oldDT.TableName = m_PointsDT.TableName
             ' Emptying the table first makes the backup rows replace the current ones instead of
             ' joining them.
-            ModMain.G_DBWorker.TruncateTable(m_PointsDT.TableName)
-            Try
-                ModMain.G_DBWorker.InsertTable(dt)
-            Catch
-                ModMain.G_DBWorker.TruncateTable(m_PointsDT.TableName)
-                ModMain.G_DBWorker.InsertTable(oldDT)
-                Throw
-            End Try
+            ModMain.ReplaceTableRows(m_PointsDT.TableName, dt)
             LoadPoints()
             Return True
         Catch ex As Exception

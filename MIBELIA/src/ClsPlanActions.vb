@@ -333,7 +333,6 @@ Public Class ClsPlanActions
             dt.TableName = Me.m_PlanActionsDT.TableName
             ModMain.G_DBWorker.TruncateTable(Me.m_PlanActionsDT.TableName)
             ModMain.G_DBWorker.InsertTable(dt)
-            Me.m_PlanActionsDT = dt
             Call Me.LoadPlanActions()
             Return True
         Catch ex As Exception

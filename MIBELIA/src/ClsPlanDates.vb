@@ -324,10 +324,7 @@ Public Class ClsPlanDates
             G_DBWorker.TruncateTable(m_PlanDatesDT.TableName)
             G_DBWorker.InsertTable(dt)
 
-            m_PlanDatesDT = dt
-            m_PlanDatesDT.TableName = "dt_plan_dates"
-            m_PlanDatesDT.PrimaryKey = New DataColumn() {m_PlanDatesDT.Columns(PDDataColumnsEnum.plan_date_id.ToString)}
-            m_PlanDatesDTDelete.Rows.Clear()
+            LoadPlans()
 
             Return True
         Catch ex As Exception

@@ -250,7 +250,6 @@ Public Class ClsPlans
             ' The in-memory table is swapped only after the insert succeeds. If the insert
             ' fails, the database table may already be truncated while m_PlansDT keeps its old
             ' rows.
-            m_PlansDT = rcDT
             LoadPlans()
             Return True
         Catch ex As Exception

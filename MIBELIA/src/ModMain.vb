@@ -1068,6 +1068,22 @@ Public Module ModMain
 	End Function
 #End Region
 
+	''' <summary>
+	''' Empties the table and inserts the rows given. When the insert fails, the rows read before are put back
+	''' and the error is passed on.
+	''' </summary>
+	Public Sub ReplaceTableRows(ByVal tableName As String, ByVal rows As DataTable)
+		Dim oldDT As DataTable = G_DBWorker.GetDataSet("select * from " & tableName).Tables(0)
+		oldDT.TableName = tableName
+		G_DBWorker.TruncateTable(tableName)
+		Try
+			G_DBWorker.InsertTable(rows)
+		Catch
+			G_DBWorker.TruncateTable(tableName)
+			G_DBWorker.InsertTable(oldDT)
+			Throw
+		End Try
+	End Sub
 
 	Private Sub m_BWNetwork_DoWork(sender As Object, e As DoWorkEventArgs) Handles m_BWNetwork.DoWork
 		DeviceNetworkCheck()
