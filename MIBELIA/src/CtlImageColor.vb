@@ -59,7 +59,6 @@ Public Class CtlImageColor
 
         If Not ClsHCNet.NET_DVR_ClientGetVideoEffect(PlayHandle, lpBrightValue, lpContrastValue,
                                      lpSaturationValue, lpHueValue) Then
-            e.Result = Nothing
             Exit Sub
         End If
         ' Order is brightness, contrast, saturation, hue; RunWorkerCompleted reads the values back
@@ -211,21 +210,22 @@ Public Class CtlImageColor
 
         'MouseEnter，使用加粗
         Dim lbl As Label = TryCast(sender, Label)
-        Dim oldFont As Drawing.Font = lbl.Font
-        Dim newFont As New Drawing.Font(oldFont, FontStyle.Bold)
-        lbl.Font = newFont
-        If lbl.Parent Is Nothing OrElse oldFont IsNot lbl.Parent.Font Then
-            oldFont.Dispose()
-        End If
+        SetFontStyle(lbl, FontStyle.Bold)
     End Sub
 
     Private Sub LblBrightnessUp_MouseLeave(sender As Object, e As EventArgs) Handles LblSaturationUp.MouseLeave, LblSaturationDown.MouseLeave, LblContrastUp.MouseLeave, LblContrastDown.MouseLeave, LblToneUp.MouseLeave, LblToneDown.MouseLeave, LblBrightnessUp.MouseLeave, LblBrightnessDown.MouseLeave
 
         '一个新的Font变量，设置为常规
         Dim lbl As Label = TryCast(sender, Label)
+        SetFontStyle(lbl, FontStyle.Regular)
+    End Sub
+
+    ''' <summary>
+    ''' The replaced font is disposed unless it is the one inherited from the parent.
+    ''' </summary>
+    Private Sub SetFontStyle(lbl As Label, style As FontStyle)
         Dim oldFont As Drawing.Font = lbl.Font
-        Dim newFont As New Drawing.Font(oldFont, FontStyle.Regular)
-        lbl.Font = newFont
+        lbl.Font = New Drawing.Font(oldFont, style)
         If lbl.Parent Is Nothing OrElse oldFont IsNot lbl.Parent.Font Then
             oldFont.Dispose()
         End If
