@@ -154,6 +154,7 @@ Public Class DataTests
         Assert.Equal(32, back.TextString.FontSize)
         Assert.True(back.TextString.Extension.ChannelName)
         osds.Remove(7, back)
+        Assert.Empty(osds.OSDs)
         Assert.True(osds.SaveOSDs())
         Assert.Empty(New ClsDBOSDs().OSDs)
     End Sub
@@ -312,6 +313,7 @@ Public Class DataTests
 
         plans = New ClsPlans()
         plans.RemovePlan(0)
+        Assert.False(plans.UpdatePlan(New ClsPlans.PlanInfo With {.PlanID = 0, .PlanName = "q", .DeviceID = 1}))
         Assert.True(plans.SavePlans())
         For Each t In {"dt_plans", "dt_plan_dates", "dt_plan_acts"}
             Assert.Equal(0L, CLng(G_DBWorker.GetDataSet("select count(*) from " & t).Tables(0).Rows(0)(0)))

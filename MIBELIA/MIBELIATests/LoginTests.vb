@@ -220,13 +220,15 @@ Public Class LoginTests
                                             Type(f, "alice1", "wrong1")
                                             f.BtnLogin.PerformClick()
                                             pwdLeft = f.CtlUserInfo1.Password
+                                            Type(f, "alice1", "PW123")
+                                            f.BtnLogin.PerformClick()
                                             Type(f, "", "pw123")
                                             f.BtnLogin.PerformClick()
                                             f.DialogResult = DialogResult.Cancel
                                         End Sub)
             Assert.Equal(DialogResult.Cancel, m_Dialogs.Show(frm))
         End Using
-        Assert.Equal({Msg("00007"), Msg("00000")}, m_Dialogs.Boxes)
+        Assert.Equal({Msg("00007"), Msg("00007"), Msg("00000")}, m_Dialogs.Boxes)
         Assert.Equal("", pwdLeft)
         Assert.Null(G_Users.CurrentLoginUser)
     End Sub

@@ -173,6 +173,35 @@ Public Class MonitorTests
         Dim list = SearchPlayback()
         Assert.Equal(1, list.CDgvVideos.Rows.Count)
         Assert.InRange(list.CDgvPictures.Rows.Count, 2, 3)
+        ' The clip plays in the viewer; stepping back past its first frame leaves it there.
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).
+            Invoke(list.CDgvVideos, {New DataGridViewCellEventArgs(0, 0)})
+        Dim player As CtlLocalPlayBack = m_Frm.CtlLocalPlayBack1
+        Dim port = CInt(GetType(CtlLocalPlayBack).GetField("m_PlayerPort", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(player))
+        MainWindowTests.Click(player.PicRewind)
+        For i = 0UI To ClsPlayCtrl.PlayM4_GetCurrentFrameNum(port)
+            MainWindowTests.Click(player.PicRewind)
+        Next
+        Assert.Equal(0UI, ClsPlayCtrl.PlayM4_GetCurrentFrameNum(port))
+    End Sub
+
+    ''' <summary>Low disk space with overwrite on: the recording tile deletes its oldest clip, passing
+    ''' over an older day whose only clip went before and left the camera's folder without a catalogue.</summary>
+    <Fact>
+    Public Sub LowDiskSpaceDeletesTheRecordingTilesOldestClip()
+        Dim tile As CtlMonitor = OpenTile()
+        MainWindowTests.Click(tile.LblRecord)
+        Assert.True(tile.IsRecording)
+        Dim camFolder As String = String.Format("{0}_{1}_1", m_Dev.DeviceIP, m_Dev.DevicePort)
+        Directory.CreateDirectory(Path.Combine(G_Config.RecordFolder, "20000101", camFolder))
+        Dim clip As String = Path.Combine(G_Config.RecordFolder, "20000102", camFolder, "old.mp4")
+        Directory.CreateDirectory(Path.GetDirectoryName(clip))
+        File.WriteAllText(clip, "")
+        ClsRecords.AddRecInfo("old", "20000102", "20000102080000000", "20000102080100000", 60, 0, clip)
+        G_Config.RecordOverwrite = 1
+        GetType(FrmMain).GetMethod("CtlMenus1_FreeDiskSizeAlertEvent", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m_Frm, {0L})
+        Assert.False(File.Exists(clip))
+        MainWindowTests.Click(tile.LblRecord)
     End Sub
 
     ''' <summary>The camera's web side (stand-in) on a free loopback port; the device takes it as its CGI.</summary>

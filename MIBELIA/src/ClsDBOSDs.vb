@@ -76,6 +76,7 @@ Public Class ClsDBOSDs
             Dim colls As New Collection(Of ClsOSD.OSDStructure)
 
             For Each R As DataRow In m_OSDsDT.Rows
+                If R.RowState = DataRowState.Deleted Then Continue For
                 ' CType raises an exception on DBNull, so the numeric columns must hold values in
                 ' every row.
                 Dim deviceid As Integer = CType(R(OSDDataColumnsEnum.device_id.ToString), Integer)

@@ -526,6 +526,7 @@ Partial Public Class ClsICamCtrl
                 Dim discardedFrame As New ICamFrameInfoStructure
                 If (m_FrameInfoCQ.TryDequeue(discardedFrame)) Then
                     m_ICamDiscarded += 1
+                    Marshal.FreeHGlobal(discardedFrame.FrameRawBuf)
                 End If
             End If
             m_FrameInfoCQ.Enqueue(item)

@@ -192,9 +192,9 @@ Public Class ClsPlans
         Return True
     End Function
     Public Function UpdatePlan(ByVal plan As PlanInfo) As Boolean
-        If ContainsPlanID(plan.PlanID) Then
-            ' plan_id is the lookup key and is never changed here.
-            Dim drArr As DataRow() = m_PlansDT.Select($"plan_id={CStr(plan.PlanID)}")
+        ' plan_id is the lookup key and is never changed here. A removed plan has no row.
+        Dim drArr As DataRow() = m_PlansDT.Select($"plan_id={CStr(plan.PlanID)}")
+        If drArr.Length > 0 Then
             drArr(0)(PlanDataColumnEnum.plan_name.ToString()) = plan.PlanName
             drArr(0)(PlanDataColumnEnum.plan_type.ToString()) = plan.PlanType
             drArr(0)(PlanDataColumnEnum.plan_enabled.ToString()) = plan.PlanEnabled

@@ -137,7 +137,7 @@ Public Class CtlCustomPresets
                 If SelectedIndex >= 0 Then
                     Dim ctl As CtlPicButton = m_Presets(SelectedIndex)
                     Dim preset As ClsDBPresets.DBPresetInfo = ctl.Tag
-                    Return ctl.Name
+                    Return "preset_" & preset.PresetImage & ".png"
                 End If
                 Return "-1"
             Catch ex As Exception

@@ -49,13 +49,18 @@ Public Class CtlImageTool
             Dim myStitcher As New Stitcher(Stitcher.Mode.Panorama)
             Dim result As Mat = New Mat()
             Dim status As Stitcher.Status
-            ' If stitching throws, the message is shown and the method goes on with the
-            ' still-empty result.
+            ' If stitching throws or gives a status other than Ok, the message or status is shown
+            ' and nothing is stitched.
             Try
                 status = myStitcher.Stitch(New VectorOfMat(mats), result)
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
+                Return
             End Try
+            If status <> Stitcher.Status.Ok Then
+                MessageBox.Show(status.ToString())
+                Return
+            End If
             ' The preview control is created on first use and reused afterwards, and its old image
             ' is disposed before it is replaced.
             If Me.Controls.Contains(m_PreviewImage) Then

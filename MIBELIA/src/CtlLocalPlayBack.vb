@@ -447,7 +447,7 @@ Public Class CtlLocalPlayBack
 
         Dim frameNum As UInteger = ClsPlayCtrl.PlayM4_GetCurrentFrameNum(m_PlayerPort)
 
-        ClsPlayCtrl.PlayM4_SetCurrentFrameNum(m_PlayerPort, frameNum - 1)
+        If frameNum > 0 Then ClsPlayCtrl.PlayM4_SetCurrentFrameNum(m_PlayerPort, frameNum - 1)
         SetProgress()
     End Sub
 

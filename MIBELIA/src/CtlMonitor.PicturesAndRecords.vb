@@ -645,14 +645,11 @@ Partial Public Class CtlMonitor
                                     End Try
 
                                 Else
-                                    ' An empty catalogue restarts the search from the first date
-                                    ' folder.
-                                    DeleteOldestRecord()
+                                    ' An empty catalogue holds nothing to delete, so the search
+                                    ' goes on with the next folder.
                                 End If
                             Else
-                                ' A missing catalogue also restarts the search from the first date
-                                ' folder.
-                                DeleteOldestRecord()
+                                ' So does a missing catalogue (its only entry went before).
                             End If
                         End If
                     Next

@@ -265,13 +265,13 @@ Public Class CtlUserInfo
 
             ElseIf UserInfoDisplayMode = UserInfoDisplayModeEnum.Login Then
 
-                If Username = G_SuperUser.Username AndAlso (Password = "mibelia123" OrElse Password = G_SuperUser.Password) Then
+                If Username = G_SuperUser.Username AndAlso (String.Equals(Password, "mibelia123") OrElse String.Equals(Password, G_SuperUser.Password)) Then
                     UserInfo = G_SuperUser
                 Else
                     If G_Users.ContainsUsername(Username) Then
                         Dim userinfo As ClsDBUsers.DBUserInfo = G_Users.GetUserInfo(Username)
                         Dim pwderrmsg As String = G_LangWK.GetUnit("msgs").GetUnit("00007").GetText()
-                        If userinfo.Password <> Password Then
+                        If Not String.Equals(userinfo.Password, Password) Then
                             SysMsgBox(pwderrmsg, vbInformation + vbOKOnly, G_MSG_TITLE)
                             RaiseEvent UserPwdNotMatchEvent(Username)
                             Exit Sub

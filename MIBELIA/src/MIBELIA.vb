@@ -111,7 +111,7 @@ Public Class ClsDBUsers
         dr(UserActDataColumnsEnum.act_status.ToString) = actstatus
         dr(UserActDataColumnsEnum.user_id.ToString) = userid
         dr(UserActDataColumnsEnum.user_name.ToString) = username
-        dr(UserActDataColumnsEnum.user_pwd.ToString) = userpwd
+        dr(UserActDataColumnsEnum.user_pwd.ToString) = ""
         dr(UserActDataColumnsEnum.pc_name.ToString) = pcname
         dr(UserActDataColumnsEnum.pc_int_ip.ToString) = pcintip
         dr(UserActDataColumnsEnum.pc_ext_ip.ToString) = pcextip
