@@ -148,6 +148,8 @@ Public Class DataTests
 
         osds = New ClsDBOSDs()
         Assert.Equal({"OSD_1"}, osds(7).Select(Function(o) o.Token))
+        Assert.True(osds(7).Single().TextString.Extension.ChannelName)
+        Assert.True(osds.OSDs.Single().TextString.Extension.ChannelName)
         Dim back = osds.OSDs(7, "OSD_1")
         Assert.Equal({"Text", "Custom", "Plain", "Pier 4"}, {back.Type, back.Position.Type, back.TextString.Type, back.TextString.PlainText})
         Assert.Equal({0.5D, -0.25D, 1D, 0.75D}, {back.Position.Pos.X, back.Position.Pos.Y, back.TextString.FontColor.X, back.TextString.BackgroundColor.Z})
@@ -238,6 +240,16 @@ Public Class DataTests
         Assert.False(G_Config.RestoreConfig(m_Dir & "\dt_config.json"))
         Assert.True(G_Config.SaveConfig())
         Assert.Equal({"16", "alice"}, {CStr(New ClsDBConfig().MonitorCount), New ClsDBConfig().RememberUid})
+        ' The same for the plan dates: the table keeps its rows.
+        Dim plans As New ClsPlans()
+        plans.PlanDates.AddPlanDateInfo(New ClsPlanDates.PlanDateInfo With {.PlanDateID = 0, .PlanID = 0, .PlanDate = "00000000"})
+        Assert.True(plans.SavePlans())
+        dt = G_DBWorker.GetDataSet("select * from dt_plan_dates").Tables(0)
+        dt.TableName = "dt_plan_dates"
+        dt.Columns.Add("plan_date_note")
+        NorneTia.WriteToFile(m_Dir & "\dt_plan_dates.json", GSDBLib.ModDBLib.DataTableToJson(dt))
+        Assert.False(plans.PlanDates.RestorePlanDates(m_Dir & "\dt_plan_dates.json"))
+        Assert.Equal({"00000000"}, New ClsPlans().PlanDates.PlanDates.Select(Function(d) d.PlanDate))
     End Sub
 
     <Fact>
@@ -274,6 +286,8 @@ Public Class DataTests
         For Each d In {"00000000", "00000001", "00000002", "00000003", "00000004", "00000005", "00000006", "00000007", "20250101"}
             G_Plans.PlanDates.AddPlanDateInfo(New ClsPlanDates.PlanDateInfo With {.PlanDateID = G_Plans.PlanDates.GetNewPlanDateID(), .PlanID = 0, .PlanDate = d, .PlanDateStatus = 111})
         Next
+        ' A plan added under another ID than its own takes the ID it was checked under.
+        Assert.True(G_Plans.AddPlan(1, New ClsPlans.PlanInfo With {.PlanID = 0, .PlanName = "q", .DeviceID = 2}))
         Dim plan = G_Plans.GetPlanInfo(0)
         Assert.Equal({"00000000"}, plan(ClsPlans.PlanTypeEnum.Day).Select(Function(p) p.PlanDate))
         Assert.Equal(Enumerable.Range(1, 7), plan(ClsPlans.PlanTypeEnum.Week).Select(Function(p) CInt(p.PlanDate)))

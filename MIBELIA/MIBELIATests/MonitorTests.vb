@@ -115,6 +115,10 @@ Public Class MonitorTests
         WaitForThePTZPad()
         Dim list = SearchPlayback()
         Assert.Equal(1, list.CDgvPictures.Rows.Count)
+        ' A start later in the day than the end still searches the end's day.
+        list.CDtStartDate.Value = Now.AddDays(-1).AddMinutes(2)
+        MainWindowTests.Click(list.BtnSearch)
+        Assert.Equal(1, list.CDgvPictures.Rows.Count)
         GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).
             Invoke(list.CDgvPictures, {New DataGridViewCellEventArgs(0, 0)})
         Dim viewer = CType(GetType(CtlLocalPlayBack).GetField("_PicLocalPlayer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m_Frm.CtlLocalPlayBack1), PictureBox)

@@ -264,8 +264,7 @@ Public Class ClsDBAids
             jsonContent = ReadFromFile(backFile)
             Dim dt As DataTable
             dt = JsonToDataTable(jsonContent)
-            G_DBWorker.TruncateTable(m_AidsDT.TableName)
-            G_DBWorker.InsertTable(dt)
+            ReplaceTableRows(m_AidsDT.TableName, dt)
             LoadAids()
             Return True
         Catch ex As Exception

@@ -115,6 +115,7 @@ Public Class ClsDBOSDs
                 osd.TextString.BackgroundColor.Y = bgcolory
                 osd.TextString.BackgroundColor.Z = bgcolorz
                 osd.TextString.PlainText = plaintext
+                osd.TextString.Extension.ChannelName = IIf(extchannel = 1, True, False)
                 colls.Add(osd)
             Next
             Return colls
@@ -164,6 +165,7 @@ Public Class ClsDBOSDs
                 osd.TextString.BackgroundColor.Y = bgcolory
                 osd.TextString.BackgroundColor.Z = bgcolorz
                 osd.TextString.PlainText = plaintext
+                osd.TextString.Extension.ChannelName = IIf(extchannel = 1, True, False)
                 colls.Add(osd)
             Next
             Return colls
@@ -332,8 +334,7 @@ Public Class ClsDBOSDs
         Try
             Dim s As String = ReadFromFile(backFile)
             Dim dt As DataTable = GSDBLib.ModDBLib.JsonToDataTable(s)
-            G_DBWorker.TruncateTable(m_OSDsDT.TableName)
-            G_DBWorker.InsertTable(dt)
+            ReplaceTableRows(m_OSDsDT.TableName, dt)
             ' The cache is replaced only after both database steps succeed.
             LoadOSDs()
             Return True

@@ -223,8 +223,7 @@ Public Class ClsDBPresets
         Try
             Dim strJson As String = ReadFromFile(backFile)
             Dim dt As DataTable = JsonToDataTable(strJson)
-            G_DBWorker.TruncateTable(m_PresetsDT.TableName)
-            G_DBWorker.InsertTable(dt)
+            ReplaceTableRows(m_PresetsDT.TableName, dt)
             ' The in-memory table is replaced only after both database calls return, so on failure
             ' m_PresetsDT keeps its old rows.
             LoadPresets()

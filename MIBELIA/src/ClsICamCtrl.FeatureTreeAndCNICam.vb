@@ -451,6 +451,7 @@ Partial Public Class ClsICamCtrl
         Marshal.Copy(m_pFrameBuffer, data, 0, data.Length)
         writer.Write(data)
         Marshal.FreeHGlobal(header)
+        stream.Position = 0
         Return Image.FromStream(stream)
     End Function
 

@@ -599,7 +599,7 @@ Partial Public Class ClsICamCtrl
     ''' </summary>
     ''' <param name="pnValidImageNum">当前采集缓存中已有帧数</param>
     ''' <returns></returns>
-    Public Function GetValidImageNum(pnValidImageNum As UInt32) As Integer
+    Public Function GetValidImageNum(ByRef pnValidImageNum As UInt32) As Integer
 
         If m_ICamHandle = IntPtr.Zero Then Return Integer.MinValue
 

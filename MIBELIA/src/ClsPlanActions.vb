@@ -329,10 +329,9 @@ Public Class ClsPlanActions
             Dim backstr As String = NorneTia.ModUtility.ReadFromFile(backFile)
             Dim dt As DataTable = JsonToDataTable(backstr)
             ' The table is truncated before the insert. If the insert throws, the database table
-            ' stays empty while the in-memory table is unchanged, and False is returned.
+            ' gets its old rows back while the in-memory table is unchanged, and False is returned.
             dt.TableName = Me.m_PlanActionsDT.TableName
-            ModMain.G_DBWorker.TruncateTable(Me.m_PlanActionsDT.TableName)
-            ModMain.G_DBWorker.InsertTable(dt)
+            ModMain.ReplaceTableRows(Me.m_PlanActionsDT.TableName, dt)
             Call Me.LoadPlanActions()
             Return True
         Catch ex As Exception

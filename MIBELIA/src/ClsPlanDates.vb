@@ -321,8 +321,7 @@ Public Class ClsPlanDates
 
             ' The table is truncated before the insert, so a restore replaces all rows rather than
             ' merging them.
-            G_DBWorker.TruncateTable(m_PlanDatesDT.TableName)
-            G_DBWorker.InsertTable(dt)
+            ReplaceTableRows(m_PlanDatesDT.TableName, dt)
 
             LoadPlans()
 

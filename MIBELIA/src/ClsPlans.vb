@@ -181,7 +181,7 @@ Public Class ClsPlans
     Public Function AddPlan(ByVal planid As Integer, ByVal plan As PlanInfo) As Boolean
         If ContainsPlanID(planid) Then Return False
         Dim dr As DataRow = m_PlansDT.NewRow()
-        dr(PlanDataColumnEnum.plan_id.ToString()) = plan.PlanID
+        dr(PlanDataColumnEnum.plan_id.ToString()) = planid
         ' The key is set before the row is added so the primary-key check runs on insert; the
         ' other columns are filled afterwards.
         m_PlansDT.Rows.Add(dr)
@@ -245,11 +245,9 @@ Public Class ClsPlans
         Try
             Dim strJson As String = ReadFromFile(backFile)
             Dim rcDT As DataTable = JsonToDataTable(strJson)
-            G_DBWorker.TruncateTable(m_PlansDT.TableName)
-            G_DBWorker.InsertTable(rcDT)
+            ReplaceTableRows(m_PlansDT.TableName, rcDT)
             ' The in-memory table is swapped only after the insert succeeds. If the insert
-            ' fails, the database table may already be truncated while m_PlansDT keeps its old
-            ' rows.
+            ' fails, the database table gets its old rows back and m_PlansDT keeps its old rows.
             LoadPlans()
             Return True
         Catch ex As Exception

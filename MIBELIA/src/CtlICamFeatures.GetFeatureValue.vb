@@ -44,7 +44,7 @@ Partial Public Class CtlICamFeatures
                 cbo.AddItem(tmpT, tmpV)
             Next
             If cbo.Items.Count > 0 Then
-                cbo.SelectedValue = CType(m_DeviceInfo.ICam.ExposureAuto, String)
+                cbo.SelectedValue = CType(m_DeviceInfo.ICam.StrobeMode, String)
             End If
         ElseIf (tmpFNode.FeatureName = ClsICamCtrl.ImageFormatControlEnum.ResolutionPresetSel.ToString()) Then
             If m_DeviceInfo.ICam.ICamImageResolutions Is Nothing Then
@@ -136,7 +136,7 @@ Partial Public Class CtlICamFeatures
                 cbo.AddItem(tmpT, tmpV)
             Next
             If cbo.Items.Count > 0 Then
-                cbo.SelectedValue = CType(m_DeviceInfo.ICam.AntiFlickFreq, String)
+                cbo.SelectedValue = CType(m_DeviceInfo.ICam.LutMode, String)
             End If
         ElseIf (tmpFNode.FeatureName = ClsICamCtrl.ImageFormatControlEnum.Rotate.ToString()) Then
             For i = 0 To 3

@@ -108,8 +108,9 @@ Public Class CtlImageTool
         Dim focalLength As Double = 0.1 ' 镜头焦距，这里假设为0.1米
         Dim baselineDistance As Double = 0.05 ' 两个摄像头之间的基线距离，这里假设为0.05米
         ' Distance is focal length times baseline over the disparity at pixel (100, 100), so the
-        ' disparity map must be at least 101 by 101. For example, 0.1 * 0.05 / 16 = 0.0003125.
-        Dim distance As Double = (focalLength * baselineDistance) / (dispMap.GetData(True)(100, 100)) ' 这里使用了视差图像在位置(100, 100)的像素值作为计算距离的依据
+        ' disparity map must be at least 101 by 101. The matcher stores disparities times 16, so a
+        ' stored 16 is one pixel: 0.1 * 0.05 / 1 = 0.005.
+        Dim distance As Double = (focalLength * baselineDistance) / (dispMap.GetData(True)(100, 100) / 16) ' 这里使用了视差图像在位置(100, 100)的像素值作为计算距离的依据
 
         ' 输出距离
         Console.WriteLine("Distance: " & distance & " meters")

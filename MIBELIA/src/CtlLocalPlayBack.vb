@@ -219,6 +219,7 @@ Public Class CtlLocalPlayBack
 
         Marshal.FreeHGlobal(pBuf)
         ' The stream is left open, as GDI+ needs it for the life of the returned image.
+        ms.Position = 0
         Return Image.FromStream(ms)
     End Function
 

@@ -39,14 +39,14 @@ Public Class CtlLocalPlayBackList
         BtnSearch.Enabled = True
     End Sub
     ''' <summary>
-    ''' Scans one yyyyMMdd folder per day from the start value to the end value, then reads each
+    ''' Scans one yyyyMMdd folder per day from the start date to the end date, then reads each
     ''' matching device folder's index file. Rows are cleared first, so an empty or missing root
     ''' leaves the grid empty.
     ''' </summary>
     Private Sub LoadVideos()
         CDgvVideos.Rows.Clear()
         If Not ExistsDirectory(m_VideoPath) Then Exit Sub
-        Dim scanDay As Date = CDtStartDate.Value
+        Dim scanDay As Date = CDtStartDate.Value.Date
         Do While scanDay <= CDtEndDate.Value
             Dim strVideoDate As String = Date2yyyyMMdd(scanDay)
             Dim datePath As String = m_VideoPath & "\" & strVideoDate
@@ -105,14 +105,14 @@ Public Class CtlLocalPlayBackList
                     Next
                 Next
             End If
-            ' Adding a day keeps the time of day taken from the start box.
+            ' Days start at midnight, so the end's day is scanned whatever the start's time of day.
             scanDay = DateAdd(DateInterval.Day, 1, scanDay)
         Loop
     End Sub
     Private Sub LoadPictures()
         CDgvPictures.Rows.Clear()
         If Not ExistsDirectory(m_PicturePath) Then Exit Sub
-        Dim scanDay As Date = CDtStartDate.Value
+        Dim scanDay As Date = CDtStartDate.Value.Date
         Do While scanDay <= CDtEndDate.Value
             Dim strPictureDate As String = Date2yyyyMMdd(scanDay)
             Dim datePath As String = m_PicturePath & "\" & strPictureDate

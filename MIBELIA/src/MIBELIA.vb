@@ -29,15 +29,14 @@ Public Class ClsSTDXMLConfig
         NET_DVR_XML_CONFIG_OUTPUT.dwStatusSize = 16 * 1024
 
         Dim iRet = ClsHCNet.NET_DVR_STDXMLConfig(LoginID, NET_DVR_XML_CONFIG_INPUT, NET_DVR_XML_CONFIG_OUTPUT)
-        If iRet = False Then
-            Return False
+        If iRet Then
+            outputXml = System.Text.Encoding.ASCII.GetString(System.Text.Encoding.ASCII.GetBytes(System.Runtime.InteropServices.Marshal.PtrToStringAnsi(NET_DVR_XML_CONFIG_OUTPUT.lpOutBuffer)))
+
+            statusXml = System.Runtime.InteropServices.Marshal.PtrToStringAnsi(NET_DVR_XML_CONFIG_OUTPUT.lpStatusBuffer)
         End If
 
-        outputXml = System.Text.Encoding.ASCII.GetString(System.Text.Encoding.ASCII.GetBytes(System.Runtime.InteropServices.Marshal.PtrToStringAnsi(NET_DVR_XML_CONFIG_OUTPUT.lpOutBuffer)))
-
-        statusXml = System.Runtime.InteropServices.Marshal.PtrToStringAnsi(NET_DVR_XML_CONFIG_OUTPUT.lpStatusBuffer)
-
         System.Runtime.InteropServices.Marshal.FreeHGlobal(NET_DVR_XML_CONFIG_INPUT.lpRequestUrl)
+        System.Runtime.InteropServices.Marshal.FreeHGlobal(NET_DVR_XML_CONFIG_INPUT.lpInBuffer)
         System.Runtime.InteropServices.Marshal.FreeHGlobal(NET_DVR_XML_CONFIG_OUTPUT.lpOutBuffer)
         System.Runtime.InteropServices.Marshal.FreeHGlobal(NET_DVR_XML_CONFIG_OUTPUT.lpStatusBuffer)
         Return iRet

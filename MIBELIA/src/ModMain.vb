@@ -863,7 +863,8 @@ Public Module ModMain
 							osds(osds.Length - 1).Checked = IIf(osd.Enable = 1, True, False)
 						End If
 					Next
-					For Each osd As SysCGI.Param.ClsOSD.OSDStructure In devInfo.CGI.Param.OSD.TempOSDs.Values
+					' TempOSDs stays Nothing for a camera whose TEMPOSD group could not be read.
+					For Each osd As SysCGI.Param.ClsOSD.OSDStructure In If(devInfo.CGI.Param.OSD.TempOSDs, New Dictionary(Of String, SysCGI.Param.ClsOSD.OSDStructure)).Values
 						If UCase(osd.Token).StartsWith(UCase("TEXT")) Then
 							If osds Is Nothing Then
 								ReDim osds(0)

@@ -8,8 +8,8 @@ Public Class ClsSocket
     Private m_Bw As BackgroundWorker
     Private m_BwAccept As BackgroundWorker
     Private m_BwSubSet As HashSet(Of BackgroundWorker)
-    Private m_Queue As Queue(Of SocketMsgStructure)
-    Private m_QueueTransferProgressEvent As Queue(Of TransferProgressStructure)
+    Private m_Queue As Concurrent.ConcurrentQueue(Of SocketMsgStructure)
+    Private m_QueueTransferProgressEvent As Concurrent.ConcurrentQueue(Of TransferProgressStructure)
 
     Public Event ReceivedMsgEvent(ByRef socket As ClsSocketClient, ip As String, port As Integer, msg As String)
     Public Event ReceivedFileEvent(ByRef socket As ClsSocketClient, ip As String, port As Integer, buffer As Byte(), safeFileName As String)
@@ -37,12 +37,14 @@ Public Class ClsSocket
     Private Sub m_Bw_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
         '大檔傳輸(需先丟達成傳輸程度事件,才不致讓UI產生延遲感)
         While m_QueueTransferProgressEvent.Count > 0
-            Dim re As TransferProgressStructure = m_QueueTransferProgressEvent.Dequeue
+            Dim re As TransferProgressStructure
+            m_QueueTransferProgressEvent.TryDequeue(re)
             RaiseEvent TransferProgressEvent(re.transferredBytes, re.totalBytes, re.chkCode)
         End While
 
         While m_Queue.Count > 0
-            Dim result As SocketMsgStructure = m_Queue.Dequeue()
+            Dim result As SocketMsgStructure
+            m_Queue.TryDequeue(result)
             If result.msg.StartsWith(Chr(28) + Chr(31)) Then
                 'file
                 Dim safeFileName = Split(result.msg, Chr(28) + Chr(31))(1)
@@ -192,9 +194,9 @@ Public Class ClsSocket
                 m_Bw.Dispose()
                 m_Bw = Nothing
             End If
-            m_Queue = New Queue(Of SocketMsgStructure)
+            m_Queue = New Concurrent.ConcurrentQueue(Of SocketMsgStructure)
 
-            m_QueueTransferProgressEvent = New Queue(Of TransferProgressStructure)
+            m_QueueTransferProgressEvent = New Concurrent.ConcurrentQueue(Of TransferProgressStructure)
 
             m_Bw = New BackgroundWorker
             m_Bw.WorkerSupportsCancellation = True

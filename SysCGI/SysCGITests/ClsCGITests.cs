@@ -94,6 +94,7 @@ namespace SysCGITests
             {
                 ClsOSD osd = new ClsCGI(camera.Host, User, "wrong-password").Param.OSD;
                 Assert.Null(osd.OSDs);
+                Assert.Null(osd.GetOSD("TEXT1").Token);
                 Assert.False(osd.SetOSD(new ClsOSD.OSDStructure { Token = "TEXT1", Cont = "x" }));
             }
         }

@@ -98,7 +98,7 @@ namespace SysCGI.Param
         {
            OSDStructure osd;
 
-           if(m_OSDs.ContainsKey(osdToken))
+           if(m_OSDs != null && m_OSDs.ContainsKey(osdToken))
                 osd = m_OSDs[osdToken];
            else
                osd = new OSDStructure();
@@ -117,23 +117,29 @@ namespace SysCGI.Param
         }
 
         /// <summary>
-        /// Any failure is swallowed. If the first request fails, both sets stay as they were; if
-        /// only the second fails, the TEMPOSD set keeps its old values.
+        /// Any failure is swallowed. If the first request or its parse fails, both sets stay as
+        /// they were; if only the second fails, the TEMPOSD set keeps its old values.
         /// </summary>
         public void GetOSDs()
         {
             WebHeaderCollection headers = new WebHeaderCollection();
             headers.Add("Authorization", "Basic " + this.m_Authenticate);
+            OSDOptionsStructure options;
+            Dictionary<string, OSDStructure> osds;
 
             try 
             {
                 string data = this.m_Http.HttpGet("http://" + this.m_SeriveAddress + "/cgi-bin/param.cgi?action=list&group=OSD&channel=0", "IPC_CGI", this.m_SeriveAddress, "text/html", headers);
-                // Each parse replaces the stored option struct and dictionary with new ones, so
-                // references taken earlier keep the old data.
-                this.AnalysisOSDs(data, out this.m_OSDOptions, out this.m_OSDs);
+                // Each parse fills a new option struct and dictionary, stored only once the whole
+                // reply is read, so references taken earlier keep the old data.
+                this.AnalysisOSDs(data, out options, out osds);
+                this.m_OSDOptions = options;
+                this.m_OSDs = osds;
 
                 data = this.m_Http.HttpGet("http://" + this.m_SeriveAddress + "/cgi-bin/devInfo.cgi?action=list&group=TEMPOSD", "IPC_CGI", this.m_SeriveAddress, "text/html", headers);
-                this.AnalysisOSDs(data, out this.m_TempOSDOptions, out this.m_TempOSDs);
+                this.AnalysisOSDs(data, out options, out osds);
+                this.m_TempOSDOptions = options;
+                this.m_TempOSDs = osds;
             }
             catch (Exception ex)
             {
