@@ -123,6 +123,10 @@ Public Class MonitorTests
             Invoke(list.CDgvPictures, {New DataGridViewCellEventArgs(0, 0)})
         Dim viewer = CType(GetType(CtlLocalPlayBack).GetField("_PicLocalPlayer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m_Frm.CtlLocalPlayBack1), PictureBox)
         Assert.NotNull(viewer.Image)
+        ' The snapshot's catalogue holds size 0, read from the file; deleted since, it is still listed.
+        File.Delete(CStr(list.CDgvPictures.Rows(0).Cells(list.colPicPath.Name).Value))
+        MainWindowTests.Click(list.BtnSearch)
+        Assert.Equal({"0BYTE"}, list.CDgvPictures.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(list.colPicSize.Name).Value)))
     End Sub
 
     ''' <summary>A new plan on the storage plan page (every day, as Add makes it) takes a snapshot
@@ -190,22 +194,34 @@ Public Class MonitorTests
     End Sub
 
     ''' <summary>Low disk space with overwrite on: the recording tile deletes its oldest clip, passing
-    ''' over an older day whose only clip went before and left the camera's folder without a catalogue.</summary>
+    ''' over an older day whose only clip went before and left the camera's folder without a catalogue;
+    ''' the camera on channel 1, then the NVR's channel 2, each in its own channel's folder.</summary>
     <Fact>
     Public Sub LowDiskSpaceDeletesTheRecordingTilesOldestClip()
-        Dim tile As CtlMonitor = OpenTile()
-        MainWindowTests.Click(tile.LblRecord)
-        Assert.True(tile.IsRecording)
-        Dim camFolder As String = String.Format("{0}_{1}_1", m_Dev.DeviceIP, m_Dev.DevicePort)
-        Directory.CreateDirectory(Path.Combine(G_Config.RecordFolder, "20000101", camFolder))
-        Dim clip As String = Path.Combine(G_Config.RecordFolder, "20000102", camFolder, "old.mp4")
-        Directory.CreateDirectory(Path.GetDirectoryName(clip))
-        File.WriteAllText(clip, "")
-        ClsRecords.AddRecInfo("old", "20000102", "20000102080000000", "20000102080100000", 60, 0, clip)
-        G_Config.RecordOverwrite = 1
-        GetType(FrmMain).GetMethod("CtlMenus1_FreeDiskSizeAlertEvent", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m_Frm, {0L})
-        Assert.False(File.Exists(clip))
-        MainWindowTests.Click(tile.LblRecord)
+        Dim nvr As New ClsDBDevices.DBDeviceInfo With {.DeviceID = 2, .DeviceName = "Yard NVR", .DeviceType = ClsDBDevices.DeviceTypeEnum.IPC,
+            .DeviceIP = "127.0.0.2", .DevicePort = 8000, .UserName = "admin", .Password = "nvr12345", .DisplayBufNum = 1}
+        Assert.True(HCLoginDevice(nvr) >= 0)
+        Try
+            For Each play In {(m_Dev, 1), (nvr, 2)}
+                Assert.True(m_Frm.CtlMonitors1.ConnectRealPlay(play.Item1, play.Item2, 0) >= 0)
+                WaitForThePTZPad()
+                Dim tile As CtlMonitor = m_Frm.CtlMonitors1.SelectedMonitor
+                MainWindowTests.Click(tile.LblRecord)
+                Assert.True(tile.IsRecording)
+                Dim camFolder As String = String.Format("{0}_{1}_{2}", play.Item1.DeviceIP, play.Item1.DevicePort, play.Item2)
+                Directory.CreateDirectory(Path.Combine(G_Config.RecordFolder, "20000101", camFolder))
+                Dim clip As String = Path.Combine(G_Config.RecordFolder, "20000102", camFolder, "old.mp4")
+                Directory.CreateDirectory(Path.GetDirectoryName(clip))
+                File.WriteAllText(clip, "")
+                ClsRecords.AddRecInfo("old", "20000102", "20000102080000000", "20000102080100000", 60, 0, clip)
+                G_Config.RecordOverwrite = 1
+                GetType(FrmMain).GetMethod("CtlMenus1_FreeDiskSizeAlertEvent", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m_Frm, {0L})
+                Assert.False(File.Exists(clip))
+                MainWindowTests.Click(tile.LblRecord)
+            Next
+        Finally
+            ClsHCNet.NET_DVR_Logout(nvr.LoginID)
+        End Try
     End Sub
 
     ''' <summary>The camera's web side (stand-in) on a free loopback port; the device takes it as its CGI.</summary>
@@ -444,6 +460,15 @@ Public Class MonitorTests
                 End Using
             End If
         Next
+
+        ' The XML tab sends a request body with Chinese text in it whole: the device takes its time.
+        Dim xml = cfg.CtlDeviceXML1
+        xml.CTxtCmd.Text = "PUT /ISAPI/System/time"
+        xml.CTxtInputXML.Text = "<Time><timeMode>manual</timeMode><!-- 北京时间 --><localTime>" & Now.ToString("yyyy-MM-dd'T'HH:mm:sszzz") & "</localTime></Time>"
+        Using dialogs As New Dialogs()
+            MainWindowTests.Click(xml.Controls.Find("BtnXML", True).Single())
+        End Using
+        Assert.Contains("<statusCode>1</statusCode>", xml.CTxtStatusXML.Text)
 
         MainWindowTests.Click(cfg.BtnExit)
         Assert.Equal({m_Frm.TpMonitors}, m_Frm.TabMain.TabPages.Cast(Of TabPage)())

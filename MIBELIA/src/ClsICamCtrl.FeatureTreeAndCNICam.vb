@@ -402,6 +402,8 @@ Partial Public Class ClsICamCtrl
         Dim frameHead As ClsChinaVision.tSdkFrameHead
         frameHead = m_CNICamFrameInfo
         outFrameHead = frameHead
+        ' BMP rows take a multiple of four bytes: a 1294-pixel row of 3,882 bytes takes 3,884.
+        Dim stride As Integer = (frameHead.iWidth * 3 + 3) And Not 3
 
         With stFileHead
             .bfType = &H4D42
@@ -409,7 +411,7 @@ Partial Public Class ClsICamCtrl
             .bfOffBits = 14 + 40
             ' For example, a 640 x 480 frame has 921,600 pixel bytes, giving a file size of
             ' 921,654.
-            .bfSize = 14 + 40 + (frameHead.iWidth * frameHead.iHeight) * 3
+            .bfSize = 14 + 40 + stride * frameHead.iHeight
             .bfReserved1 = 0
             .bfReserved2 = 0
         End With
@@ -446,9 +448,11 @@ Partial Public Class ClsICamCtrl
         writer.Write(data)
 
         ' Reads width * height * 3 bytes from m_pFrameBuffer, so the buffer must hold at least
-        ' that many.
-        data = New Byte(((frameHead.iWidth * frameHead.iHeight) * 3) - 1) {}
-        Marshal.Copy(m_pFrameBuffer, data, 0, data.Length)
+        ' that many. Each row of width * 3 bytes is written padded to the stride.
+        data = New Byte((stride * frameHead.iHeight) - 1) {}
+        For row As Integer = 0 To frameHead.iHeight - 1
+            Marshal.Copy(m_pFrameBuffer + row * frameHead.iWidth * 3, data, row * stride, frameHead.iWidth * 3)
+        Next
         writer.Write(data)
         Marshal.FreeHGlobal(header)
         stream.Position = 0

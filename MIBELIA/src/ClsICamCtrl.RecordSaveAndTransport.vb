@@ -261,9 +261,10 @@ Partial Public Class ClsICamCtrl
                 strImageFileName = Path.Combine(If(Path.GetDirectoryName(imgInfo.ImgPath), ""), Path.GetFileNameWithoutExtension(imgInfo.ImgPath) & ".PN.PNG")
             End If
 
-            ' The rename's outcome does not change nRet. The value returned is the CameraSaveImage
-            ' status.
+            ' A file already at the requested path is replaced. The rename's outcome does not
+            ' change nRet. The value returned is the CameraSaveImage status.
             If NorneTia.ModUtility.ExistsFile(strImageFileName) Then
+                NorneTia.ModUtility.DeleteFile(imgInfo.ImgPath)
                 Rename(strImageFileName, imgInfo.ImgPath)
             End If
 

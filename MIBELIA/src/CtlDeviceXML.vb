@@ -15,7 +15,7 @@ Public Class CtlDeviceXML
         struInput.dwRequestUrlLen = dwUrlLen
 
         Dim strRequestParams As String = CTxtInputXML.Text
-        Dim dwRequestParamsLen As UInt32 = strRequestParams.Length
+        Dim dwRequestParamsLen As UInt32 = System.Text.Encoding.Default.GetByteCount(strRequestParams)
         struInput.lpInBuffer = Runtime.InteropServices.Marshal.StringToHGlobalAnsi(strRequestParams)
         struInput.dwInBufferSize = dwRequestParamsLen
 
@@ -33,7 +33,7 @@ Public Class CtlDeviceXML
             MessageBox.Show(ClsHCNet.NET_DVR_GetLastErrorMsg())
         End If
 
-        Dim strOutputXML As String = Runtime.InteropServices.Marshal.PtrToStringAnsi(struOutput.lpOutBuffer)
+        Dim strOutputXML As String = Runtime.InteropServices.Marshal.PtrToStringAnsi(struOutput.lpOutBuffer, CInt(struOutput.dwReturnedXMLSize))
         ' The output text is shown as read from the buffer.
         CTxtOutputXML.Text = strOutputXML
         CTxtStatusXML.Text = Runtime.InteropServices.Marshal.PtrToStringAnsi(struOutput.lpStatusBuffer)

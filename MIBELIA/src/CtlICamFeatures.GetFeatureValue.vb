@@ -318,7 +318,7 @@ Partial Public Class CtlICamFeatures
                 cbo.AddItem(tmpT, CType(i, String))
             Next
             If cbo.Items.Count > 0 Then
-                cbo.SelectedValue = CType(m_DeviceInfo.ICam.CurrentParameterGroup, String)
+                cbo.SelectedValue = CType(m_DeviceInfo.ICam.UserSetLoadMode, String)
             End If
         End If
     End Sub

@@ -279,7 +279,7 @@ Partial Public Class CtlICamFeatures
                             End If
 
                         Case UserSetControlEnum.UserSetLoadMode.ToString
-                            tmpValue = m_DeviceInfo.ICam.CurrentParameterGroup
+                            tmpValue = m_DeviceInfo.ICam.UserSetLoadMode
 
                     End Select
                 End If

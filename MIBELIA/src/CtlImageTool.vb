@@ -92,6 +92,10 @@ Public Class CtlImageTool
     End Sub
 
     Private Sub BtnRanging_Click(sender As Object, e As EventArgs) Handles BtnRanging.Click
+        If CtlImages1.SelectedImages.Count < 2 Then
+            SysMsgBox("需要2张图片才能测距!", MsgBoxStyle.OkOnly, G_MSG_TITLE)
+            Return
+        End If
         ' 从文件中读取左、右两幅图像
         Dim leftImage = CvInvoke.Imread(CtlImages1.SelectedImages(0).FileName, ImreadModes.Grayscale)
         Dim rightImage = CvInvoke.Imread(CtlImages1.SelectedImages(1).FileName, ImreadModes.Grayscale)
@@ -100,8 +104,7 @@ Public Class CtlImageTool
         Dim matcher As New StereoSGBM(0, 128, 11, 121, 352, 1, 63, 10, 200, 2)
         ' 计算视差图像
         Dim dispMap As New Mat()
-        ' The first selected image is the left view and the second the right, so at least two
-        ' images must be selected.
+        ' The first selected image is the left view and the second the right.
         matcher.Compute(leftImage, rightImage, dispMap)
 
         ' 根据已知的摄像头参数计算距离
@@ -121,6 +124,10 @@ Public Class CtlImageTool
     End Sub
 
     Private Sub BtnStitchNormal_Click(sender As Object, e As EventArgs) Handles BtnStitchNormal.Click
+        If CtlImages1.SelectedImages.Count < 2 Then
+            SysMsgBox("需要2张以上的图片才能拼接!", MsgBoxStyle.OkOnly, G_MSG_TITLE)
+            Return
+        End If
         ' Only the first two selected images are used. The width is their sum and the height the
         ' taller one, so 640x480 and 320x240 give 960x480.
         Dim maxHeight As Integer = Math.Max(CtlImages1.SelectedImages(0).CroppedImage.Height, CtlImages1.SelectedImages(1).CroppedImage.Height)
@@ -170,6 +177,7 @@ Public Class CtlImageTool
         cameraMatrix(1, 1) = 190 ' fy
         cameraMatrix(0, 2) = 190 ' cx
         cameraMatrix(1, 2) = 240 ' cy
+        cameraMatrix(2, 2) = 1
 
         ' 设置畸变系数矩阵
         Dim distCoeffs As New Matrix(Of Double)(4, 1)
@@ -200,8 +208,12 @@ Public Class CtlImageTool
 
     End Sub
     Private Sub ProcessImage()
+        If CtlImages1.SelectedImages.Count < 1 Then
+            SysMsgBox("需要选择1张图片!", MsgBoxStyle.OkOnly, G_MSG_TITLE)
+            Return
+        End If
         ' 读取图像
-        Dim ImageSource As New Image(Of Bgr, Byte)("D:\Shares\192.168.1.111_0_1\20240410145207457.JPG")
+        Dim ImageSource As New Image(Of Bgr, Byte)(CtlImages1.SelectedImages(0).FileName)
         '输入一个灰度图像
         Dim processedImage As Image(Of Gray, Byte) = ImageSource.Convert(Of Gray, Byte)()
         ' Pixels above 155 become 255 and all others become 0, in place.

@@ -182,8 +182,10 @@ Public Class CtlLocalPlayBack
         bfh.bfType = CUShort(AscW("M"c)) * 256 + CUShort(AscW("B"c))
         ' 54 = 14-byte file header + 40-byte info header, so pixel data starts right after both.
         bfh.bfOffBits = CUInt(54)
-        ' For example, 640 x 480 at 3 bytes per pixel gives 54 + 921600 = 921654 bytes.
-        bfh.bfSize = bfh.bfOffBits + tFrameHead.iWidth * tFrameHead.iHeight * 3
+        ' For example, 640 x 480 at 3 bytes per pixel gives 54 + 921600 = 921654 bytes. BMP rows
+        ' take a multiple of four bytes: a 1294-pixel row of 3,882 bytes takes 3,884.
+        Dim stride As Integer = (tFrameHead.iWidth * 3 + 3) And Not 3
+        bfh.bfSize = bfh.bfOffBits + stride * tFrameHead.iHeight
         bfh.bfReserved1 = 0
         bfh.bfReserved2 = 0
 
@@ -213,8 +215,10 @@ Public Class CtlLocalPlayBack
         Marshal.StructureToPtr(bih, pBuf, False)
         Marshal.Copy(pBuf, buf, 0, buf.Length)
         bw.Write(buf)
-        ReDim buf(tFrameHead.iWidth * tFrameHead.iHeight * 3 - 1)
-        Marshal.Copy(pRgbBuffer, buf, 0, buf.Length)
+        ReDim buf(stride * tFrameHead.iHeight - 1)
+        For row As Integer = 0 To tFrameHead.iHeight - 1
+            Marshal.Copy(pRgbBuffer + row * tFrameHead.iWidth * 3, buf, row * stride, tFrameHead.iWidth * 3)
+        Next
         bw.Write(buf)
 
         Marshal.FreeHGlobal(pBuf)

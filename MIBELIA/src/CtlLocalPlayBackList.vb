@@ -141,8 +141,8 @@ Public Class CtlLocalPlayBackList
                             Continue For
                         End If
                         ' A size of 0 in the index means the size is read from the file on disk.
-                        ' FileInfo.Length throws if that file no longer exists.
-                        If pic.PicFileSize = 0 Then
+                        ' A file deleted since keeps the size 0.
+                        If pic.PicFileSize = 0 AndAlso ExistsFile(pic.PicFilePath) Then
                             pic.PicFileSize = My.Computer.FileSystem.GetFileInfo(pic.PicFilePath).Length
                         End If
                         Dim filesize As Long = pic.PicFileSize
@@ -191,7 +191,7 @@ Public Class CtlLocalPlayBackList
             If strPicTime > CDtEndDate.yyyyMMddHHmmss Then
                 Continue For
             End If
-            If pic.PicFileSize = 0 Then
+            If pic.PicFileSize = 0 AndAlso ExistsFile(pic.PicFilePath) Then
                 pic.PicFileSize = My.Computer.FileSystem.GetFileInfo(pic.PicFilePath).Length
             End If
             Dim filesize As Long = pic.PicFileSize

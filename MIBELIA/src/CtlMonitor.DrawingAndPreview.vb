@@ -511,7 +511,8 @@ Partial Public Class CtlMonitor
                     Dim realData As New RealDataCallBackStructure
                     If queue.TryDequeue(realData) Then
                         ' The player port is opened once, with the first dequeued packet passed as
-                        ' the stream header. Any failure in this setup ends the worker.
+                        ' the stream header. Any failure in this setup frees that packet and ends
+                        ' the worker; packets still queued are freed by StopRealPlay.
                         If isPlaying = False Then
                             Dim vSw As New Stopwatch()
                             vSw.Start()
@@ -519,17 +520,20 @@ Partial Public Class CtlMonitor
                             vSw.Restart()
                             Dim vErr As UInteger = ClsPlayCtrl.PlayM4_GetLastError(m_PlayerPort)
                             If ClsPlayCtrl.PlayM4_SetStreamOpenMode(m_PlayerPort, 0) = 0 Then
+                                Marshal.FreeHGlobal(realData.pBuffer)
                                 Return
                             End If
                             Dim vCount1 As Long = vSw.ElapsedMilliseconds
                             vSw.Restart()
                             vErr = ClsPlayCtrl.PlayM4_GetLastError(m_PlayerPort)
                             If ClsPlayCtrl.PlayM4_OpenStream(m_PlayerPort, realData.pBuffer, realData.dwBufSize, 102400000) = 0 Then
+                                Marshal.FreeHGlobal(realData.pBuffer)
                                 Return
                             End If
                             Dim vCount2 As Long = vSw.ElapsedMilliseconds
                             vSw.Restart()
                             If ClsPlayCtrl.PlayM4_SetDisplayBuf(m_PlayerPort, 50) = 0 Then
+                                Marshal.FreeHGlobal(realData.pBuffer)
                                 Return
                             End If
                             Dim vCount3 As Long = vSw.ElapsedMilliseconds

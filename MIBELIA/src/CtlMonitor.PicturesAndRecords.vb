@@ -608,11 +608,10 @@ Partial Public Class CtlMonitor
                 If Directory.GetDirectories(fDate).Count > 0 Then
                     For Each fDevice In Directory.GetDirectories(fDate)
                         ' AndAlso binds tighter than OrElse, so this matches either an IPC folder
-                        ' ending in "<DeviceIP>_<DevicePort>_1" or an ICAM/CNICAM folder ending in
-                        ' the DeviceSN. For IPC devices, only channel 1 folders are ever cleaned
-                        ' here.
+                        ' ending in "<DeviceIP>_<DevicePort>_<Channel>", as recording names it, or
+                        ' an ICAM/CNICAM folder ending in the DeviceSN.
                         If m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.IPC AndAlso _
-                        fDevice.EndsWith(String.Format("{0}_{1}_{2}", m_DevInfo.DeviceIP, m_DevInfo.DevicePort, 1)) OrElse _
+                        fDevice.EndsWith(String.Format("{0}_{1}_{2}", m_DevInfo.DeviceIP, m_DevInfo.DevicePort, m_DevInfo.Channel)) OrElse _
                         (m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.ICAM OrElse m_DevInfo.DeviceType = ClsDBDevices.DeviceTypeEnum.CNICAM) AndAlso fDevice.EndsWith(String.Format("{0}", m_DevInfo.DeviceSN)) Then
                             ' The catalogue sits inside the device folder and is named after it,
                             ' e.g. "...\<DeviceSN>\<DeviceSN>.dat".

@@ -17,7 +17,7 @@ Public Class ClsSTDXMLConfig
         NET_DVR_XML_CONFIG_INPUT.dwRequestUrlLen = lpRequestLen
 
         NET_DVR_XML_CONFIG_INPUT.lpInBuffer = System.Runtime.InteropServices.Marshal.StringToHGlobalAnsi(inputXml)
-        NET_DVR_XML_CONFIG_INPUT.dwInBufferSize = CUInt(inputXml.Length)
+        NET_DVR_XML_CONFIG_INPUT.dwInBufferSize = CUInt(Encoding.Default.GetByteCount(inputXml))
 
         Dim NET_DVR_XML_CONFIG_OUTPUT As New ClsHCNet.NET_DVR_XML_CONFIG_OUTPUT
         NET_DVR_XML_CONFIG_OUTPUT.dwSize = Convert.ToUInt32(Truncate(System.Runtime.InteropServices.Marshal.SizeOf(NET_DVR_XML_CONFIG_INPUT)))

@@ -203,7 +203,7 @@ Public Class NorsaLiaJobTests
         ' The server answers with what it received.
         Dim server = Threading.Tasks.Task.Run(
             Sub()
-                For i As Integer = 1 To 2
+                For i As Integer = 1 To 3
                     Dim c As HttpListenerContext = listener.GetContext()
                     Dim body As Byte() = Text.Encoding.UTF8.GetBytes(c.Request.HttpMethod & "|" & c.Request.UserAgent & "|" & c.Request.ContentType & "|" & c.Request.Headers("Authorization"))
                     c.Response.OutputStream.Write(body, 0, body.Length)
@@ -217,6 +217,8 @@ Public Class NorsaLiaJobTests
             Dim http As New ClsHttp
             Assert.Equal("GET|IPC_CGI|text/html|Basic dXNlcjpwYXNz", http.HttpGet("http://" & host & "/cgi-bin/param.cgi?action=list", "IPC_CGI", host, "text/html", headers))
             Assert.Equal("POST|IPC_CGI|text/html|Basic dXNlcjpwYXNz", http.HttpPost("http://" & host & "/cgi-bin/param.cgi?action=update", "IPC_CGI", host, "text/html", headers, "a=1"))
+            ' Without a header collection, the request still goes out with its user agent and content type.
+            Assert.Equal("GET|IPC_CGI|text/html|", http.HttpGet("http://" & host & "/cgi-bin/param.cgi?action=list", "IPC_CGI", host, "text/html", Nothing))
         Finally
             listener.Stop()
         End Try

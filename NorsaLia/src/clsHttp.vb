@@ -118,7 +118,7 @@ Public Class ClsHttp
         request.Accept = ""
         request.AllowAutoRedirect = False
 
-        request.Headers = headers
+        If headers IsNot Nothing Then request.Headers = headers
         request.UserAgent = userAgent
         request.Host = host
         request.ContentType = contentType
